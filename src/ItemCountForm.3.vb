@@ -1,0 +1,4 @@
+Partial Public NotInheritable Class ItemCountForm
+    Inherits Form
+
+End Class

@@ -1,0 +1,117 @@
+Partial Public Class Main
+    Inherits Form
+#Region "Functions"
+#End Region
+
+#Region "Events"
+    Private Sub SetLargeAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        HeightInput.Value = 999999
+    End Sub
+
+    Private Sub SetHugeAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        ScaleInput.Value = 999999999
+    End Sub
+
+    Private Sub SetSmallAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        OffsetInput.Value = 9999
+    End Sub
+
+    Private Sub SetMediumAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        IndexInput.Value = 9999
+    End Sub
+
+    Private Sub SaveCurrentItem(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ComboBox04.Text = ListView02.SelectedItems(0).SubItems(0).Text
+            NumericUpDown04.Value = CDec(ListView02.SelectedItems(0).SubItems(1).Text)
+            NumericUpDown03.Value = CDec(ListView02.SelectedItems(0).SubItems(2).Text)
+            NumericUpDown02.Value = CDec(ListView02.SelectedItems(0).SubItems(3).Text)
+            ComboBox03.Text = ListView02.SelectedItems(0).SubItems(4).Text
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub AddItemFromPath(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        Dim countText As String = Label12.Text
+        Dim maxText As String = Label11.Text
+        Dim newItem, item As ListViewItem
+        If countText = maxText.Trim("/"c) Then
+            MsgBox("")
+            Return
+        End If
+
+        For Each item In ListView02.Items
+            If item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
+                MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return
+            End If
+        Next
+
+        newItem = New ListViewItem
+        newItem = New ListViewItem(ComboBox04.SelectedItem.ToString)
+        newItem.SubItems.Add(CStr(If(NumericUpDown04.Value = 0, 9999, NumericUpDown04.Value)))
+        newItem.SubItems.Add(CStr(If(NumericUpDown03.Value = 0, 999, NumericUpDown03.Value)))
+        newItem.SubItems.Add(CStr(If(NumericUpDown02.Value = 0, 999, NumericUpDown02.Value)))
+        newItem.SubItems.Add(If(ComboBox03.SelectedItem = "", "", ComboBox03.SelectedItem))
+        ListView02.Items.Add(newItem)
+        Label12.Text = CStr(ListView02.Items.Count)
+    End Sub
+
+    Private Sub RefreshItemSubItems(ByVal sender As Object, ByVal e As System.EventArgs)
+        If ListView02.Items.Count = 0 Then
+            Return
+        End If
+        If ListView02.SelectedItems.Count = 0 Then
+            Return
+        End If
+        Dim item As ListViewItem
+        For Each item In ListView02.Items
+            If item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
+                Dim result As DialogResult = MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return
+            End If
+        Next
+
+        ListView02.SelectedItems(0).SubItems(0).Text = CStr(ComboBox04.SelectedItem)
+        ListView02.SelectedItems(0).SubItems(1).Text = CStr(If(NumericUpDown04.Value = 0, 9999, NumericUpDown04.Value))
+        ListView02.SelectedItems(0).SubItems(2).Text = CStr(If(NumericUpDown03.Value = 0, 999, NumericUpDown03.Value))
+        ListView02.SelectedItems(0).SubItems(3).Text = CStr(If(NumericUpDown02.Value = 0, 999, NumericUpDown02.Value))
+        ListView02.SelectedItems(0).SubItems(4).Text = CStr(If(ComboBox03.SelectedIndex = -1, "", ComboBox03.SelectedItem))
+    End Sub
+
+    Private Sub RebuildAllItems(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FilePath Is Nothing Then
+            Return
+        End If
+        If ListView02.Items.Count > 0 Then
+            ListView02.Items.Clear()
+        End If
+        Dim newItem As ListViewItem
+        For Each itemName As String In ComboBox04.Items
+            newItem = New ListViewItem
+            newItem = New ListViewItem(itemName)
+            newItem.SubItems.Add(CStr(If(NumericUpDown04.Value = 0, 9999, NumericUpDown04.Value)))
+            newItem.SubItems.Add(CStr(If(NumericUpDown03.Value = 0, 999, NumericUpDown03.Value)))
+            newItem.SubItems.Add(CStr(If(NumericUpDown02.Value = 0, 999, NumericUpDown02.Value)))
+            newItem.SubItems.Add(If(ComboBox03.SelectedItem = "", "", ComboBox03.SelectedItem))
+            ListView02.Items.Add(newItem)
+            Label12.Text = CStr(ListView02.Items.Count)
+        Next
+    End Sub
+#End Region
+End Class

@@ -1,0 +1,43 @@
+Partial Public NotInheritable Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button01 As System.Windows.Forms.Button
+    Friend WithEvents Button02 As System.Windows.Forms.Button
+    Friend WithEvents Button03 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox01 As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox01 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label01 As System.Windows.Forms.Label
+    Friend WithEvents Label02 As System.Windows.Forms.Label
+    Friend WithEvents Label03 As System.Windows.Forms.Label
+    Friend WithEvents Button04 As System.Windows.Forms.Button
+    Friend WithEvents Label04 As System.Windows.Forms.Label
+    Friend WithEvents Button05 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox02 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label05 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown01 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ListView01 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader01 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader02 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TabPage01 As System.Windows.Forms.TabPage
+    Friend WithEvents ComboBox03 As System.Windows.Forms.ComboBox
+    Friend WithEvents NumericUpDown02 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown03 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown04 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label06 As System.Windows.Forms.Label
+    Friend WithEvents Label07 As System.Windows.Forms.Label
+    Friend WithEvents Label08 As System.Windows.Forms.Label
+    Friend WithEvents Label09 As System.Windows.Forms.Label
+    Friend WithEvents Button06 As System.Windows.Forms.Button
+    Friend WithEvents Button07 As System.Windows.Forms.Button
+    Friend WithEvents Button08 As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Button09 As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox04 As System.Windows.Forms.ComboBox
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents ComboBox05 As System.Windows.Forms.ComboBox
+    Friend WithEvents ListView02 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader03 As System.Windows.Forms.ColumnHeader
+End Class

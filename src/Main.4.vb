@@ -1,0 +1,179 @@
+Option Strict Off
+Option Explicit On
+
+Imports CLKsFATXLib
+Imports ISOLib
+Imports System.IO
+
+Partial Public NotInheritable Class Main
+    Inherits Form
+
+    Private Sub LoadEntries(ByVal e As String, ByVal k As Long)
+        If ListView01.Items.Count > 0 Then ListView01.Items.Clear()
+
+        Dim FullItemList As ItemHandler, ListItem As ListViewItem
+        Dim Bin As Reader, ItemTxt As StreamReader, ListItemCount As UShort
+
+        Dim filePath As String = Path.Combine(Application.StartupPath, XIII_2(13060), e)
+        ' A missing or empty table stops loading after the list was already cleared.
+        If filePath Is Nothing OrElse Not File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(XIII_2(7517))
+
+        FullItemList = New ItemHandler(filePath)
+
+        Bin = New Reader(save, Endian.Big, 0L, FileAccess.Read, FileShare.ReadWrite)
+        ' Reading starts at k - 1; the four big-endian bytes there give the entry count.
+        Bin.Position = k - 1
+        _currentIndex = Bin.ReadInt32()
+
+        Label02.Text = XIII_2(7544) & _currentIndex
+
+        Dim StringInfo As String, LineInfo As String, Splitting As String()
+
+        For ItemNum As Integer = 0 To _currentIndex
+            ' DoEvents keeps the form responsive during long reads.
+            Application.DoEvents()
+            StatusLabel.Text = FormatStatusText(ProgressText(ItemNum, _currentIndex, 0) & XIII_2(13266))
+            ' Entries follow in sequence: a 16-byte name, then a 2-byte count.
+            StringInfo = Bin.ReadString(16)
+            If StringInfo Is Nothing OrElse StringInfo.Contains(XIII_2(9511)) Then Continue For
+
+            Try
+                ' ReplaceHexigit may fail for a name; the raw name from the save is kept then.
+                StringInfo = FullItemList.ReplaceHexigit(StringInfo).Trim()
+            Catch ' If an exception is thrown, just continue with the information the program assigned.
+            End Try
+
+            ListItem = New ListViewItem(StringInfo)
+            ListItemCount = Bin.ReadUInt16()
+            ListItem.SubItems.Add(CStr(ListItemCount))
+            If Not ListItemCount = 0 Or ListItemCount >= 99 Then ListView01.Items.Add(ListItem)
+        Next
+
+        StatusLabel.Text = FormatStatusText(XIII_2(876))
+        Label03.Text = CStr(ListView01.Items.Count)
+
+        Bin.SettingsReaders(True, True)
+
+        Bin.CloseIO()
+
+        ComboBox02.Items.Clear()
+
+        ItemTxt = New StreamReader(New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.None))
+
+        ComboBox02.BeginUpdate()
+
+        Do While ItemTxt.Peek() <> -1
+            LineInfo = ItemTxt.ReadLine()
+            If LineInfo.Replace(XIII_2(7320), "") <> "" Then
+                If LineInfo.Contains(XIII_2(7549)) Then
+                    ' Table lines have the form key:label; the label after the first colon is
+                    ' shown.
+                    Splitting = LineInfo.Split(":"c)
+                    ComboBox02.Items.Add(Splitting(1))
+                End If
+            End If
+        Loop
+
+        ItemTxt.Close()
+        ItemTxt.Dispose()
+        ItemTxt = Nothing
+
+        ComboBox02.EndUpdate()
+    End Sub
+
+    Private Sub LoadTextTable(ByVal e As String)
+        If GetPageList().Items.Count > 0 Then GetPageList().Items.Clear()
+
+        Dim Bin As Reader, ListItem As ListViewItem, _
+            StringInfo As String, Splitting As String()
+
+        Dim filePath As String = Path.Combine(Application.StartupPath, XIII_2(13060), e)
+        If filePath Is Nothing OrElse Not File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(XIII_2(7552))
+
+        Dim ItemTxt As StreamReader = New StreamReader(New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.None))
+
+        GetPrimaryComboBox().Items.Clear()
+        GetSecondaryComboBox().Items.Clear()
+
+        GetPrimaryComboBox().BeginUpdate()
+
+        Do While ItemTxt.Peek() <> -1
+            StringInfo = ItemTxt.ReadLine()
+            If StringInfo.Replace(XIII_2(7320), "") <> "" Then
+                If StringInfo.Contains(XIII_2(7549)) Then
+                    Splitting = StringInfo.Split(":"c)
+                    ' The key decides which pick list receives the label.
+                    If Splitting(0).Contains(XIII_2(7583)) Then GetPrimaryComboBox().Items.Add(Splitting(1)) Else GetSecondaryComboBox().Items.Add(Splitting(1))
+                End If
+            End If
+        Loop
+
+        ItemTxt.Close()
+        ItemTxt.Dispose()
+        ItemTxt = Nothing
+
+        GetPrimaryComboBox().EndUpdate()
+
+        GetPrimaryComboBox().SelectedIndex = 0
+        GetSecondaryComboBox().SelectedIndex = 0
+
+        Dim FullItemList As ItemHandler, ItemCount As UInteger
+
+        FullItemList = New ItemHandler(filePath)
+
+        GetTitleLabel().Text = XIII_2(13299)
+        LabelFour.Text = XIII_2(7599)
+
+        Dim CLO1Count As Integer = 0, CLO2Count As Integer = 0
+
+        ' This save is read little-endian, unlike the big-endian item list in LoadEntries.
+        Bin = New Reader(save, Endian.Little, 0L, FileAccess.Read, FileShare.ReadWrite)
+
+        ' 0 To 397 covers 398 slots.
+        For ItemCount = 0 To 397
+            Application.DoEvents()
+            StatusLabel.Text = FormatStatusText(ProgressText(1, 397, 0) & XIII_2(13306))
+            ' Each equipment slot is 18 bytes from offset 365888, so slot 2 starts at 365888 + 2 *
+            ' 18 = 365924. The position is set fresh for every slot.
+            Bin.Position = 365888 + ItemCount * 18
+            StringInfo = Bin.ReadHexString(1)
+            ' The first byte of a slot is checked on its own; a slot whose byte matches this
+            ' marker is skipped before its name is read.
+            If StringInfo.Contains(XIII_2(7608)) Then Continue For
+            StringInfo = Bin.ReadString(11)
+            Bin.Position += 7
+            If StringInfo IsNot Nothing AndAlso StringInfo <> "" Then
+                ListItem = New ListViewItem(FullItemList.ReplaceHexigit(StringInfo).Trim())
+                ' The part before the first underscore decides the kind; the part after it decides
+                ' the sub kind.
+                Splitting = StringInfo.Split("_"c)
+                If Splitting(0).Contains(XIII_2(7613)) Then
+                    ListItem.SubItems.Add(XIII_2(7620))
+                    ListItem.SubItems.Add(XIII_2(7641))
+                    CLO2Count += 1
+                Else
+                    ListItem.SubItems.Add(XIII_2(7650))
+                    If Splitting(1).ToLower().Contains(XIII_2(13343)) Then
+                        ListItem.SubItems.Add(XIII_2(13350))
+                    ElseIf Splitting(1).ToLower().Contains(XIII_2(13361)) Then
+                        ListItem.SubItems.Add(XIII_2(13368))
+                        ' Only the second sub kind adds to CLO1Count; the first is listed but not
+                        ' counted.
+                        CLO1Count += 1
+                    End If
+                End If
+                GetPageList().Items.Add(ListItem)
+
+                Application.DoEvents()
+
+                LabelFive.Text = CStr(CLO2Count)
+                GetDescriptionLabel().Text = CStr(CLO1Count)
+            End If
+        Next
+
+        StatusLabel.Text = FormatStatusText(XIII_2(876))
+
+        Bin.SettingsReaders(True, True)
+    End Sub
+
+End Class
