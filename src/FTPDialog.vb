@@ -56,7 +56,7 @@ Public NotInheritable Class FTPDialog
     ''' </summary>
     Private Sub FTP_List()
         'lists the files in the current FTPAddress
-        ftpRequest = DirectCast(FtpWebRequest.Create(My.Forms.Form1.FTPadress), FtpWebRequest)
+        ftpRequest = DirectCast(FtpWebRequest.Create(My.Forms.Main.FTPadress), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(UserName.Text, Pass.Text)
         ' Active mode means the server opens the data connection back to this machine.
         ftpRequest.UsePassive = False
@@ -64,8 +64,8 @@ Public NotInheritable Class FTPDialog
         ftpRequest.Proxy = Nothing
         ' Addresses that contain a line break get 10 seconds and no keep-alive. All others get 5
         ' seconds.
-        ftpRequest.Timeout = CInt(IIf(My.Forms.Form1.FTPadress.Contains(vbNewLine), 10000, 5000))
-        If My.Forms.Form1.FTPadress.Contains(vbNewLine) Then
+        ftpRequest.Timeout = CInt(IIf(My.Forms.Main.FTPadress.Contains(vbNewLine), 10000, 5000))
+        If My.Forms.Main.FTPadress.Contains(vbNewLine) Then
             ftpRequest.KeepAlive = False
         End If
         Try
@@ -154,13 +154,13 @@ Public NotInheritable Class FTPDialog
             Exit Sub
         End If
 
-        ftpRequest = DirectCast(WebRequest.Create(My.Forms.Form1.FTPadress & "/" & ComboBox1.SelectedItem & "/" & ComboBox2.SelectedItem & "/" & My.Forms.Form1.TitleId & "/"), FtpWebRequest)
+        ftpRequest = DirectCast(WebRequest.Create(My.Forms.Main.FTPadress & "/" & ComboBox1.SelectedItem & "/" & ComboBox2.SelectedItem & "/" & My.Forms.Main.TitleId & "/"), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(UserName.Text, Pass.Text)
         ftpRequest.UsePassive = False
         ftpRequest.Method = System.Net.WebRequestMethods.Ftp.ListDirectoryDetails
         ftpRequest.Proxy = Nothing
         ftpRequest.Timeout = 5000
-        If My.Forms.Form1.FTPadress.Contains(vbNewLine) Then
+        If My.Forms.Main.FTPadress.Contains(vbNewLine) Then
             ftpRequest.KeepAlive = False
         End If
         Try
@@ -211,14 +211,14 @@ Public NotInheritable Class FTPDialog
             Exit Sub
         End If
 
-        ftpRequest = DirectCast(WebRequest.Create(My.Forms.Form1.FTPadress & "/" & ComboBox1.SelectedItem & "/"), FtpWebRequest)
+        ftpRequest = DirectCast(WebRequest.Create(My.Forms.Main.FTPadress & "/" & ComboBox1.SelectedItem & "/"), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(UserName.Text, Pass.Text)
         ftpRequest.UsePassive = False
         ftpRequest.Method = System.Net.WebRequestMethods.Ftp.ListDirectoryDetails
         ftpRequest.Proxy = Nothing
         ftpRequest.Timeout = 5000
 
-        If My.Forms.Form1.FTPadress.Contains(vbNewLine) Then
+        If My.Forms.Main.FTPadress.Contains(vbNewLine) Then
             ftpRequest.KeepAlive = False
         End If
 
@@ -300,9 +300,9 @@ Public NotInheritable Class FTPDialog
         End If
         My.Settings.FTPPassword = Pass.Text
         My.Settings.FTPUser = UserName.Text
-        My.Forms.Form1.FTPadress = New String(CType("ftp://" & IP.Text & IIf(CheckBox1.Checked, "\", ""), Char()))
-        My.Forms.Form1.Username = New String(UserName.Text.ToArray)
-        My.Forms.Form1.Password = New String(Pass.Text.ToArray)
+        My.Forms.Main.FTPadress = New String(CType("ftp://" & IP.Text & IIf(CheckBox1.Checked, "\", ""), Char()))
+        My.Forms.Main.Username = New String(UserName.Text.ToArray)
+        My.Forms.Main.Password = New String(Pass.Text.ToArray)
         Application.DoEvents()
         Status.Text = New String("Please wait...".ToArray)
         Application.DoEvents()
@@ -330,9 +330,9 @@ Public NotInheritable Class FTPDialog
         Application.DoEvents()
         ' Overwrites the Storage value set when ComboBox1 changed, so Form1 gets the entry shown
         ' at the moment of loading.
-        My.Forms.Form1.Storage = CStr(ComboBox1.SelectedItem)
-        My.Forms.Form1.SaveName = New String(CType(ComboBox3.SelectedItem, Char()))
-        My.Forms.Form1.FTPLoaded = True
+        My.Forms.Main.Storage = CStr(ComboBox1.SelectedItem)
+        My.Forms.Main.SaveName = New String(CType(ComboBox3.SelectedItem, Char()))
+        My.Forms.Main.FTPLoaded = True
         Me.Close()
     End Sub
 
@@ -346,14 +346,14 @@ Public NotInheritable Class FTPDialog
         Application.DoEvents()
         ' A String item converts to Char() directly. This runs after the folder listing, so Form1
         ' keeps the old value if that listing throws.
-        My.Forms.Form1.Storage = New String(CType(ComboBox1.SelectedItem, Char()))
+        My.Forms.Main.Storage = New String(CType(ComboBox1.SelectedItem, Char()))
     End Sub
 
     Private Sub ComboFolders_SelectedEventsIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         Application.DoEvents()
         FTP_List_Profiles()
         Application.DoEvents()
-        My.Forms.Form1.Profile = New String(CType(ComboBox2.SelectedItem, Char()))
+        My.Forms.Main.Profile = New String(CType(ComboBox2.SelectedItem, Char()))
     End Sub
 
     Private Sub ComboBoxProfiles_SelectedEventsIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
@@ -392,10 +392,10 @@ Public NotInheritable Class FTPDialog
         If CheckBox2.Checked Then
             ' The two TitleId values differ only in letter case. The server path uses whichever is
             ' set.
-            My.Forms.Form1.TitleId = "FacePacks"
+            My.Forms.Main.TitleId = "FacePacks"
             FTP_List_Profiles()
         Else
-            My.Forms.Form1.TitleId = "Facepacks"
+            My.Forms.Main.TitleId = "Facepacks"
             FTP_List_Profiles()
         End If
     End Sub

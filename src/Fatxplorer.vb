@@ -167,8 +167,8 @@ Partial Public NotInheritable Class Fatxplorer
         imageList.ImageSize = New Size(64, 64)
         imageList.ColorDepth = ColorDepth.Depth32Bit
 
-        imageList.Images.Add(My.Resources.u)
-        imageList.Images.Add(My.Resources.s)
+        imageList.Images.Add(Singletons.Resources2.HddImage)
+        imageList.Images.Add(Singletons.Resources2.USB)
 
         Return imageList
 
@@ -192,8 +192,8 @@ Partial Public NotInheritable Class Fatxplorer
 
             Application.DoEvents()
             ' The chosen drive is handed to the main window before any folder lookup is made.
-            My.Forms.MainForm.SelectedDrive = DirectCast(Me.listView1.FocusedItem.Tag, Drive)
-            Dim profileFolder As Folder = My.Forms.MainForm.GetFolder("Profile")
+            My.Forms.Main.SelectedDrive = DirectCast(Me.listView1.FocusedItem.Tag, Drive)
+            Dim profileFolder As Folder = My.Forms.Main.FolderFromPath("Profile")
 
             For Each subFolder As Folder In profileFolder.Folders()
                 Dim dtpos As Integer = Me.ProfileID.Items.Add(subFolder.Name)
@@ -237,12 +237,12 @@ Partial Public NotInheritable Class Fatxplorer
         End If
 
         ' Only this path sets driveon. Button1 closes the dialog without changing the main window.
-        My.Forms.MainForm.driveon = True
+        My.Forms.Main.driveon = True
 
         ' Copies of the combo box texts are handed to the main window.
-        My.Forms.MainForm.Profile = New String(CType(Me.ProfileID.Text, Char()))
+        My.Forms.Main.Profile = New String(CType(Me.ProfileID.Text, Char()))
 
-        My.Forms.MainForm.SaveName = New String(CType(Me.Save_name.Text, Char()))
+        My.Forms.Main.SaveName = New String(CType(Me.Save_name.Text, Char()))
 
         Me.Close()
 
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class Fatxplorer
             ' Builds Profile\<profile>\TitleUpdate\<TitleId>\FFXIII-2. Path.Combine with an empty
             ' TitleId returns its first argument, so profile "P1" with TitleId "" gives
             ' Profile\P1\TitleUpdate\FFXIII-2.
-            Dim saveFolder As Folder = My.Forms.MainForm.GetFolder(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.MainForm.TitleId), "FFXIII-2")))
+            Dim saveFolder As Folder = My.Forms.Main.FolderFromPath(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.Main.TitleId), "FFXIII-2")))
 
             For Each saveFile As File In saveFolder.Files()
                 Dim dtpos As Integer = Me.Save_name.Items.Add(saveFile.Name)
@@ -319,7 +319,7 @@ Partial Public NotInheritable Class Fatxplorer
 
             ' Both branches set TitleId to empty before reloading, so the checkbox state does not
             ' change which folder is listed.
-            My.Forms.MainForm.TitleId = ""
+            My.Forms.Main.TitleId = ""
 
             If Me.ProfileID.SelectedIndex > -1 Then
 
@@ -327,7 +327,7 @@ Partial Public NotInheritable Class Fatxplorer
                     Me.Save_name.Items.Clear()
                 End If
 
-                Dim saveFolder As Folder = My.Forms.MainForm.GetFolder(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.MainForm.TitleId), "FFXIII-2")))
+                Dim saveFolder As Folder = My.Forms.Main.FolderFromPath(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.Main.TitleId), "FFXIII-2")))
 
                 For Each saveFile As File In saveFolder.Files()
                     Dim dtpos As Integer = Me.Save_name.Items.Add(saveFile.Name)
@@ -349,7 +349,7 @@ Partial Public NotInheritable Class Fatxplorer
 
         Else
 
-            My.Forms.MainForm.TitleId = ""
+            My.Forms.Main.TitleId = ""
 
             If Me.ProfileID.SelectedIndex > -1 Then
 
@@ -357,7 +357,7 @@ Partial Public NotInheritable Class Fatxplorer
                     Me.Save_name.Items.Clear()
                 End If
 
-                Dim saveFolder As Folder = My.Forms.MainForm.GetFolder(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.MainForm.TitleId), "FFXIII-2")))
+                Dim saveFolder As Folder = My.Forms.Main.FolderFromPath(Trim(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine(System.IO.Path.Combine("Profile", Me.ProfileID.Text), "TitleUpdate"), My.Forms.Main.TitleId), "FFXIII-2")))
 
                 For Each saveFile As File In saveFolder.Files()
                     Me.Save_name.Items.Add(saveFile.Name)

@@ -8,19 +8,19 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub AddSelectedItem(ByVal e As Object, ByVal k As EventArgs)
         If filepath Is Nothing Then Exit Sub
-        If (LangHandler.str(7879) & ThirteenthLabel.Text) = TwelfthLabel.Text Then
-            MessageBox.Show(LangHandler.str(8211), LangHandler.str(8238), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        If (StringTable.GetString(7879) & ThirteenthLabel.Text) = TwelfthLabel.Text Then
+            MessageBox.Show(StringTable.GetString(8211), StringTable.GetString(8238), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             Dim itm As New ListViewItem(ThirdComboBox.SelectedItem.ToString)
-            Dim exp As ListViewItem.ListViewSubItem = itm.SubItems(LangHandler.str(7650))
-            Dim hndl As New ItemHandler(Application.StartupPath & LangHandler.str(8739))
+            Dim exp As ListViewItem.ListViewSubItem = itm.SubItems(StringTable.GetString(7650))
+            Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
             Dim hndl2 = hndl
             Dim dwnheap = hndl2.GetItem(ThirdComboBox.SelectedItem)
             Dim oldstr = dwnheap.inffile
             ' The lookup text must contain an underscore, or index 1 throws. Nothing catches that
             ' here.
             Dim infstring() = oldstr.Split(CChar("_"))
-            CallByName(itm.SubItems, LangHandler.str(6529), CallType.Method, ResolveLocaleText(infstring(1)))
+            CallByName(itm.SubItems, StringTable.GetString(6529), CallType.Method, ResolveLocaleText(infstring(1)))
             ' Light green marks rows changed since loading. Red means the row is dropped on save.
             itm.BackColor = Color.LightGreen
             ItemListView.Items.Add(itm)
@@ -34,9 +34,9 @@ Partial Public NotInheritable Class ItemCountForm
         If ItemListView.Items.Count = 0 Then Exit Sub
         Try
             ItemListView.SelectedItems.Item(0).Text = ThirdComboBox.SelectedItem.ToString
-            ItemListView.SelectedItems.Item(0).SubItems(1).Text = LangHandler.str(7650)
+            ItemListView.SelectedItems.Item(0).SubItems(1).Text = StringTable.GetString(7650)
             ItemListView.SelectedItems.Item(0).BackColor = Color.LightGreen
-            Dim hndl As New ItemHandler(Application.StartupPath & LangHandler.str(8739))
+            Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
             Dim hndl2 = hndl
             Dim dwnheap = hndl2.GetItem(ThirdComboBox.SelectedItem)
             Dim oldstr = dwnheap.inffile
@@ -54,7 +54,7 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub ClearEditedValue(ByVal e As Object, ByVal k As EventArgs)
         Try
             ItemListView.SelectedItems.Item(0).Text = ThirdComboBox.SelectedItem.ToString
-            ItemListView.SelectedItems.Item(0).SubItems(1).Text = LangHandler.str(7620)
+            ItemListView.SelectedItems.Item(0).SubItems(1).Text = StringTable.GetString(7620)
             ItemListView.SelectedItems.Item(0).SubItems(2).Text = ""
             ItemListView.SelectedItems.Item(0).BackColor = Color.LightGreen
         Catch ex As Exception
@@ -117,14 +117,14 @@ Partial Public NotInheritable Class ItemCountForm
         ' keep no old entries.
         For KeyItmsLstlistcount As UInteger = 0 To 493
             w.Seek(283792 + (KeyItmsLstlistcount * 28L))
-            w.WriteHexString(LangHandler.str(8794))
+            w.WriteHexString(StringTable.GetString(8794))
         Next
 
         w.Seek(227412)
         w.Write(3880)
         w.Seek(232216)
         w.Write(6000)
-        hndl = New ItemHandler(Application.StartupPath & LangHandler.str(8739))
+        hndl = New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
         itemcount = 0
         ju = 0
 
@@ -135,21 +135,21 @@ Partial Public NotInheritable Class ItemCountForm
             Dim oldstr = dwnheap.inffile
 
             ' Progress is shown before the red check, so removed rows still count toward it.
-            StatusText.Text = LTrim(RTrim(ProgressText(itemcount, ItemListView.Items.Count, 0) & LangHandler.str(8907)))
+            StatusText.Text = LTrim(RTrim(ProgressText(itemcount, ItemListView.Items.Count, 0) & StringTable.GetString(8907)))
             ' Rows marked red leave the list and are not written, and the following entries move
             ' up so the slots stay contiguous.
             If itm.BackColor = Color.Red Then
                 itm.Remove()
                 Continue For
             End If
-            If Trim(oldstr).StartsWith(LangHandler.str(7583)) Then
+            If Trim(oldstr).StartsWith(StringTable.GetString(7583)) Then
                 w.Seek(283792 + (itemcount * 28))
                 w.Write(oldstr)
-                w.WriteHexString(LangHandler.str(8928))
+                w.WriteHexString(StringTable.GetString(8928))
                 w.Seek(227412 + (itemcount * 20))
                 Dim c1 = Str(ju).PadLeft(7, CChar("0"))
-                w.Write(LangHandler.str(8997) & Trim(c1))
-                w.WriteHexString(LangHandler.str(9014))
+                w.Write(StringTable.GetString(8997) & Trim(c1))
+                w.WriteHexString(StringTable.GetString(9014))
                 ' The counter ju is shared with the key item loop, so key entries continue the
                 ' numbering after the normal items.
                 ju += 1
@@ -172,14 +172,14 @@ Partial Public NotInheritable Class ItemCountForm
                 itm.Remove()
                 Continue For
             End If
-            If Trim(oldstr).StartsWith(LangHandler.str(7613)) Then
+            If Trim(oldstr).StartsWith(StringTable.GetString(7613)) Then
                 w.Seek(c + (keycount * 28))
                 w.Write(oldstr)
-                w.WriteHexString(LangHandler.str(8928))
+                w.WriteHexString(StringTable.GetString(8928))
                 w.Seek(232216 + (keycount * 20))
                 Dim c1 = Str(ju).PadLeft(7, CChar("0"))
-                w.Write(LangHandler.str(8997) & Trim(c1))
-                w.WriteHexString(LangHandler.str(9014))
+                w.Write(StringTable.GetString(8997) & Trim(c1))
+                w.WriteHexString(StringTable.GetString(9014))
                 ' Only written key rows go back to white, while normal rows keep their colour.
                 itm.BackColor = Color.White
                 ju += 1
@@ -188,8 +188,8 @@ Partial Public NotInheritable Class ItemCountForm
         Next
 
         w.Dispose()
-        FinishWrite(w, True, True)
-        StatusText.Text = LTrim(RTrim(LangHandler.str(8024)))
+        w.Close(True, True)
+        StatusText.Text = LTrim(RTrim(StringTable.GetString(8024)))
     End Sub
 #End Region
 End Class

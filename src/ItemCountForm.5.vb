@@ -161,39 +161,39 @@ Partial Public NotInheritable Class ItemCountForm
         Dim iconImage As Image
         Select Case Value
             Case StringTable.GetString(7663)
-                iconImage = My.Resources.CategoryIcon6
+                iconImage = Resources2.Image0E
                 iconText = StringTable.GetString(2285)
                 Exit Select
             Case StringTable.GetString(7668)
-                iconImage = My.Resources.CategoryIcon3
+                iconImage = Resources2.Image0B
                 iconText = StringTable.GetString(2252)
                 Exit Select
             Case StringTable.GetString(7673)
-                iconImage = My.Resources.CategoryIcon5
+                iconImage = Resources2.Image0D
                 iconText = StringTable.GetString(2270)
                 Exit Select
             Case StringTable.GetString(7678)
-                iconImage = My.Resources.CategoryIcon8
+                iconImage = Resources2.Image11
                 iconText = StringTable.GetString(2309)
                 Exit Select
             Case StringTable.GetString(7683)
-                iconImage = My.Resources.CategoryIcon1
+                iconImage = Resources2.Image09
                 iconText = StringTable.GetString(2226)
                 Exit Select
             Case StringTable.GetString(7688)
-                iconImage = My.Resources.CategoryIcon7
+                iconImage = Resources2.Image10
                 iconText = StringTable.GetString(2294)
                 Exit Select
             Case StringTable.GetString(7693)
-                iconImage = My.Resources.CategoryIcon2
+                iconImage = Resources2.Image0A
                 iconText = StringTable.GetString(2235)
                 Exit Select
             Case StringTable.GetString(7698)
-                iconImage = My.Resources.CategoryIcon4
+                iconImage = Resources2.Image0C
                 iconText = StringTable.GetString(2261)
                 Exit Select
             Case StringTable.GetString(7703)
-                iconImage = My.Resources.CategoryIcon9
+                iconImage = Resources2.No_person
                 iconText = StringTable.GetString(2320)
                 Exit Select
             Case Else
@@ -216,31 +216,31 @@ Partial Public NotInheritable Class ItemCountForm
         Dim iconImage As Image
         Select Case Value
             Case StringTable.GetString(2226)
-                iconImage = My.Resources.CategoryIcon1
+                iconImage = Resources2.Image09
                 Exit Select
             Case StringTable.GetString(2235)
-                iconImage = My.Resources.CategoryIcon2
+                iconImage = Resources2.Image0A
                 Exit Select
             Case StringTable.GetString(2252)
-                iconImage = My.Resources.CategoryIcon3
+                iconImage = Resources2.Image0B
                 Exit Select
             Case StringTable.GetString(2261)
-                iconImage = My.Resources.CategoryIcon4
+                iconImage = Resources2.Image0C
                 Exit Select
             Case StringTable.GetString(2270)
-                iconImage = My.Resources.CategoryIcon5
+                iconImage = Resources2.Image0D
                 Exit Select
             Case StringTable.GetString(2285)
-                iconImage = My.Resources.CategoryIcon6
+                iconImage = Resources2.Image0E
                 Exit Select
             Case StringTable.GetString(2294)
-                iconImage = My.Resources.CategoryIcon7
+                iconImage = Resources2.Image10
                 Exit Select
             Case StringTable.GetString(2309)
-                iconImage = My.Resources.CategoryIcon8
+                iconImage = Resources2.Image11
                 Exit Select
             Case StringTable.GetString(2320)
-                iconImage = My.Resources.CategoryIcon9
+                iconImage = Resources2.No_person
                 Exit Select
             Case Else
                 iconImage = Nothing

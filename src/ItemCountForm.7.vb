@@ -203,7 +203,7 @@ Partial Public NotInheritable Class ItemCountForm
 
             ' The remote folder is built as
             ' /Storage/Content/0000000000000000/Profile/TitleId/.
-            Dim uploadStream As MemoryStream = My.Forms.Main.UploadFile(My.Forms.Main.FTPadress, "/" & My.Forms.Main.Storage & "/Content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/", My.Forms.Main.SaveName, My.Forms.Main.Username, My.Forms.Main.Password)
+            Dim uploadStream As MemoryStream = My.Forms.Main.Upload(My.Forms.Main.FTPadress, "/" & My.Forms.Main.Storage & "/Content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/", My.Forms.Main.SaveName, My.Forms.Main.Username, My.Forms.Main.Password)
 
             Application.DoEvents()
             StatusText.Text = "Injection Complete"
@@ -215,7 +215,7 @@ Partial Public NotInheritable Class ItemCountForm
         If My.Forms.Main.driveon Then
             Application.DoEvents()
 
-            saveFolder = My.Forms.Main.GetFolder("fatx0:/content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/")
+            saveFolder = My.Forms.Main.FolderFromPath("fatx0:/content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/")
 
             Application.DoEvents()
             ' The existing save is deleted first so that the rename below does not clash with

@@ -5,7 +5,7 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub HandleFormClosing( _
     ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        My.Forms.MainForm.Show()
+        My.Forms.Main.Show()
         If File.Exists(_dataFilePath) Then _
             File.Delete(_dataFilePath)
     End Sub

@@ -13,6 +13,10 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
         LoadItems(TxtLocation)
     End Sub
 
+    Public Shared Function ReadItems(ByVal TxtLocation As String) As ItemHandler
+        Return New ItemHandler(TxtLocation)
+    End Function
+
     Private Sub LoadItems(ByRef e As String)
 
         Dim k As New IO.StreamReader(New IO.FileStream(e, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
@@ -72,6 +76,24 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
             If String.Compare(Monsterz.Name.Replace(StringTable.GetString(7320), "").Replace(StringTable.GetString(9511), "").ToLower(), Name.Replace(StringTable.GetString(7320), "").Replace(StringTable.GetString(9511), "").ToLower(), False) = 0 Then Return Monsterz
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The item whose name or, failing that, whose code matches the text; Nothing when neither does.
+    ''' </summary>
+    Public Function GetItem(ByVal Text As String) As ItemHandler.Items
+        Dim byName As Items = GetByName(Text)
+        If byName IsNot Nothing Then Return byName
+        Return GetByHex(Text)
+    End Function
+
+    ''' <summary>
+    ''' The name of the item whose code matches the text, or the text itself when no code does.
+    ''' </summary>
+    Public Function ReplaceHexigit(ByVal Text As String) As String
+        Dim byCode As Items = GetByHex(Text)
+        If byCode Is Nothing Then Return Text
+        Return byCode.Name
     End Function
 
     Private Sub ClearITem()
@@ -148,6 +170,31 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
                 Class_P_Acsii = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' The item's code, under the names its callers use.
+        ''' </summary>
+        Public ReadOnly Property ID() As String
+            Get
+                Return Hex
+            End Get
+        End Property
+
+        Public ReadOnly Property Text() As String
+            Get
+                Return Hex
+            End Get
+        End Property
+
+        Public ReadOnly Property inffile() As String
+            Get
+                Return Hex
+            End Get
+        End Property
+
+        Public Overrides Function ToString() As String
+            Return Name
+        End Function
 
         Public ReadOnly Property AcsiiBytes() As Byte()
             Get

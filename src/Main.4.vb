@@ -14,9 +14,9 @@ Partial Public NotInheritable Class Main
         Dim FullItemList As ItemHandler, ListItem As ListViewItem
         Dim Bin As Reader, ItemTxt As StreamReader, ListItemCount As UShort
 
-        Dim filePath As String = Path.Combine(Application.StartupPath, XIII_2(13060), e)
+        Dim filePath As String = Path.Combine(Application.StartupPath, StringTable.GetString(13060), e)
         ' A missing or empty table stops loading after the list was already cleared.
-        If filePath Is Nothing OrElse Not File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(XIII_2(7517))
+        If filePath Is Nothing OrElse Not IO.File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(StringTable.GetString(7517))
 
         FullItemList = New ItemHandler(filePath)
 
@@ -25,17 +25,17 @@ Partial Public NotInheritable Class Main
         Bin.Position = k - 1
         _currentIndex = Bin.ReadInt32()
 
-        Label02.Text = XIII_2(7544) & _currentIndex
+        Label02.Text = StringTable.GetString(7544) & _currentIndex
 
         Dim StringInfo As String, LineInfo As String, Splitting As String()
 
         For ItemNum As Integer = 0 To _currentIndex
             ' DoEvents keeps the form responsive during long reads.
             Application.DoEvents()
-            StatusLabel.Text = FormatStatusText(ProgressText(ItemNum, _currentIndex, 0) & XIII_2(13266))
+            StatusLabel.Text = FormatStatusText(ProgressText(ItemNum, _currentIndex, 0) & StringTable.GetString(13266))
             ' Entries follow in sequence: a 16-byte name, then a 2-byte count.
             StringInfo = Bin.ReadString(16)
-            If StringInfo Is Nothing OrElse StringInfo.Contains(XIII_2(9511)) Then Continue For
+            If StringInfo Is Nothing OrElse StringInfo.Contains(StringTable.GetString(9511)) Then Continue For
 
             Try
                 ' ReplaceHexigit may fail for a name; the raw name from the save is kept then.
@@ -49,7 +49,7 @@ Partial Public NotInheritable Class Main
             If Not ListItemCount = 0 Or ListItemCount >= 99 Then ListView01.Items.Add(ListItem)
         Next
 
-        StatusLabel.Text = FormatStatusText(XIII_2(876))
+        StatusLabel.Text = FormatStatusText(StringTable.GetString(876))
         Label03.Text = CStr(ListView01.Items.Count)
 
         Bin.SettingsReaders(True, True)
@@ -64,8 +64,8 @@ Partial Public NotInheritable Class Main
 
         Do While ItemTxt.Peek() <> -1
             LineInfo = ItemTxt.ReadLine()
-            If LineInfo.Replace(XIII_2(7320), "") <> "" Then
-                If LineInfo.Contains(XIII_2(7549)) Then
+            If LineInfo.Replace(StringTable.GetString(7320), "") <> "" Then
+                If LineInfo.Contains(StringTable.GetString(7549)) Then
                     ' Table lines have the form key:label; the label after the first colon is
                     ' shown.
                     Splitting = LineInfo.Split(":"c)
@@ -87,8 +87,8 @@ Partial Public NotInheritable Class Main
         Dim Bin As Reader, ListItem As ListViewItem, _
             StringInfo As String, Splitting As String()
 
-        Dim filePath As String = Path.Combine(Application.StartupPath, XIII_2(13060), e)
-        If filePath Is Nothing OrElse Not File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(XIII_2(7552))
+        Dim filePath As String = Path.Combine(Application.StartupPath, StringTable.GetString(13060), e)
+        If filePath Is Nothing OrElse Not IO.File.Exists(filePath) OrElse FileLen(filePath) = 0 Then Throw New Exception(StringTable.GetString(7552))
 
         Dim ItemTxt As StreamReader = New StreamReader(New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.None))
 
@@ -99,11 +99,11 @@ Partial Public NotInheritable Class Main
 
         Do While ItemTxt.Peek() <> -1
             StringInfo = ItemTxt.ReadLine()
-            If StringInfo.Replace(XIII_2(7320), "") <> "" Then
-                If StringInfo.Contains(XIII_2(7549)) Then
+            If StringInfo.Replace(StringTable.GetString(7320), "") <> "" Then
+                If StringInfo.Contains(StringTable.GetString(7549)) Then
                     Splitting = StringInfo.Split(":"c)
                     ' The key decides which pick list receives the label.
-                    If Splitting(0).Contains(XIII_2(7583)) Then GetPrimaryComboBox().Items.Add(Splitting(1)) Else GetSecondaryComboBox().Items.Add(Splitting(1))
+                    If Splitting(0).Contains(StringTable.GetString(7583)) Then GetPrimaryComboBox().Items.Add(Splitting(1)) Else GetSecondaryComboBox().Items.Add(Splitting(1))
                 End If
             End If
         Loop
@@ -121,8 +121,8 @@ Partial Public NotInheritable Class Main
 
         FullItemList = New ItemHandler(filePath)
 
-        GetTitleLabel().Text = XIII_2(13299)
-        LabelFour.Text = XIII_2(7599)
+        GetTitleLabel().Text = StringTable.GetString(13299)
+        LabelFour.Text = StringTable.GetString(7599)
 
         Dim CLO1Count As Integer = 0, CLO2Count As Integer = 0
 
@@ -132,14 +132,14 @@ Partial Public NotInheritable Class Main
         ' 0 To 397 covers 398 slots.
         For ItemCount = 0 To 397
             Application.DoEvents()
-            StatusLabel.Text = FormatStatusText(ProgressText(1, 397, 0) & XIII_2(13306))
+            StatusLabel.Text = FormatStatusText(ProgressText(1, 397, 0) & StringTable.GetString(13306))
             ' Each equipment slot is 18 bytes from offset 365888, so slot 2 starts at 365888 + 2 *
             ' 18 = 365924. The position is set fresh for every slot.
             Bin.Position = 365888 + ItemCount * 18
             StringInfo = Bin.ReadHexString(1)
             ' The first byte of a slot is checked on its own; a slot whose byte matches this
             ' marker is skipped before its name is read.
-            If StringInfo.Contains(XIII_2(7608)) Then Continue For
+            If StringInfo.Contains(StringTable.GetString(7608)) Then Continue For
             StringInfo = Bin.ReadString(11)
             Bin.Position += 7
             If StringInfo IsNot Nothing AndAlso StringInfo <> "" Then
@@ -147,16 +147,16 @@ Partial Public NotInheritable Class Main
                 ' The part before the first underscore decides the kind; the part after it decides
                 ' the sub kind.
                 Splitting = StringInfo.Split("_"c)
-                If Splitting(0).Contains(XIII_2(7613)) Then
-                    ListItem.SubItems.Add(XIII_2(7620))
-                    ListItem.SubItems.Add(XIII_2(7641))
+                If Splitting(0).Contains(StringTable.GetString(7613)) Then
+                    ListItem.SubItems.Add(StringTable.GetString(7620))
+                    ListItem.SubItems.Add(StringTable.GetString(7641))
                     CLO2Count += 1
                 Else
-                    ListItem.SubItems.Add(XIII_2(7650))
-                    If Splitting(1).ToLower().Contains(XIII_2(13343)) Then
-                        ListItem.SubItems.Add(XIII_2(13350))
-                    ElseIf Splitting(1).ToLower().Contains(XIII_2(13361)) Then
-                        ListItem.SubItems.Add(XIII_2(13368))
+                    ListItem.SubItems.Add(StringTable.GetString(7650))
+                    If Splitting(1).ToLower().Contains(StringTable.GetString(13343)) Then
+                        ListItem.SubItems.Add(StringTable.GetString(13350))
+                    ElseIf Splitting(1).ToLower().Contains(StringTable.GetString(13361)) Then
+                        ListItem.SubItems.Add(StringTable.GetString(13368))
                         ' Only the second sub kind adds to CLO1Count; the first is listed but not
                         ' counted.
                         CLO1Count += 1
@@ -171,7 +171,7 @@ Partial Public NotInheritable Class Main
             End If
         Next
 
-        StatusLabel.Text = FormatStatusText(XIII_2(876))
+        StatusLabel.Text = FormatStatusText(StringTable.GetString(876))
 
         Bin.SettingsReaders(True, True)
     End Sub

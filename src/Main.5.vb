@@ -53,7 +53,7 @@ Partial Public NotInheritable Class Main
             type = New ItemHandler(Application.StartupPath & StringTable.GetString(14097))
             ITEM = 0
             For Each lvi As ListViewItem In GetPageList.Items
-                StatusLabel.Text = FormatStatus(Translate(Progress(ITEM, GetPageList.Items.Count, 0) & StringTable.GetString(14156)))
+                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM, GetPageList.Items.Count, 0) & StringTable.GetString(14156)))
                 Dim id As String = type.GetItem(lvi.Text).ID
                 ' Red items are not written. Before removal, the count label that matches their
                 ' prefix is reduced by one.
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class Main
             ITEM2 = 0
             For Each lvi As ListViewItem In GetPageList.Items
                 Dim code As String = type.GetItem(lvi.Text).ID
-                StatusLabel.Text = FormatStatus(Translate(Progress(ITEM2, GetPageList.Items.Count, 0) & StringTable.GetString(14218)))
+                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM2, GetPageList.Items.Count, 0) & StringTable.GetString(14218)))
                 If lvi.ForeColor = Color.Red Then
                     lvi.Remove()
                 ElseIf code.ToLower.StartsWith(StringTable.GetString(7583)) Then
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class Main
         End If
         writer.Flush()
         writer.Close(True, True)
-        StatusLabel.Text = FormatStatus(Translate(StringTable.GetString(8024)))
+        StatusLabel.Text = FormatStatusText(FormatStatusText(StringTable.GetString(8024)))
     End Sub
 #End Region
 End Class

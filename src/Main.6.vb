@@ -31,7 +31,7 @@ Partial Public NotInheritable Class Main
         Dim monsDatHandler As MonsterHandler = MonsterHandler.ReadMonsters(monsterlist)
         ListView02.BeginUpdate()
         For i As Integer = 0 To itemCount - 1
-            StatusLabel.Text = Percentage(i, itemCount - 1, 0) & StringTable.GetString(14255)
+            StatusLabel.Text = ProgressText(i, itemCount - 1, 0) & StringTable.GetString(14255)
             Dim monster As New MonsterInfo
             ' Slot records start right after the Int32 count at 322696 and are 18 bytes each, so
             ' slot 2 is at 322736.
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class Main
         datLoc.Flush()
         For Each item As ListViewItem In ListView01.Items
             Application.DoEvents()
-            StatusLabel.Text = Percentage(item.Index, ListView01.Items.Count, 0) & StringTable.GetString(14294)
+            StatusLabel.Text = ProgressText(item.Index, ListView01.Items.Count, 0) & StringTable.GetString(14294)
             Dim padding As Integer = 0
             ' Red rows are removed and not written.
             If item.ForeColor = Color.Red Then

@@ -28,7 +28,7 @@ Partial Public Class Main
             Mons = New MonsterHandler(monsterlist)
             For Each i As ListViewItem In ListView02.Items
                 Application.DoEvents()
-                StatusLabel.Text = assets.converttoHex(assets.converttotext(assets.ProgressText(i.Index, ListView02.Items.Count, 0) & ""))
+                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(i.Index, ListView02.Items.Count, 0) & ""))
                 If i.BackColor = Color.Red Then
                     i.Remove()
                     ' Label12 must hold numeric text here, or CDbl throws.
@@ -76,7 +76,7 @@ Partial Public Class Main
         ' the next one.
         IO.File.Delete(monsterlist)
 
-        StatusLabel.Text = assets.converttoHex(assets.converttotext(""))
+        StatusLabel.Text = FormatStatusText(FormatStatusText(""))
 
     End Sub
 
@@ -84,7 +84,7 @@ Partial Public Class Main
 
     Public Sub extrMonsterlist()
 
-        Dim LastModed As String = My.Resources.DefaultMonsterNames
+        Dim LastModed As String = Singletons.Resources2.Monsters
         ' Creating and closing first makes sure the file exists for FileMode.Open; the Editor
         ' Files folder must already exist.
         IO.File.Create(Application.StartupPath & "\Editor Files\monsterlist.txt").Close()

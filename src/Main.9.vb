@@ -136,7 +136,7 @@ Partial Public NotInheritable Class Main
         My.Forms.DriveSelect.ShowDialog()
         ' driveon is read only after the modal drive dialog has closed.
         If driveon Then
-            Dim fol As CLKsFATXLib.Folder = Me.GetFolder("<drive path 1>" & Profile & "<drive path 2>" & TitleId & "<drive path 3>")
+            Dim fol As CLKsFATXLib.Folder = Me.FolderFromPath("<drive path 1>" & Profile & "<drive path 2>" & TitleId & "<drive path 3>")
             Application.DoEvents()
             fol.File(SaveName).Extract(Temp)
             Application.DoEvents()
@@ -175,7 +175,7 @@ Partial Public NotInheritable Class Main
 #End Region
 
     Private Sub OnDecryptFileClick(sender As Object, e As System.EventArgs)
-        Dim savefile As String = GiveMe("<save dialog title>", "SaveData File (*.bin*)|*.bin*", "")
+        Dim savefile As String = Dialogs.OpenDialog("<save dialog title>", "SaveData File (*.bin*)|*.bin*", "")
         If savefile Is Nothing Then
             Exit Sub
         End If
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class Main
     ''' Despite the handler's name, this path encrypts the file.
     ''' </summary>
     Private Sub OnDecryptFileAltClick(sender As Object, e As System.EventArgs)
-        Dim savefile As String = GiveMe("<save dialog title>", "SaveData File (*.bin*)|*.bin*", "")
+        Dim savefile As String = Dialogs.OpenDialog("<save dialog title>", "SaveData File (*.bin*)|*.bin*", "")
         If savefile Is Nothing Then
             Exit Sub
         End If
@@ -277,7 +277,7 @@ Partial Public NotInheritable Class Main
         If FilePath IsNot Nothing Then
             Me.CleanTMP()
         End If
-        FilePath = GiveMe("<browse title>", "<browse filter>", "")
+        FilePath = Dialogs.OpenDialog("<browse title>", "<browse filter>", "")
         If FilePath Is Nothing Then
             Exit Sub
         End If

@@ -13,6 +13,9 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
         _list = New List(Of Monster)
         Load_TextFile(TxtLocation)
     End Sub
+    Public Shared Function ReadMonsters(ByVal TxtLocation As String) As MonsterHandler
+        Return New MonsterHandler(TxtLocation)
+    End Function
     Private Sub Load_TextFile(ByRef e As String)
         ' FileShare.ReadWrite lets the list be read even while another process has it open.
         Dim sRead As StreamReader = New StreamReader(New FileStream(e, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
@@ -80,6 +83,20 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
             End With
         Next m
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The monster whose entry code, read from a save slot as text, matches raw; Nothing if none.
+    ''' </summary>
+    Public Function GetRawMonster(ByVal raw As String) As Monster
+        If _list Is Nothing Then Return Nothing
+        For Each m As Monster In _list
+            If m.HexBytes IsNot Nothing AndAlso System.Text.Encoding.ASCII.GetString(m.HexBytes).Replace(vbNullChar, "") = raw Then Return m
+        Next m
+        Return Nothing
+    End Function
+    Public Function FindEnemyBasedOnId(ByVal Name As String) As Monster
+        Return GetByName(Name)
     End Function
 
     Private Sub Empty_Properties() ' empty properties
@@ -190,16 +207,45 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
                 _Hex = value
             End Set
         End Property
+        ''' <summary>
+        ''' The fields under the names the save writer uses: the slot's entry code, the record's
+        ''' name, its base, skill and extra data.
+        ''' </summary>
+        Public ReadOnly Property EntryCode() As String
+            Get
+                Return Hex
+            End Get
+        End Property
+        Public ReadOnly Property InternalName() As String
+            Get
+                Return Text1
+            End Get
+        End Property
+        Public ReadOnly Property BaseData() As String
+            Get
+                Return Hex1
+            End Get
+        End Property
+        Public ReadOnly Property SkillData() As String
+            Get
+                Return Text2
+            End Get
+        End Property
+        Public ReadOnly Property ExtraData() As String
+            Get
+                Return header
+            End Get
+        End Property
         Public ReadOnly Property Hex1Bytes() As Byte()
             Get
                 If String.IsNullOrEmpty(_hex1) Then Return Nothing
-                Return Get_Hex_Bytes(_hex1)
+                Return Utils.AQFromAQList(_hex1)
             End Get
         End Property
         Public ReadOnly Property HexBytes() As Byte()
             Get
                 If String.IsNullOrEmpty(_Hex) Then Return Nothing
-                Return Get_Hex_Bytes(_Hex)
+                Return Utils.AQFromAQList(_Hex)
             End Get
         End Property
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -212,4 +258,20 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
             GC.Collect(GC.GetGeneration(Me), GCCollectionMode.Default)
         End Sub
     End Class
+End Class
+
+''' <summary>
+''' One monster slot as read from a save: its list entry, where its slot and stats records sit, and
+''' its stats.
+''' </summary>
+Public NotInheritable Class MonsterInfo
+    Public Name As String
+    Public Hex As String
+    Public HexBytes As Byte()
+    Public DataOffset As Long
+    Public StatsOffset As Long
+    Public HP As Integer
+    Public STR As Integer
+    Public MAG As Integer
+    Public ATB As Integer
 End Class

@@ -10,11 +10,11 @@ Partial Public NotInheritable Class Ps3
     ''' loaded it returns before the label or the file is touched.
     ''' </summary>
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
-        If GameSave.FilePath Is Nothing Then Exit Sub
+        If Main.FilePath Is Nothing Then Exit Sub
         Label1.Text = "Injecting..."
         Label1.Visible = True
         ' FileMode.Open needs the save to exist already.
-        Dim writer As Writer = New Writer(GameSave.FilePath, Endian.Little, 0L, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
+        Dim writer As Writer = New Writer(Main.FilePath, Endian.Little, 0L, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
         ' A stat counts as selected only while its button's BackColor is exactly Color.Blue. Each
         ' second-character offset is 10656 below its first-character pair, e.g. 224409 - 213753 =
         ' 10656, so keep both offsets of a pair in step when moving one.

@@ -90,7 +90,7 @@ Public Class STFS
             Me.Label1.Visible = True
             Application.DoEvents()
             Dim STFS1 As ISOLib.CONPackage.Initialize
-            Dim WriteX As Writer = New Writer(My.Forms.MainForm.FilePath, Endian.Little, 0, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+            Dim WriteX As Writer = New Writer(My.Forms.Main.FilePath, Endian.Little, 0, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
             WriteX.Position = 881
             ' Each field must keep the hex width it was read with: 16, 40 and 10 digits for 8, 20
             ' and 5 bytes.
@@ -102,12 +102,12 @@ Public Class STFS
             WriteX.Flush()
             WriteX.Close(True, False)
             Application.DoEvents()
-            STFS1 = New ISOLib.CONPackage.Initialize(My.Forms.MainForm.FilePath)
+            STFS1 = New ISOLib.CONPackage.Initialize(My.Forms.Main.FilePath)
             Dim saved As Boolean = STFS1.SaveSTFS()
             STFS1.Dispose()
             Application.DoEvents()
-            If File.Exists(My.Forms.MainForm.kv) Then
-                File.Delete(My.Forms.MainForm.kv)
+            If File.Exists(My.Forms.Main.kv) Then
+                File.Delete(My.Forms.Main.kv)
             End If
             Application.DoEvents()
             Me.Label1.Text = "File Saved"
@@ -130,7 +130,7 @@ Public Class STFS
     End Sub
 
     Private Sub LoadFile_Handler(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        LoadStfs(My.Forms.MainForm.FilePath)
+        LoadStfs(My.Forms.Main.FilePath)
     End Sub
 
     Private Sub Close_Handler(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Close.Click
