@@ -11,6 +11,7 @@ Namespace My
             Me.SaveMySettingsOnExit = true
             ' Closing the main form ends the application even if other forms are still open.
             Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+            Global.Singletons.EmbeddedAssemblyLoader.RegisterAssemblyResolver()
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
