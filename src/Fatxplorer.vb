@@ -214,6 +214,12 @@ Partial Public NotInheritable Class Fatxplorer
     End Sub
 
 
+    Private Sub CloseDriveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        My.Forms.Main.closedrive()
+
+    End Sub
+
     Private Sub B_Scan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles B_Scan.Click
 
         Application.DoEvents()
