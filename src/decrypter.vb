@@ -33,7 +33,8 @@ Public NotInheritable Class decrypter
         A.StartInfo.WorkingDirectory = Der
 
         Dim has As Boolean = A.Start()
-        ' Close only releases the handle; it does not wait for the program to exit.
+        ' The tool turns the file in place; it is closed and deleted once it has exited.
+        A.WaitForExit()
         A.Close()
         Finalize(exe)
     End Sub
@@ -53,6 +54,7 @@ Public NotInheritable Class decrypter
         A.StartInfo.WorkingDirectory = Der
 
         Dim hs As Boolean = A.Start()
+        A.WaitForExit()
         A.Close()
         Finalize(exe)
     End Sub
