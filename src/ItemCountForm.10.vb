@@ -137,19 +137,19 @@ Partial Public Class ItemCountForm
     End Sub
     Private Sub ApplySettingSeventeen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(get_FourthNumericUpDown(), SingletonHolder048.Invoke(get_FourthNumericUpDown()))
+        SingletonHolder0422.Invoke(FourthNumericUpDown(), SingletonHolder048.Invoke(FourthNumericUpDown()))
     End Sub
     Private Sub ApplySettingEighteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(get_ThirdNumericUpDown(), SingletonHolder048.Invoke(get_ThirdNumericUpDown()))
+        SingletonHolder0422.Invoke(ThirdNumericUpDown(), SingletonHolder048.Invoke(ThirdNumericUpDown()))
     End Sub
     Private Sub ApplySettingNineteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(get_SecondNumericUpDown(), SingletonHolder048.Invoke(get_SecondNumericUpDown()))
+        SingletonHolder0422.Invoke(SecondNumericUpDown(), SingletonHolder048.Invoke(SecondNumericUpDown()))
     End Sub
     Private Sub ApplySettingTwenty(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(get_FirstNumericUpDown(), SingletonHolder048.Invoke(get_FirstNumericUpDown()))
+        SingletonHolder0422.Invoke(FirstNumericUpDown(), SingletonHolder048.Invoke(FirstNumericUpDown()))
     End Sub
     ''' <summary>
     ''' Mirrors ApplySettingSeventeen to ApplySettingTwenty, fourth box down to first, with the
@@ -157,11 +157,11 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupSix(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(get_FourthNumericUpDown(), SingletonHolder048.Invoke(get_FourthNumericUpDown()))
-        SingletonHolder0422.Invoke(get_ThirdNumericUpDown(), SingletonHolder048.Invoke(get_ThirdNumericUpDown()))
-        SingletonHolder0422.Invoke(get_SecondNumericUpDown(), SingletonHolder048.Invoke(get_SecondNumericUpDown()))
-        InstanceHolder146.Invoke(get_FirstComboBox(), 6)
-        SingletonHolder0422.Invoke(get_FirstNumericUpDown(), SingletonHolder048.Invoke(get_FirstNumericUpDown()))
+        SingletonHolder0422.Invoke(FourthNumericUpDown(), SingletonHolder048.Invoke(FourthNumericUpDown()))
+        SingletonHolder0422.Invoke(ThirdNumericUpDown(), SingletonHolder048.Invoke(ThirdNumericUpDown()))
+        SingletonHolder0422.Invoke(SecondNumericUpDown(), SingletonHolder048.Invoke(SecondNumericUpDown()))
+        InstanceHolder146.Invoke(FirstComboBox(), 6)
+        SingletonHolder0422.Invoke(FirstNumericUpDown(), SingletonHolder048.Invoke(FirstNumericUpDown()))
     End Sub
     ''' <summary>
     ''' Unlike the Apply handlers, these picture handlers have no filepath check, so they run even

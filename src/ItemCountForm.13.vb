@@ -28,7 +28,7 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub ShowCountOnRequest(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Any exception is caught and discarded, so a failure here shows nothing to the user.
-            ProtectedHandle018.Invoke(get_ThirdComboBox(), StaticHolder119.Invoke(InstanceHolder19.Invoke(ProtectedHolder015.Invoke(ItemListView()), 0)))
+            ProtectedHandle018.Invoke(ThirdComboBox(), StaticHolder119.Invoke(InstanceHolder19.Invoke(ProtectedHolder015.Invoke(ItemListView()), 0)))
         Catch ex As Exception
         End Try
     End Sub

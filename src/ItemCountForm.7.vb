@@ -177,7 +177,7 @@ Partial Public NotInheritable Class ItemCountForm
 
         ' Encryption must follow every plain write above. The file is read back afterwards so
         ' that the package receives the encrypted bytes.
-        decryptor = New decrypter(_dataFilePath, Application.StartupPath, "SAVE_KEY_PLACEHOLDER")
+        decryptor = New decrypter(_dataFilePath, SaveKeys.Load(), "SAVE_KEY_PLACEHOLDER")
         decryptor.Encrypt(_dataFilePath, "SAVE_KEY_PLACEHOLDER")
         saveBytes = My.Computer.FileSystem.ReadAllBytes(_dataFilePath)
 
