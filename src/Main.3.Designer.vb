@@ -8,7 +8,7 @@ Partial Public Class Main
     Friend WithEvents ApplyButton As System.Windows.Forms.Button
     Friend WithEvents SecondaryComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents ResetButton As System.Windows.Forms.Button
-    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents StatusLabel As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents TitleLabel As System.Windows.Forms.Label
     Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
     Friend WithEvents RefreshButton As System.Windows.Forms.Button

@@ -130,11 +130,11 @@ Partial Public Class Main
             StatusLabel.Text = ""
 
         Else
-            My.Forms.DriveBrowser.FileList.Items.Clear()
-            My.Forms.DriveBrowser.DeviceCombo.Items.Clear()
-            My.Forms.DriveBrowser.DeviceCombo.Text = ""
-            My.Forms.DriveBrowser.FolderCombo.Items.Clear()
-            My.Forms.DriveBrowser.FolderCombo.Text = ""
+            My.Forms.Fatxplorer.listView1.Items.Clear()
+            My.Forms.Fatxplorer.ProfileID.Items.Clear()
+            My.Forms.Fatxplorer.ProfileID.Text = ""
+            My.Forms.Fatxplorer.Save_name.Items.Clear()
+            My.Forms.Fatxplorer.Save_name.Text = ""
 
             ' Dispose before dropping the reference so the open save is released.
             If saveinfo IsNot Nothing Then

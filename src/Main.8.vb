@@ -32,9 +32,9 @@ Partial Public Class Main
                 ' to NewBoxFile instead.
                 ResetFileData()
                 TitleId = Magic
-                NewBoxFile.filepath = FilePath
+                ItemCountForm.filepath = FilePath
                 StatusLabel.Text = ""
-                NewBoxFile.Show()
+                ItemCountForm.Show()
             Else
                 Dim msg = MsgBox("Error: This is not a Final Fantasy XIII-2 Savefile.", MsgBoxStyle.OkOnly)
                 FilePath = Nothing
@@ -117,7 +117,7 @@ Partial Public Class Main
     End Function
     Function FolderFromPath(ByVal Path As String) As CLKsFATXLib.Folder
         Dim sPath As String = ""
-        Dim sSplit() = Path.Split("\"c)
+        Dim sSplit() = Path.Split("\"c, "/"c)
         Dim fCurrentFolder As CLKsFATXLib.Folder = Nothing
         For Each fFolder In Me.SelectedDrive.Folders
             If fFolder.Name.ToLower = sSplit(0).ToLower Then

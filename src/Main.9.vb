@@ -133,7 +133,7 @@ Partial Public NotInheritable Class Main
         Application.DoEvents()
         StatusLabel.Text = New String("<status busy>")
         Application.DoEvents()
-        My.Forms.DriveSelect.ShowDialog()
+        My.Forms.Fatxplorer.ShowDialog()
         ' driveon is read only after the modal drive dialog has closed.
         If driveon Then
             Dim fol As CLKsFATXLib.Folder = Me.FolderFromPath("<drive path 1>" & Profile & "<drive path 2>" & TitleId & "<drive path 3>")
@@ -157,7 +157,7 @@ Partial Public NotInheritable Class Main
         Application.DoEvents()
         StatusLabel.Text = New String("<status busy>")
         Application.DoEvents()
-        My.Forms.FtpSettings.ShowDialog()
+        My.Forms.FTPDialog.ShowDialog()
         If FTPLoaded Then
             Application.DoEvents()
             StatusLabel.Text = New String("<status uploading>")
@@ -270,7 +270,7 @@ Partial Public NotInheritable Class Main
         If FilePath = Nothing Then
             Exit Sub
         End If
-        My.Forms.SaveInfo.ShowDialog()
+        My.Forms.STFS.ShowDialog()
     End Sub
 
     Private Sub OnBrowseFileClick(sender As Object, e As System.EventArgs)
@@ -281,10 +281,10 @@ Partial Public NotInheritable Class Main
         If FilePath Is Nothing Then
             Exit Sub
         End If
-        My.Forms.SaveOptions.ShowDialog()
+        My.Forms.Ps3.ShowDialog()
         ' A cancelled options dialog discards the temporary data for the file that was just
         ' chosen.
-        If My.Forms.SaveOptions.DialogResult = DialogResult.Cancel Then
+        If My.Forms.Ps3.DialogResult = DialogResult.Cancel Then
             Me.CleanTMP()
         End If
     End Sub
