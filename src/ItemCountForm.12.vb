@@ -63,7 +63,7 @@ Partial Public NotInheritable Class ItemCountForm
     End Sub
 
     Private Sub SortByColumn(ByVal e As Object, ByVal k As ColumnClickEventArgs)
-        Dim thyColumnClickee As New ListViewColumnSorter
+        Dim thyColumnClickee As ListViewColumnSorter = If(TryCast(ItemListView.ListViewItemSorter, ListViewColumnSorter), New ListViewColumnSorter)
         ItemListView.ListViewItemSorter = thyColumnClickee
         If k.Column = thyColumnClickee.SortColumn Then
             ' Reverse the current sort direction for this column.
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class ItemCountForm
     End Sub
 
     Private Sub SortByColumnCycle(ByVal e As Object, ByVal k As ColumnClickEventArgs)
-        Dim thyColumnClickee As New ListViewColumnSorter
+        Dim thyColumnClickee As ListViewColumnSorter = If(TryCast(ItemList.ListViewItemSorter, ListViewColumnSorter), New ListViewColumnSorter)
         ItemList.ListViewItemSorter = thyColumnClickee
         If k.Column = thyColumnClickee.SortColumn Then
             ' Reverse the current sort direction for this column.

@@ -215,7 +215,7 @@ Partial Public NotInheritable Class ItemCountForm
         If My.Forms.Main.driveon Then
             Application.DoEvents()
 
-            saveFolder = My.Forms.Main.FolderFromPath("fatx0:/content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/")
+            saveFolder = My.Forms.Main.FolderFromPath("content\0000000000000000\" & My.Forms.Main.Profile & "\" & My.Forms.Main.TitleId & "\")
 
             Application.DoEvents()
             ' The existing save is deleted first so that the rename below does not clash with

@@ -10,7 +10,7 @@ Partial Public NotInheritable Class ItemCountForm
             File.Delete(_dataFilePath)
     End Sub
 
-    Private Function ResolveLocaleText(icon As String)
+    Private Function ResolveLocaleText(icon As String) As String
         Select Case icon
             Case "icon_item_glory" : Return "Augment"
             Case "icon_item_weapon" : Return "Weapon"
