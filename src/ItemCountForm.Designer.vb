@@ -312,7 +312,7 @@ Partial Public Class ItemCountForm
         Me.MainMenuStrip = Me.menuStrip
         Me.Name = "ItemCountForm"
         Me.StartPosition = FormStartPosition.CenterScreen
-        Me.Text = "Save Editor"
+        Me.Text = "Save Editor - FFX2"
 
         'Handlers
         AddHandler Me.Load, AddressOf HandleLoad

@@ -108,13 +108,16 @@ Public Class ItemCountFormTests
     End Sub
 
     <Fact>
-    Public Sub OpeningAnFFX2PackageShowsItsSaveInTheEditor()
+    Public Sub OpeningAnFFX2PackageShowsItsSaveInTheEditorAndReloadReadsItAgain()
         Dim editor = OpenEditor()
         Assert.True(editor.Visible)
         Assert.Equal(12345D, editor.gilInput.Value)
         Assert.Equal({1000D, 2000D, 50D, 60D}, Values(editor.tabPage3))
         Assert.Equal(3, editor.hopeAtbCombo.SelectedIndex)
         Assert.Equal(3, editor.slotCountCombo.SelectedIndex)
+        editor.gilInput.Value = 1
+        editor.button47.PerformClick()
+        Assert.Equal(12345D, editor.gilInput.Value)
     End Sub
 
     <Fact>
