@@ -177,7 +177,7 @@ Partial Public NotInheritable Class ItemCountForm
 
         ' Encryption must follow every plain write above. The file is read back afterwards so
         ' that the package receives the encrypted bytes.
-        decryptor = New decrypter(_dataFilePath, Application.StartupPath, "SAVE_KEY_PLACEHOLDER")
+        decryptor = New decrypter(_dataFilePath, SaveKeys.Load(), "SAVE_KEY_PLACEHOLDER")
         decryptor.Encrypt(_dataFilePath, "SAVE_KEY_PLACEHOLDER")
         saveBytes = My.Computer.FileSystem.ReadAllBytes(_dataFilePath)
 
@@ -215,7 +215,7 @@ Partial Public NotInheritable Class ItemCountForm
         If My.Forms.Main.driveon Then
             Application.DoEvents()
 
-            saveFolder = My.Forms.Main.FolderFromPath("fatx0:/content/0000000000000000/" & My.Forms.Main.Profile & "/" & My.Forms.Main.TitleId & "/")
+            saveFolder = My.Forms.Main.FolderFromPath("content\0000000000000000\" & My.Forms.Main.Profile & "\" & My.Forms.Main.TitleId & "\")
 
             Application.DoEvents()
             ' The existing save is deleted first so that the rename below does not clash with
