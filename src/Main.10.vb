@@ -133,9 +133,9 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Next
 
             ListView01.SelectedItems(0).SubItems(0).Text = ComboBox02.Text
-            ' A count of 0 is stored as 1; edited rows turn red.
+            ' A count of 0 is stored as 1; edited rows turn green.
             ListView01.SelectedItems(0).SubItems(1).Text = CStr(IIf(NumericUpDown01.Value = 0, 1, NumericUpDown01.Value))
-            ListView01.SelectedItems(0).ForeColor = Color.Red
+            ListView01.SelectedItems(0).ForeColor = Color.Green
 
         Catch ex As Exception
 
@@ -174,7 +174,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         ' the exception.
         Dim NewItem As ListViewItem = New ListViewItem(ComboBox02.SelectedItem.ToString())
         NewItem.SubItems.Add(IIf(NumericUpDown01.Value = 0, 1, NumericUpDown01.Value))
-        NewItem.ForeColor = Color.Red
+        NewItem.ForeColor = Color.Green
         ListView01.Items.Add(NewItem)
         Label03.Text = CStr(ListView01.Items.Count)
 

@@ -64,7 +64,7 @@ Partial Public NotInheritable Class Main
             monster.STR = datLoc.ReadInt32
             monster.MAG = datLoc.ReadInt32
             datLoc.Position += 3
-            monster.ATB = datLoc.ReadInt16
+            monster.ATB = datLoc.ReadByte
             X.SubItems.Add(CStr(monster.HP))
             X.SubItems.Add(CStr(monster.STR))
             X.SubItems.Add(CStr(monster.MAG))

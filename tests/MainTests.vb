@@ -1,0 +1,282 @@
+Imports System.Text
+Imports Final_Fantasy_XIII_2
+
+''' <summary>
+''' The main window's jobs, driven through its menus and buttons on saves held in "CON " packages
+''' built here in the ISOLib stand-in's layout. The inner save is stored encrypted, as the
+''' save-crypt stand-in turns it (+&H5A per byte).
+''' </summary>
+Public Class MainTests
+    Implements IDisposable
+
+    Private ReadOnly _dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    Private ReadOnly _main As Main = Global.Final_Fantasy_XIII_2.My.Forms.Main
+    Private ReadOnly _texts As New List(Of String)
+
+    Public Sub New()
+        _main.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        Directory.Delete(_dir, True)
+    End Sub
+
+#Region "Helpers"
+    Private Shared Sub Put(ByVal data As Byte(), ByVal offset As Integer, ByVal bytes As Byte())
+        bytes.CopyTo(data, offset)
+    End Sub
+
+    Private Shared Function BE(ByVal value As Integer, Optional ByVal size As Integer = 4) As Byte()
+        Return BitConverter.GetBytes(value).Take(size).Reverse().ToArray()
+    End Function
+
+    Private Shared Function Ascii(ByVal text As String) As Byte()
+        Return Encoding.ASCII.GetBytes(text)
+    End Function
+
+    ''' <summary>A plain save: both characters' stats, one item, two equipment slots, one monster.</summary>
+    Private Shared Function MakeSave(Optional ByVal hp As Integer = 5000, Optional ByVal cp As Integer = 700) As Byte()
+        Dim s(399999) As Byte
+        Put(s, 224401, BE(cp)) : s(224405) = 200 : s(224406) = 200 : Put(s, 224409, BE(hp))
+        Put(s, 224425, BE(1500, 2)) : Put(s, 224437, BE(1600, 2))
+        Put(s, 213745, BE(800)) : s(213749) = 100 : s(213750) = 100 : Put(s, 213753, BE(4000))
+        Put(s, 213769, BE(900, 2)) : Put(s, 213781, BE(950, 2))
+        Put(s, 303959, BE(1)) : Put(s, 303963, Ascii("it7549_01")) : Put(s, 303979, BE(5, 2))
+        Put(s, 365889, Ascii("7583_7549a")) : Put(s, 365907, Ascii("7613_7549b"))
+        Put(s, 322696, BE(1)) : Put(s, 322700, Ascii("m_goblin"))
+        Put(s, 393984 + 650, BE(500)) : Put(s, 393984 + 654, BE(60)) : Put(s, 393984 + 658, BE(70)) : s(393984 + 665) = 25
+        Return s
+    End Function
+
+    Private Shared Function Crypt(ByVal data As Byte(), ByVal shift As Integer) As Byte()
+        Return data.Select(Function(b) CByte((b + shift) And &HFF)).ToArray()
+    End Function
+
+    ''' <summary>A package named name whose title tag is tag, holding save (encrypted) under its own name.</summary>
+    Private Function MakePackage(ByVal tag As String, ByVal save As Byte(), Optional ByVal name As String = "SAVE0001") As String
+        Dim header(&HA000 - 1) As Byte
+        Put(header, 0, Ascii("CON ")) : Put(header, &H364, Ascii(tag))
+        Dim package As New List(Of Byte)(header)
+        package.AddRange(BE(1)) : package.AddRange(BE(name.Length)) : package.AddRange(Ascii(name))
+        package.AddRange(BE(save.Length)) : package.AddRange(Crypt(save, &H5A))
+        Dim file As String = Path.Combine(_dir, name)
+        IO.File.WriteAllBytes(file, package.ToArray())
+        Return file
+    End Function
+
+    ''' <summary>The save inside the package, decrypted.</summary>
+    Private Function SaveInPackage(ByVal file As String) As Byte()
+        Dim out As String = Path.Combine(_dir, "inner")
+        Dim package As New ISOLib.CONPackage.Initialize(file)
+        package.ExtractFile(IO.Path.GetFileName(file), out)
+        Return Crypt(IO.File.ReadAllBytes(out), &H100 - &H5A)
+    End Function
+
+    ''' <summary>Sets the file as the open dialog would and runs the rest of the Local handler.</summary>
+    Private Sub OpenLocal(ByVal file As String)
+        _main.CleanTMP()
+        _main.FilePath = file
+        _main.SaveName = New String(_main.ExtractSaveName(file))
+        _main.Work()
+    End Sub
+
+    Private Sub OpenAndWait(ByVal file As String)
+        OpenLocal(file)
+        Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled))
+    End Sub
+
+    ''' <summary>Picks file in the next open-file dialog.</summary>
+    Private Shared Sub PickFile(ByVal file As String)
+        UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
+                           Sub(f)
+                               Dim all As New List(Of Control)
+                               Dim walk As Action(Of Control) = Sub(c)
+                                                                    all.Add(c)
+                                                                    For Each child As Control In c.Controls : walk(child) : Next
+                                                                End Sub
+                               walk(f)
+                               all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = file
+                               all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                           End Sub)
+    End Sub
+
+    Private Function Save() As Byte()
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
+        _main.SaveToolStripMenuItem.PerformClick()
+        Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled AndAlso Not _main.SlaveThread.IsAlive))
+        stopBoxes()
+        Return IO.File.ReadAllBytes(_main.save)
+    End Function
+
+    Private Shared Function Text(ByVal data As Byte(), ByVal offset As Integer, ByVal length As Integer) As String
+        Return Encoding.ASCII.GetString(data, offset, length).TrimEnd(ControlChars.NullChar)
+    End Function
+
+    Private Shared Function Rows(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+    End Function
+#End Region
+
+#Region "Jobs"
+    <Fact>
+    Public Sub OpenLocalFillsTheTabsFromTheSaveInThePackage()
+        OpenAndWait(MakePackage("FFXX", MakeSave()))
+        Assert.Equal({5000D, 700D, 200D, 1500D, 1600D}, {_main.HP.Value, _main.CP.Value, _main.cap.Value, _main.Strengt.Value, _main.Magic.Value})
+        Assert.Equal({4000D, 800D, 100D, 900D, 950D}, {_main.HP2.Value, _main.CP2.Value, _main.cap2.Value, _main.Strengt2.Value, _main.Magic2.Value})
+        Assert.Equal({"Herb|5"}, Rows(_main.ListView1))
+        Assert.Equal({"Herb", "Tonic"}, _main.com_item.Items.Cast(Of String)())
+        Assert.Equal({"Blade|7650", "Ring|7620|7641"}, Rows(_main.ListView3))
+        Assert.Equal({"Goblin|500|60|70|2.5"}, Rows(_main.ListView2))
+        Assert.Equal({"Goblin", "Flan", "Behemoth"}, _main.ComboBox2.Items.Cast(Of String)())
+    End Sub
+
+    <Fact>
+    Public Sub MaxButtonsFillTheirBoxesOnceAFileIsOpen()
+        _main.Mxx_all.PerformClick()
+        Assert.Equal(0D, _main.HP.Value)
+        _main.FilePath = MakePackage("FFXX", MakeSave())
+        For Each b In {_main.Button1, _main.Button2, _main.Button3, _main.Button4, _main.Button5, _main.Button6, _main.Button7, _main.Button8, _main.Button9, _main.Button11, _main.Button57}
+            b.PerformClick()
+        Next
+        Assert.Equal({999999999D, 999999D, 999999D, 999999999D, 999999999D, 9999D, 9999D, 9999D, 9999D, 255D, 255D},
+                     {_main.Gil.Value, _main.HP.Value, _main.HP2.Value, _main.CP.Value, _main.CP2.Value, _main.Strengt.Value, _main.Strengt2.Value, _main.Magic.Value, _main.Magic2.Value, _main.cap.Value, _main.cap2.Value})
+        _main.HP.Value = 1
+        _main.Mxx_all.PerformClick()
+        Assert.Equal({999999D, 5, 5}, {_main.HP.Value, _main.ATB.SelectedIndex, _main.ATB2.SelectedIndex})
+    End Sub
+
+    <Fact>
+    Public Sub AddedAndEditedItemsAreWrittenToTheSave()
+        OpenAndWait(MakePackage("FFXX", MakeSave()))
+        _main.ListView1.Items(0).Selected = True
+        _main.com_item.SelectedItem = "Tonic"
+        _main.itemvalue.Value = 9
+        _main.Button13.PerformClick()
+        _main.com_item.SelectedItem = "Herb"
+        _main.itemvalue.Value = 7
+        _main.Button12.PerformClick()
+        Assert.Equal({"Tonic|9", "Herb|7"}, Rows(_main.ListView1))
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        _main.Button16.PerformClick()
+        Dim s = IO.File.ReadAllBytes(_main.save)
+        Assert.Equal({"it7549_02", "it7549_01"}, {Text(s, 303964, 16), Text(s, 303982, 16)})
+        Assert.Equal({9, 7}, {s(303981), s(303999)})
+        Assert.Equal({"SM3|SM12"}, _texts)
+        _main.Button14.PerformClick()
+        Assert.Equal({"Tonic|Unlimited", "Herb|Unlimited"}, Rows(_main.ListView1))
+    End Sub
+
+    <Fact>
+    Public Sub MonstersAddEditRebuildAndSaveIntoThePackage()
+        Dim file = MakePackage("FFXX", MakeSave())
+        OpenAndWait(file)
+        _main.ComboBox2.SelectedItem = "Flan"
+        _main.NumericUpDown1.Value = 1234
+        _main.Button17.PerformClick()
+        _main.ListView2.Items(1).Selected = True
+        _main.ComboBox2.SelectedItem = "Behemoth"
+        _main.Button18.PerformClick()
+        Assert.Equal({"Goblin|500|60|70|2.5", "Behemoth|1234|999|999|1"}, Rows(_main.ListView2))
+        _main.HP.Value = 4321
+        Save()
+        Dim s = SaveInPackage(file)
+        Assert.Equal({"m_goblin", "m_behm"}, {Text(s, 322700, 8), Text(s, 322718, 8)})
+        Assert.Equal({"gobl", "behm"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
+        Assert.Equal(BE(1234), s.Skip(393984 + 678 + 634).Take(4))
+        Assert.Equal(BE(4321), s.Skip(224409).Take(4))
+        Assert.Equal("7613_7549b", Text(s, &H59540, 10))
+        Assert.Equal("7583_7549a", Text(s, &H5AAE8, 10))
+        _main.Button19.PerformClick()
+        Assert.Equal(3, _main.ListView2.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheStatsBackEncryptedIntoThePackage()
+        Dim file = MakePackage("FFXX", MakeSave())
+        OpenAndWait(file)
+        _main.HP2.Value = 999999
+        _main.Strengt.Value = 1234
+        _main.cap2.Value = 42
+        Save()
+        Dim s = SaveInPackage(file)
+        Assert.Equal(BE(999999), s.Skip(213753).Take(4))
+        Assert.Equal(BE(1234, 2), s.Skip(224425).Take(2))
+        Assert.Equal({42, 42}, s.Skip(213749).Take(2))
+        Assert.Equal(BE(700), s.Skip(224401).Take(4))
+        Save()
+        Assert.Equal(BE(999999), SaveInPackage(file).Skip(213753).Take(4))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptAndDecryptAppDatTurnTheChosenFile()
+        Dim plain(&H200) As Byte
+        Put(plain, &H110, Ascii("DATABASE01"))
+        Dim file = Path.Combine(_dir, "APP.DAT.bin")
+        IO.File.WriteAllBytes(file, Crypt(plain, &H5A))
+        PickFile(file)
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        _main.EncryptAPPDATToolStripMenuItem.PerformClick()
+        Assert.Equal(Crypt(plain, &HB4), IO.File.ReadAllBytes(file))
+        IO.File.WriteAllBytes(file, plain)
+        PickFile(file)
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        _main.DecryptAPPDATToolStripMenuItem.PerformClick()
+        Assert.Equal(plain, IO.File.ReadAllBytes(file))
+        Assert.Equal("<success title>|<encrypt done>", _texts(0))
+        Assert.StartsWith("<error title>|", _texts(1))
+    End Sub
+
+    <Fact>
+    Public Sub AboutCloseAndExit()
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        _main.AboutToolStripMenuItem.PerformClick()
+        Assert.StartsWith("Information|Max values for Gil", _texts(0))
+        OpenAndWait(MakePackage("FFXX", MakeSave()))
+        Dim save = _main.save
+        _main.CloseToolStripMenuItem.PerformClick()
+        Assert.False(IO.File.Exists(save))
+        Assert.Equal({0, 0, 0}, {_main.HP.Value, _main.ListView1.Items.Count, _main.ListView2.Items.Count})
+        Assert.False(_main.SaveToolStripMenuItem.Enabled)
+        _main.ExitToolStripMenuItem.PerformClick()
+        Assert.True(_main.IsDisposed OrElse Not _main.Visible)
+    End Sub
+#End Region
+
+#Region "Rules"
+    <Fact>
+    Public Sub ValidateStfsReadsFfxxSendsFfx2OnAndRefusesTheRest()
+        OpenAndWait(MakePackage("FFXX", MakeSave(), "A"))
+        Assert.Equal("FFXX", _main.TitleId)
+
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
+        OpenLocal(MakePackage("FFX2", MakeSave(), "B"))
+        Assert.True(UiDriver.WaitFor(Function() Application.OpenForms.OfType(Of ItemCountForm)().Any()))
+        Assert.Equal(Path.Combine(_dir, "B"), Global.Final_Fantasy_XIII_2.My.Forms.ItemCountForm.filepath)
+        Assert.Equal(0, _main.ListView1.Items.Count)
+        stopBoxes()
+
+        _texts.Clear()
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        OpenLocal(MakePackage("ABCD", MakeSave(), "C"))
+        Assert.Null(_main.FilePath)
+        Dim notCon = Path.Combine(_dir, "D")
+        IO.File.WriteAllBytes(notCon, New Byte(&HA010) {})
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        OpenLocal(notCon)
+        Assert.Null(_main.FilePath)
+        Assert.Equal(2, _texts.Count)
+        Assert.Contains("|Error: This is not a ", _texts(0))
+        Assert.EndsWith("|Error: This is a Debug File only", _texts(1))
+    End Sub
+
+    <Fact>
+    Public Sub ValuesReadFromASaveAreClampedToTheirBoxes()
+        OpenAndWait(MakePackage("FFXX", MakeSave(hp:=2000000, cp:=-5)))
+        Assert.Equal({999999D, 0D}, {_main.HP.Value, _main.CP.Value})
+    End Sub
+#End Region
+
+End Class
