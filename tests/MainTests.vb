@@ -10,11 +10,33 @@ Public Class MainTests
     Implements IDisposable
 
     Private ReadOnly _dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-    Private ReadOnly _main As Main = Global.Final_Fantasy_XIII_2.My.Forms.Main
     Private ReadOnly _texts As New List(Of String)
+    Private _shown As Main
+    Private _desktop As String
+
+    ''' <summary>The main window, shown on the thread that runs the test.</summary>
+    Private ReadOnly Property _main As Main
+        Get
+            If _shown Is Nothing Then
+                _shown = Global.Final_Fantasy_XIII_2.My.Forms.Main
+                _shown.Show()
+            End If
+            Return _shown
+        End Get
+    End Property
+
+    ' The window opens its tables at paths built from StartupPath. Under the test host StartupPath
+    ' is not the output folder, so the build's copies are copied there for the test and removed after.
+    Private Shared ReadOnly Tables As String() = {"/13060/SM36", "/13060/SM37", "/13060/SM71", "/13060/SM72", "/13060/14097", "/Editor Files/monsterlist.txt", "13060SM36", "13060SM37", "13060SM71", "13060SM72", "14097"}
+    Private Shared ReadOnly BuildFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
 
     Public Sub New()
-        _main.Show()
+        If Application.StartupPath <> BuildFolder Then
+            For Each table In Tables
+                Directory.CreateDirectory(Path.GetDirectoryName(Application.StartupPath & table))
+                IO.File.Copy(BuildFolder & table, Application.StartupPath & table, True)
+            Next
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -22,6 +44,14 @@ Public Class MainTests
             f.Dispose()
         Next
         Directory.Delete(_dir, True)
+        If _desktop IsNot Nothing Then Directory.Delete(_desktop)
+        If Application.StartupPath <> BuildFolder Then
+            For Each table In Tables
+                IO.File.Delete(Application.StartupPath & table)
+            Next
+            Directory.Delete(Application.StartupPath & "/13060")
+            Directory.Delete(Application.StartupPath & "/Editor Files")
+        End If
     End Sub
 
 #Region "Helpers"
@@ -84,12 +114,19 @@ Public Class MainTests
     End Sub
 
     Private Sub OpenAndWait(ByVal file As String)
+        Dim boxes As New List(Of String)
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(boxes)
         OpenLocal(file)
-        Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled))
+        UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled OrElse boxes.Any())
+        stopBoxes()
+        Assert.Empty(boxes)
+        Assert.True(_main.SaveToolStripMenuItem.Enabled)
     End Sub
 
-    ''' <summary>Picks file in the next open-file dialog.</summary>
-    Private Shared Sub PickFile(ByVal file As String)
+    ''' <summary>Picks file in the next open-file dialog (which needs its start folder, Desktop, to exist).</summary>
+    Private Sub PickFile(ByVal file As String)
+        _desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        If Directory.Exists(_desktop) Then _desktop = Nothing Else Directory.CreateDirectory(_desktop)
         UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
                            Sub(f)
                                Dim all As New List(Of Control)
@@ -151,6 +188,7 @@ Public Class MainTests
     <Fact>
     Public Sub AddedAndEditedItemsAreWrittenToTheSave()
         OpenAndWait(MakePackage("FFXX", MakeSave()))
+        _main.TabControl1.SelectedTab = _main.TabPage2
         _main.ListView1.Items(0).Selected = True
         _main.com_item.SelectedItem = "Tonic"
         _main.itemvalue.Value = 9
@@ -163,7 +201,7 @@ Public Class MainTests
         _main.Button16.PerformClick()
         Dim s = IO.File.ReadAllBytes(_main.save)
         Assert.Equal({"it7549_02", "it7549_01"}, {Text(s, 303964, 16), Text(s, 303982, 16)})
-        Assert.Equal({9, 7}, {s(303981), s(303999)})
+        Assert.Equal(New Byte() {9, 7}, {s(303981), s(303999)})
         Assert.Equal({"SM3|SM12"}, _texts)
         _main.Button14.PerformClick()
         Assert.Equal({"Tonic|Unlimited", "Herb|Unlimited"}, Rows(_main.ListView1))
@@ -173,6 +211,7 @@ Public Class MainTests
     Public Sub MonstersAddEditRebuildAndSaveIntoThePackage()
         Dim file = MakePackage("FFXX", MakeSave())
         OpenAndWait(file)
+        _main.TabControl1.SelectedTab = _main.TabPage3
         _main.ComboBox2.SelectedItem = "Flan"
         _main.NumericUpDown1.Value = 1234
         _main.Button17.PerformClick()
@@ -204,7 +243,7 @@ Public Class MainTests
         Dim s = SaveInPackage(file)
         Assert.Equal(BE(999999), s.Skip(213753).Take(4))
         Assert.Equal(BE(1234, 2), s.Skip(224425).Take(2))
-        Assert.Equal({42, 42}, s.Skip(213749).Take(2))
+        Assert.Equal(New Byte() {42, 42}, s.Skip(213749).Take(2))
         Assert.Equal(BE(700), s.Skip(224401).Take(4))
         Save()
         Assert.Equal(BE(999999), SaveInPackage(file).Skip(213753).Take(4))
