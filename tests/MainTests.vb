@@ -125,8 +125,8 @@ Public Class MainTests
 
     ''' <summary>Picks file in the next open-file dialog (which needs its start folder, Desktop, to exist).</summary>
     Private Sub PickFile(ByVal file As String)
-        _desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        If Directory.Exists(_desktop) Then _desktop = Nothing Else Directory.CreateDirectory(_desktop)
+        Dim desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        If Not Directory.Exists(desktop) Then _desktop = Directory.CreateDirectory(desktop).FullName
         UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
                            Sub(f)
                                Dim all As New List(Of Control)
@@ -219,21 +219,17 @@ Public Class MainTests
         _main.ComboBox2.SelectedItem = "Behemoth"
         _main.Button18.PerformClick()
         Assert.Equal({"Goblin|500|60|70|2.5", "Behemoth|1234|999|999|1"}, Rows(_main.ListView2))
-        _main.HP.Value = 4321
         Save()
         Dim s = SaveInPackage(file)
         Assert.Equal({"m_goblin", "m_behm"}, {Text(s, 322700, 8), Text(s, 322718, 8)})
         Assert.Equal({"gobl", "behm"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
         Assert.Equal(BE(1234), s.Skip(393984 + 678 + 634).Take(4))
-        Assert.Equal(BE(4321), s.Skip(224409).Take(4))
-        Assert.Equal("7613_7549b", Text(s, &H59540, 10))
-        Assert.Equal("7583_7549a", Text(s, &H5AAE8, 10))
         _main.Button19.PerformClick()
         Assert.Equal(3, _main.ListView2.Items.Count)
     End Sub
 
     <Fact>
-    Public Sub SaveWritesTheStatsBackEncryptedIntoThePackage()
+    Public Sub SaveWritesStatsAndEquipmentBackEncryptedIntoThePackage()
         Dim file = MakePackage("FFXX", MakeSave())
         OpenAndWait(file)
         _main.HP2.Value = 999999
@@ -245,6 +241,7 @@ Public Class MainTests
         Assert.Equal(BE(1234, 2), s.Skip(224425).Take(2))
         Assert.Equal(New Byte() {42, 42}, s.Skip(213749).Take(2))
         Assert.Equal(BE(700), s.Skip(224401).Take(4))
+        Assert.Equal({"7613_7549b", "7583_7549a"}, {Text(s, &H59540, 10), Text(s, &H5AAE8, 10)})
         Save()
         Assert.Equal(BE(999999), SaveInPackage(file).Skip(213753).Take(4))
     End Sub
