@@ -16,7 +16,7 @@ Public NotInheritable Class Functions
     ''' <param name="Bytes"></param>
     ''' <param name="Index"></param>
     Public Shared Function RemoveByteAt(ByVal Bytes As Byte(), ByVal Index As Integer) As Byte()
-        Return Convert.FromBase64String(Convert.ToBase64String(Bytes).Remove(Index, 2))
+        Return DeleteBytes(Bytes.Clone(), Index, 1)
     End Function
 
     ''' <summary>
@@ -25,7 +25,7 @@ Public NotInheritable Class Functions
     ''' <param name="Bytes"></param>
     ''' <param name="ByteToRemove"></param>
     Public Shared Function RemoveByte(ByVal Bytes As Byte(), ByVal ByteToRemove As Byte) As Byte()
-        Return Convert.FromBase64String(Convert.ToBase64String(Bytes).Replace(CStr(ByteToRemove), ""))
+        Return Array.FindAll(Bytes, Function(B) B <> ByteToRemove)
     End Function
 
     ''' <summary>
@@ -485,7 +485,7 @@ Public NotInheritable Class Functions
     Public Shared Function GetDirectoryListing(ByVal Path As String, Optional ByVal SearchOption As SearchOption = IO.SearchOption.AllDirectories) As String()
         Dim Listing As New List(Of String)
 
-        For Each SubDirectory As String In IO.Directory.GetDirectories(Path, "", SearchOption)
+        For Each SubDirectory As String In IO.Directory.GetDirectories(Path, "*", SearchOption)
             Listing.Add(SubDirectory)
         Next
 

@@ -67,7 +67,8 @@ Public NotInheritable Class HMACSHA2
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
         ' Ends the running computation started by TransformBlock; the next TransformBlock starts a
         ' new one.
-        Return M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        Return M_HMAC.Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -157,7 +158,8 @@ Public NotInheritable Class HMACSHA3
         'Transform the supplied buffer.
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        Return M_HMAC.Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -244,7 +246,8 @@ Public NotInheritable Class HMACSHA5
         'Transform the supplied buffer.
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        Return M_HMAC.Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -331,7 +334,8 @@ Public NotInheritable Class HMACRIPEMD160
         'Transform the supplied buffer.
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
+        Return M_HMAC.Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()

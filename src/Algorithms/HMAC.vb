@@ -85,7 +85,8 @@ Namespace Algorithms
 
 #Region "TransformFinalBlock Routine"
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
-            Return csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return csp.Hash
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -212,7 +213,8 @@ Namespace Algorithms
 #Region "TransformFinalBlock Routine"
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
             ' Values above Int32.MaxValue throw OverflowException in Convert.ToInt32.
-            Return csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return csp.Hash
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -331,7 +333,8 @@ Namespace Algorithms
 
 #Region "TransformFinalBlock Routine"
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
-            Return csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return csp.Hash
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()

@@ -31,14 +31,16 @@ Namespace Compression
    If (Mode = Compression.Mode.Compress) Then
     Me.BufferStream = New GZipStream(OutStream, CompressionMode.Compress, True)
    Else
-    Me.BufferStream = New GZipStream(OutStream, CompressionMode.Decompress, True)
+    Me.BufferStream = New GZipStream(InStream, CompressionMode.Decompress, True)
    End If
    For I As UInteger = Index To Length - 1UI
-    OutStream.WriteByte(CByte(InStream.ReadByte()))
+    If (Mode = Compression.Mode.Compress) Then Me.BufferStream.WriteByte(CByte(InStream.ReadByte()))
     OutStream.Flush()
    Next
+   If (Mode = Compression.Mode.Compress) Then Me.BufferStream.Close() Else Me.BufferStream.CopyTo(OutStream)
    InStream.Close()
    InStream.Dispose()
+   OutStream.Position = 0L
    Buffer = New Byte(CInt(OutStream.Length - 1L)) {}
    OutStream.Read(Buffer, 0, Buffer.Length)
    OutStream.Close()

@@ -17,9 +17,8 @@ Namespace PublicKeyCryptography
   ''' <summary>
   ''' Create a new DSA object
   ''' </summary>
-  Public Sub New(Optional ByVal Algorithm As String = "sha-1")
+  Public Sub New(Optional ByVal Algorithm As String = "SHA1")
    Me.HashController = New DSACryptoServiceProvider()
-   Me.HashController.ImportParameters(Nothing)
    Me.HashSigner = New DSASignatureFormatter(Me.HashController)
    Me.HashSigner.SetHashAlgorithm(Algorithm)
    Me.HashDeOperator = New DSASignatureDeformatter(Me.HashController)
@@ -28,7 +27,7 @@ Namespace PublicKeyCryptography
   ''' <summary>
   ''' Create a new DSA object
   ''' </summary>
-  Public Sub New(ByVal Parameters As DSAParameters, Optional ByVal Algorithm As String = "sha-1")
+  Public Sub New(ByVal Parameters As DSAParameters, Optional ByVal Algorithm As String = "SHA1")
    Me.HashController = New DSACryptoServiceProvider()
    Me.HashController.ImportParameters(Parameters)
    Me.HashSigner = New DSASignatureFormatter(Me.HashController)
@@ -39,7 +38,7 @@ Namespace PublicKeyCryptography
   ''' <summary>
   ''' Create a new DSA object
   ''' </summary>
-  Public Sub New(ByVal CspBlob() As Byte, Optional ByVal Algorithm As String = "sha-1")
+  Public Sub New(ByVal CspBlob() As Byte, Optional ByVal Algorithm As String = "SHA1")
    Me.HashController = New DSACryptoServiceProvider()
    Me.HashController.ImportCspBlob(CspBlob)
    Me.HashSigner = New DSASignatureFormatter(Me.HashController)
@@ -143,28 +142,28 @@ Namespace PublicKeyCryptography
   ''' Sign a hash with DSA
   ''' </summary>
   Public Function SignHash(ByVal Hash() As Byte, ByVal Index As UInteger, ByVal Length As UInteger, _
-ByVal Optional Algorithm As String = "sha-1") As Byte()
+ByVal Optional Algorithm As String = "SHA1") As Byte()
    Return Me.HashController.SignHash(Hash, Algorithm)
   End Function
   ''' <summary>
   ''' Verify DSA signature
   ''' </summary>
   Public Function VerifyHash(ByVal Hash() As Byte, ByVal Signature() As Byte, _
-ByVal Optional Algorithm As String = "sha-1") As Boolean
+ByVal Optional Algorithm As String = "SHA1") As Boolean
    Return Me.HashController.VerifyHash(Hash, Algorithm, Signature)
   End Function
   ''' <summary>
   ''' Verify DSA signature
   ''' </summary>
   Public Function ValidateSignature(ByVal Hash() As Byte, ByVal Signature() As Byte, _
-ByVal Optional Algorithm As String = "sha-1") As Boolean
+ByVal Optional Algorithm As String = "SHA1") As Boolean
    Me.HashDeOperator.SetHashAlgorithm(Algorithm)
    Return Me.HashDeOperator.VerifySignature(Hash, Signature)
   End Function
   ''' <summary>
   ''' Sign a hash with DSA
   ''' </summary>
-  Public Function GenerateSignature(ByVal Hash() As Byte, ByVal Optional Algorithm As String = "sha-1") As Byte()
+  Public Function GenerateSignature(ByVal Hash() As Byte, ByVal Optional Algorithm As String = "SHA1") As Byte()
    Me.HashSigner.SetHashAlgorithm(Algorithm)
    Return Me.HashSigner.CreateSignature(Hash)
   End Function
