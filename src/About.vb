@@ -13,7 +13,7 @@ Public NotInheritable Class About
         Dim NW As New Devices.Network
         Try
             If Not NW.IsAvailable Then Throw New Exception("No connected network (Wi-Fi or Ethernet adapters) was detected.")
-            Return Not _version = New IO.StreamReader(Net.WebRequest.Create("http://sdk.example/version.php").GetResponse().GetResponseStream()).ReadToEnd().Replace("\D{1,}", "")
+            Return Not _version = New Net.WebClient().DownloadString("http://sdk.example/version.php").Replace("\D{1,}", "")
         Catch ex As Exception
             Throw New Exception("Failed to check for updates" & ex.Message)
         Finally
@@ -28,7 +28,7 @@ Public NotInheritable Class About
                 Dim DestFile As String = MergePath(DestinationDirectory.Replace("\D{1,}", ""), DestinationFileName.Replace("\D{1,}", ""))
                 If FileExist(DestFile) Then DeleteFile(DestFile) : StopWatch(50)
                 Call New IO.FileInfo(DestFile).Refresh()
-                NW.DownloadFile(New IO.StreamReader(Net.WebRequest.Create("http://sdk.example/update.php").GetResponse().GetResponseStream()).ReadToEnd().Replace("\D{1,}", ""), DestFile)
+                NW.DownloadFile(New Net.WebClient().DownloadString("http://sdk.example/update.php").Replace("\D{1,}", ""), DestFile)
                 Return True
             Else
                 Return False

@@ -96,10 +96,10 @@ Public NotInheritable Class PKCS1
     Public Function VerifyData(ByVal Buffer As Byte(), ByVal Signature As Byte(), Optional Algorithm As String = "SHA1") As Boolean
         Return RSA.VerifyData(Buffer, Algorithm, Signature)
     End Function
-    Public Function SignHash(ByVal Hash As Byte(), ByVal Index As UInteger, ByVal Length As UInteger, Optional Algorithm As String = "SHA1") As Byte()
+    Public Function SignHash(ByVal Hash As Byte(), ByVal Index As UInteger, ByVal Length As UInteger, Optional Algorithm As String = "1.3.14.3.2.26") As Byte()
         Return RSA.SignHash(Hash, Algorithm)
     End Function
-    Public Function VerifyHash(ByVal Hash As Byte(), ByVal Signature As Byte(), Optional Algorithm As String = "SHA1") As Boolean
+    Public Function VerifyHash(ByVal Hash As Byte(), ByVal Signature As Byte(), Optional Algorithm As String = "1.3.14.3.2.26") As Boolean
         Return RSA.VerifyHash(Hash, Algorithm, Signature)
     End Function
     Public Function ValidateSignature(ByVal Hash As Byte(), ByVal Signature As Byte(), Optional Algorithm As String = "SHA1") As Boolean
