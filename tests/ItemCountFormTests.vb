@@ -8,19 +8,10 @@ Public Class ItemCountFormTests
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly _package As String = Path.Combine(_dir, SaveName)
 
-    ' The editor opens its tables at StartupPath & name. Under the test host StartupPath is not the
-    ' output folder, so the build's copies are copied there for the test and removed after it.
-    Private Shared ReadOnly Tables As String() = {"7354pick up", "7354consumables", "7354valuables", "7354weapons", "8739"}
-    Private Shared ReadOnly BuildFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-
     Public Sub New()
         Directory.CreateDirectory(_dir)
-        WritePackage(NewSave())
-        If Application.StartupPath <> BuildFolder Then
-            For Each table In Tables
-                File.Copy(BuildFolder & table, Application.StartupPath & table, True)
-            Next
-        End If
+        WritePackage(_package, "FFX2", NewSave())
+        SavePackages.InstallDataFiles()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -30,11 +21,7 @@ Public Class ItemCountFormTests
         MainWindow.driveon = False
         MainWindow.Hide()
         Directory.Delete(_dir, True)
-        If Application.StartupPath <> BuildFolder Then
-            For Each table In Tables
-                File.Delete(Application.StartupPath & table)
-            Next
-        End If
+        SavePackages.RemoveDataFiles()
     End Sub
 
     Private Shared ReadOnly Property MainWindow As Main
@@ -46,42 +33,13 @@ Public Class ItemCountFormTests
     ''' <summary>A plain save: gil, Hope's block, party size 4, one consumable, two equipment slots.</summary>
     Private Shared Function NewSave() As Byte()
         Dim save(299999) As Byte
-        Put(save, 18364, 4, 12345)
-        Put(save, 156361, 4, 1000) : Put(save, 156373, 4, 2000) : save(156384) = 30 : Put(save, 156391, 2, 50) : Put(save, 156394, 2, 60)
+        Put(save, 18364, BE(12345))
+        Put(save, 156361, BE(1000)) : Put(save, 156373, BE(2000)) : save(156384) = 30 : Put(save, 156391, BE(50, 2)) : Put(save, 156394, BE(60, 2))
         save(114516) = 4
-        Encoding.ASCII.GetBytes("cons_7549_1").CopyTo(save, 244224) : Put(save, 244242, 2, 5)
-        Encoding.ASCII.GetBytes("7583_7549_2").CopyTo(save, 283793)
-        Encoding.ASCII.GetBytes("7613_7549_1").CopyTo(save, 283821)
+        Put(save, 244224, Ascii("cons_7549_1")) : Put(save, 244242, BE(5, 2))
+        Put(save, 283793, Ascii("7583_7549_2"))
+        Put(save, 283821, Ascii("7613_7549_1"))
         Return save
-    End Function
-
-    Private Shared Sub Put(ByVal data As Byte(), ByVal offset As Integer, ByVal count As Integer, ByVal value As Integer)
-        For i As Integer = 0 To count - 1
-            data(offset + i) = CByte((value >> (8 * (count - 1 - i))) And &HFF)
-        Next
-    End Sub
-
-    ''' <summary>The save, encrypted by the program's crypt tool, as the only file of a "FFX2" package.</summary>
-    Private Sub WritePackage(ByVal save As Byte())
-        Dim plain As String = Path.Combine(_dir, "plain")
-        File.WriteAllBytes(plain, save)
-        Call New decrypter(plain, SaveKeys.Load(), "crypt").Encrypt(plain, "crypt")
-        Dim data As Byte() = File.ReadAllBytes(plain)
-        Dim header(&HA000 + 3) As Byte
-        Encoding.ASCII.GetBytes("CON ").CopyTo(header, 0)
-        Encoding.ASCII.GetBytes("FFX2").CopyTo(header, &H364)
-        Put(header, &HA000, 4, 1)
-        Dim lengths(7) As Byte
-        Put(lengths, 0, 4, SaveName.Length) : Put(lengths, 4, 4, data.Length)
-        File.WriteAllBytes(_package, header.Concat(lengths.Take(4)).Concat(Encoding.ASCII.GetBytes(SaveName)).Concat(lengths.Skip(4)).Concat(data).ToArray())
-    End Sub
-
-    ''' <summary>The save as the package holds it now, decrypted.</summary>
-    Private Function SaveInPackage() As Byte()
-        Dim plain As String = Path.Combine(_dir, "plain")
-        Call New ISOLib.CONPackage.Initialize(_package).ExtractFile(SaveName, plain)
-        Call New decrypter(plain, SaveKeys.Load(), "crypt").Decrypt(plain, "crypt")
-        Return File.ReadAllBytes(plain)
     End Function
 
     ''' <summary>Opens the package as the main window does: ValidateSTFS hands "FFX2" saves to the editor.</summary>
@@ -201,7 +159,7 @@ Public Class ItemCountFormTests
         Dim editor = OpenEditor()
         editor.gilInput.Value = 777
         SaveThroughTheMenu(editor)
-        Dim save = SaveInPackage()
+        Dim save = ReadPackage(_package)
         Assert.Equal({0, 0, 3, 9}, save.Skip(18364).Take(4).Select(Function(b) CInt(b)))
         Dim package As Byte() = File.ReadAllBytes(_package)
         Assert.NotEqual(save, package.Skip(package.Length - save.Length).ToArray())

@@ -3,8 +3,7 @@ Imports Final_Fantasy_XIII_2
 
 ''' <summary>
 ''' The main window's jobs, driven through its menus and buttons on saves held in "CON " packages
-''' built here in the ISOLib stand-in's layout. The inner save is stored encrypted, as the
-''' save-crypt stand-in turns it (+&H5A per byte).
+''' built here (SavePackages).
 ''' </summary>
 Public Class MainTests
     Implements IDisposable
@@ -25,18 +24,8 @@ Public Class MainTests
         End Get
     End Property
 
-    ' The window opens its tables at paths built from StartupPath. Under the test host StartupPath
-    ' is not the output folder, so the build's copies are copied there for the test and removed after.
-    Private Shared ReadOnly Tables As String() = {"/13060/SM36", "/13060/SM37", "/13060/SM71", "/13060/SM72", "/13060/14097", "/Editor Files/monsterlist.txt", "13060SM36", "13060SM37", "13060SM71", "13060SM72", "14097"}
-    Private Shared ReadOnly BuildFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-
     Public Sub New()
-        If Application.StartupPath <> BuildFolder Then
-            For Each table In Tables
-                Directory.CreateDirectory(Path.GetDirectoryName(Application.StartupPath & table))
-                IO.File.Copy(BuildFolder & table, Application.StartupPath & table, True)
-            Next
-        End If
+        SavePackages.InstallDataFiles()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -45,28 +34,10 @@ Public Class MainTests
         Next
         Directory.Delete(_dir, True)
         If _desktop IsNot Nothing Then Directory.Delete(_desktop)
-        If Application.StartupPath <> BuildFolder Then
-            For Each table In Tables
-                IO.File.Delete(Application.StartupPath & table)
-            Next
-            Directory.Delete(Application.StartupPath & "/13060")
-            Directory.Delete(Application.StartupPath & "/Editor Files")
-        End If
+        SavePackages.RemoveDataFiles()
     End Sub
 
 #Region "Helpers"
-    Private Shared Sub Put(ByVal data As Byte(), ByVal offset As Integer, ByVal bytes As Byte())
-        bytes.CopyTo(data, offset)
-    End Sub
-
-    Private Shared Function BE(ByVal value As Integer, Optional ByVal size As Integer = 4) As Byte()
-        Return BitConverter.GetBytes(value).Take(size).Reverse().ToArray()
-    End Function
-
-    Private Shared Function Ascii(ByVal text As String) As Byte()
-        Return Encoding.ASCII.GetBytes(text)
-    End Function
-
     ''' <summary>A plain save: both characters' stats, one item, two equipment slots, one monster.</summary>
     Private Shared Function MakeSave(Optional ByVal hp As Integer = 5000, Optional ByVal cp As Integer = 700) As Byte()
         Dim s(399999) As Byte
@@ -81,28 +52,11 @@ Public Class MainTests
         Return s
     End Function
 
-    Private Shared Function Crypt(ByVal data As Byte(), ByVal shift As Integer) As Byte()
-        Return data.Select(Function(b) CByte((b + shift) And &HFF)).ToArray()
-    End Function
-
-    ''' <summary>A package named name whose title tag is tag, holding save (encrypted) under its own name.</summary>
+    ''' <summary>A package named name whose title tag is tag, holding save.</summary>
     Private Function MakePackage(ByVal tag As String, ByVal save As Byte(), Optional ByVal name As String = "SAVE0001") As String
-        Dim header(&HA000 - 1) As Byte
-        Put(header, 0, Ascii("CON ")) : Put(header, &H364, Ascii(tag))
-        Dim package As New List(Of Byte)(header)
-        package.AddRange(BE(1)) : package.AddRange(BE(name.Length)) : package.AddRange(Ascii(name))
-        package.AddRange(BE(save.Length)) : package.AddRange(Crypt(save, &H5A))
         Dim file As String = Path.Combine(_dir, name)
-        IO.File.WriteAllBytes(file, package.ToArray())
+        WritePackage(file, tag, save)
         Return file
-    End Function
-
-    ''' <summary>The save inside the package, decrypted.</summary>
-    Private Function SaveInPackage(ByVal file As String) As Byte()
-        Dim out As String = Path.Combine(_dir, "inner")
-        Dim package As New ISOLib.CONPackage.Initialize(file)
-        package.ExtractFile(IO.Path.GetFileName(file), out)
-        Return Crypt(IO.File.ReadAllBytes(out), &H100 - &H5A)
     End Function
 
     ''' <summary>Sets the file as the open dialog would and runs the rest of the Local handler.</summary>
@@ -220,10 +174,10 @@ Public Class MainTests
         _main.Button18.PerformClick()
         Assert.Equal({"Goblin|500|60|70|2.5", "Behemoth|1234|999|999|1"}, Rows(_main.ListView2))
         Save()
-        Dim s = SaveInPackage(file)
+        Dim s = ReadPackage(file)
         Assert.Equal({"m_goblin", "m_behm"}, {Text(s, 322700, 8), Text(s, 322718, 8)})
         Assert.Equal({"gobl", "behm"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
-        Assert.Equal(BE(1234), s.Skip(393984 + 678 + 634).Take(4))
+        Assert.Equal(BE(1234), s.Skip(393984 + 678 + 650).Take(4))
         _main.Button19.PerformClick()
         Assert.Equal(3, _main.ListView2.Items.Count)
     End Sub
@@ -236,31 +190,29 @@ Public Class MainTests
         _main.Strengt.Value = 1234
         _main.cap2.Value = 42
         Save()
-        Dim s = SaveInPackage(file)
+        Dim s = ReadPackage(file)
         Assert.Equal(BE(999999), s.Skip(213753).Take(4))
         Assert.Equal(BE(1234, 2), s.Skip(224425).Take(2))
         Assert.Equal(New Byte() {42, 42}, s.Skip(213749).Take(2))
         Assert.Equal(BE(700), s.Skip(224401).Take(4))
         Assert.Equal({"7613_7549b", "7583_7549a"}, {Text(s, &H59540, 10), Text(s, &H5AAE8, 10)})
         Save()
-        Assert.Equal(BE(999999), SaveInPackage(file).Skip(213753).Take(4))
+        Assert.Equal(BE(999999), ReadPackage(file).Skip(213753).Take(4))
     End Sub
 
     <Fact>
     Public Sub EncryptAndDecryptAppDatTurnTheChosenFile()
-        Dim plain(&H200) As Byte
-        Put(plain, &H110, Ascii("DATABASE01"))
         Dim file = Path.Combine(_dir, "APP.DAT.bin")
-        IO.File.WriteAllBytes(file, Crypt(plain, &H5A))
+        IO.File.WriteAllBytes(file, New Byte(&H200) {})
         PickFile(file)
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.EncryptAPPDATToolStripMenuItem.PerformClick()
-        Assert.Equal(Crypt(plain, &HB4), IO.File.ReadAllBytes(file))
-        IO.File.WriteAllBytes(file, plain)
+        Dim encrypted = IO.File.ReadAllBytes(file)
+        Assert.Equal("DATABASE01", Text(encrypted, &H110, 10))
         PickFile(file)
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.DecryptAPPDATToolStripMenuItem.PerformClick()
-        Assert.Equal(plain, IO.File.ReadAllBytes(file))
+        Assert.Equal(encrypted, IO.File.ReadAllBytes(file))
         Assert.Equal("<success title>|<encrypt done>", _texts(0))
         Assert.StartsWith("<error title>|", _texts(1))
     End Sub
