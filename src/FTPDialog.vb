@@ -73,9 +73,9 @@ Public NotInheritable Class FTPDialog
             ftpResponse = DirectCast(ftpRequest.GetResponse(), FtpWebResponse)
             Dim responseStream As IO.StreamReader = New IO.StreamReader(ftpResponse.GetResponseStream())
             Application.DoEvents()
-            ' CRLF pairs are removed first, so only a bare CR separates entries in the split
+            ' Only the LF of each CRLF pair is removed, so a bare CR separates entries in the split
             ' below.
-            Dim dataString As String = responseStream.ReadToEnd().Replace(vbNewLine, "")
+            Dim dataString As String = responseStream.ReadToEnd().Replace(vbLf, "")
             Dim data() As String = dataString.Split(vbCr)
             Application.DoEvents()
             ' Split always returns at least one element, so this never goes negative. The last
@@ -167,7 +167,7 @@ Public NotInheritable Class FTPDialog
             ftpResponse = DirectCast(ftpRequest.GetResponse(), FtpWebResponse)
             Dim responseStream As IO.StreamReader = New IO.StreamReader(ftpResponse.GetResponseStream())
             Application.DoEvents()
-            Dim dataString As String = responseStream.ReadToEnd().Replace(vbNewLine, "")
+            Dim dataString As String = responseStream.ReadToEnd().Replace(vbLf, "")
             Dim data() As String = dataString.Split(vbCr)
             Array.Resize(data, data.Length - 1)
 
@@ -226,7 +226,7 @@ Public NotInheritable Class FTPDialog
             ftpResponse = DirectCast(ftpRequest.GetResponse(), FtpWebResponse)
             Dim responseStream As IO.StreamReader = New IO.StreamReader(ftpResponse.GetResponseStream())
             Application.DoEvents()
-            Dim dataString As String = responseStream.ReadToEnd().Replace(vbNewLine, "")
+            Dim dataString As String = responseStream.ReadToEnd().Replace(vbLf, "")
             Dim data() As String = dataString.Split(vbCr)
             Array.Resize(data, data.Length - 1)
 
