@@ -162,9 +162,9 @@ Partial Public NotInheritable Class Main
             Application.DoEvents()
             StatusLabel.Text = New String("<status uploading>")
             Application.DoEvents()
-            Me.Upload(FTPadress, "<ftp path 1>" & Storage & "<ftp path 2>" & Profile & "<ftp path 1>" & TitleId & "<ftp path 3>", SaveName, Username, Password)
+            Me.Download(FTPadress, "<ftp path 1>" & Storage & "<ftp path 2>" & Profile & "<ftp path 1>" & TitleId & "<ftp path 3>", SaveName, Username, Password)
             Application.DoEvents()
-            ' Upload catches its own exceptions, so Work runs whether or not the transfer
+            ' Download catches its own exceptions, so Work runs whether or not the transfer
             ' succeeded.
             Me.Work()
         End If
