@@ -175,6 +175,8 @@ Public Class STFS
         m_Dialog.FileName = "Savedata"
         m_Dialog.Filter = "All Files|*.*"
         If (m_Dialog.ShowDialog() = DialogResult.OK) Then
+        Else
+            Return
         End If
         If m_Dialog.FileName = Nothing Then
             Return

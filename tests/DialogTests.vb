@@ -82,16 +82,17 @@ Public Class DialogTests
     End Function
 
     ''' <summary>
-    ''' Types file into the next file dialog and presses its Open or Save button. Mono's dialog starts
-    ''' in its last folder or else on the desktop (XDG_DESKTOP_DIR), which has to exist.
+    ''' Types file into the next file dialog and presses its Open or Save button (Cancel for Nothing).
+    ''' Mono's dialog starts in its last folder or else on the desktop (XDG_DESKTOP_DIR), which has
+    ''' to exist.
     ''' </summary>
     Private Shared Sub PickFile(ByVal file As String)
         Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Path.GetDirectoryName(file))
         UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
                            Sub(f)
                                Dim controls = f.Controls.Cast(Of Control)()
-                               controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                               controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                               If file IsNot Nothing Then controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                               controls.OfType(Of Button)().First(Function(b) If(file Is Nothing, b.Text = "Cancel", b.Text = "Open" OrElse b.Text = "Save")).PerformClick()
                            End Sub)
     End Sub
 
@@ -179,7 +180,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub ChangeSaveIdsEditsAndResignsThePackageAndSavesTheIcon()
+    Public Sub ChangeSaveIdsEditsAndResignsThePackageSavesTheIconAndLoadsLocal()
         _main.FilePath = MakePackage(Path.Combine(_dir, "SAVE0001"))
         Dim other = MakePackage(Path.Combine(_dir, "other"), "E0000000AAAABBBB")
         Dim icon = Path.Combine(_dir, "icon.png")
@@ -192,18 +193,22 @@ Public Class DialogTests
                 d.Button2.PerformClick()
                 seen.Add(d.ProfileID.Text)
                 d.ProfileID.Text = "E0000000CCCCDDDD"
-                UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
                 d.B_Save.PerformClick()
                 PickFile(icon)
                 d.SaveToolStripMenuItem.PerformClick()
+                PickFile(Nothing)
+                d.Button3.PerformClick()
+                seen.Add(d.Visible & "|" & d.ProfileID.Text)
                 PickFile(other)
                 d.Button3.PerformClick()
                 seen.Add(d.ProfileID.Text)
                 d.B_Close.PerformClick()
             End Sub)
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
         _main.ChangeSaveIDsToolStripMenuItem.PerformClick()
+        stopBoxes()
         Assert.Equal({"4D530827|0102030405|E000000011112222|000102030405060708090A0B0C0D0E0F10111213",
-                      "0000000000000000|E000000011112222", "E000000011112222", "E0000000AAAABBBB"}, seen)
+                      "0000000000000000|E000000011112222", "E000000011112222", "True|E0000000CCCCDDDD", "E0000000AAAABBBB"}, seen)
         Dim package = IO.File.ReadAllBytes(_main.FilePath)
         Assert.Equal(Hex("E0000000CCCCDDDD"), package.Skip(881).Take(8))
         Using sha = SHA1.Create()
