@@ -17,16 +17,8 @@ Public Class DialogTests
     Private ReadOnly _drives As String = Environment.GetEnvironmentVariable("FATX_DRIVES")
     Private ReadOnly _desktop As String = Environment.GetEnvironmentVariable("XDG_DESKTOP_DIR")
 
-    ' The main window opens its tables at paths built from StartupPath, which under the test host is
-    ' not the output folder: the build's copies are put there for the test and removed after.
-    Private Shared ReadOnly Output As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-    Private Shared ReadOnly Tables As String() = If(Application.StartupPath = Output, {}, {"/13060/SM36", "/13060/SM37", "/13060/SM71", "/13060/SM72", "/13060/14097", "/Editor Files/monsterlist.txt", "13060SM36", "13060SM37", "13060SM71", "13060SM72", "14097"})
-
     Public Sub New()
-        For Each table In Tables
-            Directory.CreateDirectory(Path.GetDirectoryName(Application.StartupPath & table))
-            IO.File.Copy(Output & table, Application.StartupPath & table, True)
-        Next
+        SavePackages.InstallDataFiles()
         _main.Show()
     End Sub
 
@@ -37,64 +29,36 @@ Public Class DialogTests
             f.Dispose()
         Next
         Directory.Delete(_dir, True)
-        For Each table In Tables
-            IO.File.Delete(Application.StartupPath & table)
-        Next
-        For Each folder In If(Tables.Any(), {"/13060", "/Editor Files"}, {})
-            Directory.Delete(Application.StartupPath & folder)
-        Next
+        SavePackages.RemoveDataFiles()
     End Sub
 
 #Region "Helpers"
     ''' <summary>
     ''' A package with an icon and IDs in its header and an FFXX save inside under the name SAVE0001,
-    ''' encrypted as the save-crypt stand-in does (+&amp;H5A), whose first character has 1234 HP.
+    ''' whose first character has 1234 HP.
     ''' </summary>
     Private Shared Function MakePackage(ByVal file As String, Optional ByVal profile As String = "E000000011112222") As String
-        Dim header(&HA000 - 1) As Byte
-        Encoding.ASCII.GetBytes("CON ").CopyTo(header, 0)
-        Encoding.ASCII.GetBytes("FFXX").CopyTo(header, &H364)
-        Hex("4D530827").CopyTo(header, &H360)
-        Hex("0102030405").CopyTo(header, 876)
-        Hex(profile).CopyTo(header, 881)
-        Hex("000102030405060708090A0B0C0D0E0F10111213").CopyTo(header, 1021)
-        Using icon As New Bitmap(8, 8), png As New MemoryStream()
-            icon.Save(png, Imaging.ImageFormat.Png)
-            BE(CInt(png.Length)).CopyTo(header, 5906)
-            png.ToArray().CopyTo(header, 5914)
-        End Using
         Dim save(399999) As Byte
-        BE(1234).CopyTo(save, 224409)
-        Dim package As New List(Of Byte)(header)
-        package.AddRange(BE(1)) : package.AddRange(BE(8)) : package.AddRange(Encoding.ASCII.GetBytes("SAVE0001"))
-        package.AddRange(BE(save.Length)) : package.AddRange(save.Select(Function(b) CByte((b + &H5A) And &HFF)))
+        Put(save, 224409, BE(1234))
         Directory.CreateDirectory(Path.GetDirectoryName(file))
-        IO.File.WriteAllBytes(file, package.ToArray())
+        WritePackage(file, "FFXX", save,
+                     Sub(header)
+                         Put(header, &H360, Hex("4D530827"))
+                         Put(header, 876, Hex("0102030405"))
+                         Put(header, 881, Hex(profile))
+                         Put(header, 1021, Hex("000102030405060708090A0B0C0D0E0F10111213"))
+                         Using icon As New Bitmap(8, 8), png As New MemoryStream()
+                             icon.Save(png, Imaging.ImageFormat.Png)
+                             Put(header, 5906, BE(CInt(png.Length)))
+                             Put(header, 5914, png.ToArray())
+                         End Using
+                     End Sub, "SAVE0001")
         Return file
-    End Function
-
-    Private Shared Function BE(ByVal value As Integer) As Byte()
-        Return BitConverter.GetBytes(value).Reverse().ToArray()
     End Function
 
     Private Shared Function Hex(ByVal text As String) As Byte()
         Return Enumerable.Range(0, text.Length \ 2).Select(Function(i) Convert.ToByte(text.Substring(i * 2, 2), 16)).ToArray()
     End Function
-
-    ''' <summary>
-    ''' Types file into the next file dialog and presses its Open or Save button (Cancel for Nothing).
-    ''' Mono's dialog starts in its last folder or else on the desktop (XDG_DESKTOP_DIR), which has
-    ''' to exist.
-    ''' </summary>
-    Private Shared Sub PickFile(ByVal file As String)
-        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Path.GetDirectoryName(file))
-        UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
-                           Sub(f)
-                               Dim controls = f.Controls.Cast(Of Control)()
-                               If file IsNot Nothing Then controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                               controls.OfType(Of Button)().First(Function(b) If(file Is Nothing, b.Text = "Cancel", b.Text = "Open" OrElse b.Text = "Save")).PerformClick()
-                           End Sub)
-    End Sub
 
     Private Sub WaitForRead()
         Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled))
@@ -194,12 +158,12 @@ Public Class DialogTests
                 seen.Add(d.ProfileID.Text)
                 d.ProfileID.Text = "E0000000CCCCDDDD"
                 d.B_Save.PerformClick()
-                PickFile(icon)
+                UiDriver.PickFile(icon)
                 d.SaveToolStripMenuItem.PerformClick()
-                PickFile(Nothing)
+                UiDriver.PickFile(Nothing)
                 d.Button3.PerformClick()
                 seen.Add(d.Visible & "|" & d.ProfileID.Text)
-                PickFile(other)
+                UiDriver.PickFile(other)
                 d.Button3.PerformClick()
                 seen.Add(d.ProfileID.Text)
                 d.B_Close.PerformClick()

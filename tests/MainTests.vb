@@ -11,7 +11,6 @@ Public Class MainTests
     Private ReadOnly _dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     Private ReadOnly _texts As New List(Of String)
     Private _shown As Main
-    Private _desktop As String
 
     ''' <summary>The main window, shown on the thread that runs the test.</summary>
     Private ReadOnly Property _main As Main
@@ -33,7 +32,6 @@ Public Class MainTests
             f.Dispose()
         Next
         Directory.Delete(_dir, True)
-        If _desktop IsNot Nothing Then Directory.Delete(_desktop)
         SavePackages.RemoveDataFiles()
     End Sub
 
@@ -75,23 +73,6 @@ Public Class MainTests
         stopBoxes()
         Assert.Empty(boxes)
         Assert.True(_main.SaveToolStripMenuItem.Enabled)
-    End Sub
-
-    ''' <summary>Picks file in the next open-file dialog (which needs its start folder, Desktop, to exist).</summary>
-    Private Sub PickFile(ByVal file As String)
-        Dim desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        If Not Directory.Exists(desktop) Then _desktop = Directory.CreateDirectory(desktop).FullName
-        UiDriver.WhenShown(Function(f) f.GetType().Name = "DialogForm",
-                           Sub(f)
-                               Dim all As New List(Of Control)
-                               Dim walk As Action(Of Control) = Sub(c)
-                                                                    all.Add(c)
-                                                                    For Each child As Control In c.Controls : walk(child) : Next
-                                                                End Sub
-                               walk(f)
-                               all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = file
-                               all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                           End Sub)
     End Sub
 
     Private Function Save() As Byte()
@@ -204,12 +185,12 @@ Public Class MainTests
     Public Sub EncryptAndDecryptAppDatTurnTheChosenFile()
         Dim file = Path.Combine(_dir, "APP.DAT.bin")
         IO.File.WriteAllBytes(file, New Byte(&H200) {})
-        PickFile(file)
+        UiDriver.PickFile(file)
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.EncryptAPPDATToolStripMenuItem.PerformClick()
         Dim encrypted = IO.File.ReadAllBytes(file)
         Assert.Equal("DATABASE01", Text(encrypted, &H110, 10))
-        PickFile(file)
+        UiDriver.PickFile(file)
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.DecryptAPPDATToolStripMenuItem.PerformClick()
         Assert.Equal(encrypted, IO.File.ReadAllBytes(file))

@@ -21,9 +21,9 @@ Public Module SavePackages
 
     ''' <summary>
     ''' Writes a package at path with the title tag, holding plain, encrypted, as its inner file
-    ''' named like the package file (the name the program's ReplaceFile uses).
+    ''' named like the package file (the name the program's ReplaceFile uses) unless one is given.
     ''' </summary>
-    Public Sub WritePackage(ByVal path As String, ByVal tag As String, ByVal plain As Byte(), Optional ByVal header As Action(Of Byte()) = Nothing)
+    Public Sub WritePackage(ByVal path As String, ByVal tag As String, ByVal plain As Byte(), Optional ByVal header As Action(Of Byte()) = Nothing, Optional ByVal name As String = Nothing)
         Dim inner As String = path & ".inner"
         File.WriteAllBytes(inner, plain)
         Call New decrypter(inner, SaveKeys.Load(), "crypt").Encrypt(inner, "crypt")
@@ -33,7 +33,7 @@ Public Module SavePackages
         Put(head, 0, Ascii("CON "))
         Put(head, &H364, Ascii(tag))
         If header IsNot Nothing Then header(head)
-        Dim name As String = IO.Path.GetFileName(path)
+        If name Is Nothing Then name = IO.Path.GetFileName(path)
         File.WriteAllBytes(path, head.Concat(BE(1)).Concat(BE(name.Length)).Concat(Ascii(name)).Concat(BE(data.Length)).Concat(data).ToArray())
     End Sub
 

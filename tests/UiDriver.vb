@@ -55,6 +55,21 @@ Public Module UiDriver
                End Sub
     End Function
 
+    ''' <summary>
+    ''' Types file into the next file dialog and presses its Open or Save button (Cancel for
+    ''' Nothing). Mono's dialog starts in its last folder or else on the desktop (XDG_DESKTOP_DIR),
+    ''' which has to exist.
+    ''' </summary>
+    Public Sub PickFile(ByVal file As String)
+        If file IsNot Nothing Then Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", IO.Path.GetDirectoryName(file))
+        WhenShown(Function(f) f.GetType().Name = "DialogForm",
+                  Sub(f)
+                      Dim controls = f.Controls.Cast(Of Control)()
+                      If file IsNot Nothing Then controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                      controls.OfType(Of Button)().First(Function(b) If(file Is Nothing, b.Text = "Cancel", b.Text = "Open" OrElse b.Text = "Save")).PerformClick()
+                  End Sub)
+    End Sub
+
     ''' <summary>Lets the UI thread handle its messages until the condition holds or time runs out.</summary>
     Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
         Dim until As Date = Date.Now.AddSeconds(seconds)
