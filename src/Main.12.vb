@@ -115,9 +115,9 @@ Partial Public NotInheritable Class Main
 
 #Region "Write"
     ''' <summary>
-    ''' Runs on SlaveThread: writes the tabs back into save, encrypts it into the package and sends
-    ''' the package back where it came from. save is decrypted again afterwards, so a second Save
-    ''' starts from plain data.
+    ''' Runs on SlaveThread: writes the tabs back into save, puts an encrypted copy of it into the
+    ''' package and sends the package back where it came from. save itself stays plain, so a second
+    ''' Save starts from plain data.
     ''' </summary>
     Private Sub WriteSaveData()
         Try
@@ -144,12 +144,13 @@ Partial Public NotInheritable Class Main
                     WriteMonsterDataToSave()
                 End Sub))
 
-            Dim crypt As New decrypter(save, SaveKeys.Load(), "<key A>")
-            crypt.encrypt(save, "<key A>")
-            saveinfo.ReplaceFile(File.ReadAllBytes(save), SaveName)
+            Dim sealed As String = save & ".sealed"
+            File.Copy(save, sealed, True)
+            Dim crypt As New decrypter(sealed, SaveKeys.Load(), "<key A>")
+            crypt.encrypt(sealed, "<key A>")
+            saveinfo.ReplaceFile(File.ReadAllBytes(sealed), SaveName)
             saveinfo.Save()
-            crypt = New decrypter(save, SaveKeys.Load(), "<key A>")
-            crypt.decrypt(save, "<key A>")
+            File.Delete(sealed)
 
             If FTPLoaded Then
                 Me.Upload(FTPadress, "<ftp path 1>" & Storage & "<ftp path 2>" & Profile & "<ftp path 1>" & TitleId & "<ftp path 3>", SaveName, Username, Password)
