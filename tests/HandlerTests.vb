@@ -1,6 +1,7 @@
 Imports Final_Fantasy_XIII_2
 
-Public Class ItemHandlerTests
+''' <summary>The item tables (ItemHandler) and the monster list (MonsterHandler).</summary>
+Public Class HandlerTests
     Implements IDisposable
 
     Private ReadOnly _file As String = Path.GetTempFileName()
@@ -28,17 +29,6 @@ Public Class ItemHandlerTests
         Assert.Throws(Of InvalidOperationException)(Function() New ItemHandler(_file))
         File.WriteAllText(_file, "7583_A:Iron:Blade")
         Assert.Throws(Of InvalidOperationException)(Function() New ItemHandler(_file))
-    End Sub
-
-End Class
-
-Public Class MonsterHandlerTests
-    Implements IDisposable
-
-    Private ReadOnly _file As String = Path.GetTempFileName()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        File.Delete(_file)
     End Sub
 
     <Fact>
