@@ -300,7 +300,7 @@ Public NotInheritable Class FTPDialog
         End If
         My.Settings.FTPPassword = Pass.Text
         My.Settings.FTPUser = UserName.Text
-        My.Forms.Main.FTPadress = New String(CType("ftp://" & IP.Text & IIf(CheckBox1.Checked, "\", ""), Char()))
+        My.Forms.Main.FTPadress = New String(CType("ftp://" & IP.Text & IIf(CheckBox1.Checked, "/", ""), Char()))
         My.Forms.Main.Username = New String(UserName.Text.ToArray)
         My.Forms.Main.Password = New String(Pass.Text.ToArray)
         Application.DoEvents()

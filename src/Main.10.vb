@@ -120,9 +120,8 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
             For Each Item As ListViewItem In ListView01.Items
 
-                ' Every row is checked, including the selected one, so re-saving a row under its
-                ' current name is refused with a warning.
-                If Item.Text.Equals(CStr(ComboBox02.SelectedItem)) Then
+                ' The selected row itself may keep its name.
+                If Not Item.Selected AndAlso Item.Text.Equals(CStr(ComboBox02.SelectedItem)) Then
 
                     Dim result As DialogResult = MessageBox.Show("SM65", "WTF3", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 

@@ -81,7 +81,7 @@ Partial Public Class Main
         End If
         Dim item As ListViewItem
         For Each item In ListView02.Items
-            If item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
+            If Not item.Selected AndAlso item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
                 Dim result As DialogResult = MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             End If

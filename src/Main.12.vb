@@ -108,7 +108,7 @@ Partial Public NotInheritable Class Main
                     enable = True
                 End Sub))
         Catch ex As Exception
-            Me.Invoke(New MethodInvoker(Sub() MsgBox(ex.Message)))
+            Me.Invoke(New MethodInvoker(Sub() MsgBox(ex.GetBaseException().Message)))
         End Try
     End Sub
 #End Region
@@ -161,7 +161,7 @@ Partial Public NotInheritable Class Main
                 fol.GetFile(GetFileName(FilePath)).Rename(SaveName)
             End If
         Catch ex As Exception
-            Me.Invoke(New MethodInvoker(Sub() MsgBox(ex.Message)))
+            Me.Invoke(New MethodInvoker(Sub() MsgBox(ex.GetBaseException().Message)))
         End Try
         Me.Invoke(New MethodInvoker(
             Sub()

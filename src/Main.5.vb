@@ -67,8 +67,9 @@ Partial Public NotInheritable Class Main
                 ElseIf id.ToLower.StartsWith(StringTable.GetString(7613)) Then
                     ' Each record is 18 bytes, and ITEM counts only the records actually written,
                     ' so skipped or removed entries leave no gaps. The third written record lands
-                    ' at &H59540 + 2 * 18 = &H59564.
-                    writer.Position = &H59540 + ITEM * 18
+                    ' at &H59540 + 2 * 18 = &H59564; its code follows the marker byte, as
+                    ' LoadTextTable reads it.
+                    writer.Position = &H59540 + ITEM * 18 + 1
                     writer.WriteString(id)
                     writer.WriteHex(StringTable.GetString(14201))
                     writer.Position = &H4B170 + ITEM * 18
@@ -87,7 +88,7 @@ Partial Public NotInheritable Class Main
                 If lvi.ForeColor = Color.Red Then
                     lvi.Remove()
                 ElseIf code.ToLower.StartsWith(StringTable.GetString(7583)) Then
-                    writer.Position = &H5AAE8 + ITEM2 * 18
+                    writer.Position = &H5AAE8 + ITEM2 * 18 + 1
                     writer.WriteString(code)
                     writer.WriteHex(StringTable.GetString(14201))
                     writer.Position = &H4A80C + ITEM2 * 18

@@ -109,8 +109,9 @@ Partial Public NotInheritable Class Main
         If loc Is Nothing OrElse Not File.Exists(loc) OrElse FileLen(loc) = 0 Then Throw New Exception(StringTable.GetString(7517))
         Dim items As ItemHandler = ItemHandler.ReadItems(loc)
         Dim datLoc As New Writer(save, Endian.Big, 0, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
-        datLoc.Position = pos
-        datLoc.WriteInt32(18 * _currentIndex)
+        ' The entry count sits one byte before pos, where LoadEntries reads it.
+        datLoc.Position = pos - 1
+        datLoc.WriteInt32(ListView01.Items.Cast(Of ListViewItem)().Count(Function(i) i.ForeColor <> Color.Red))
         datLoc.Flush()
         For Each item As ListViewItem In ListView01.Items
             Application.DoEvents()
@@ -132,7 +133,7 @@ Partial Public NotInheritable Class Main
                 ' column. A name longer than 16 gives negative padding and moves the position
                 ' back.
                 datLoc.Position += padding
-                datLoc.WriteInt16(CShort(item.SubItems(1).Text))
+                datLoc.WriteInt16(If(item.SubItems(1).Text = "Unlimited", Short.MaxValue, CShort(item.SubItems(1).Text)))
                 item.ForeColor = Color.Black
             End If
         Next

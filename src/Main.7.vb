@@ -14,14 +14,10 @@ Partial Public Class Main
         Dim Mons As MonsterHandler
         Dim value1, value2, value3, value4, value5 As String
         If ListView02.Items.Count = 0 Then
-            ' Both header values are written whether or not any rows remain.
-            Monsters.Position = 322700
-            Monsters.WriteInt32(3600)
+            ' The header value is written whether or not any rows remain.
             Monsters.Position = 393984
             Monsters.WriteInt32(135600)
         Else
-            Monsters.Position = 322700
-            Monsters.WriteInt32(3600)
             Monsters.Position = 393984
             Monsters.WriteInt32(135600)
             I2 = 0
@@ -69,6 +65,9 @@ Partial Public Class Main
                 End If
             Next
         End If
+        ' The number of monsters kept goes where LoadMonsters reads it.
+        Monsters.Position = 322696
+        Monsters.Write(I2, Endian.Big)
         Monsters.Close()
         Monsters.Dispose(True, True)
 

@@ -21,7 +21,6 @@ Partial Public Class Main
             Magic = STFSReader.ReadString(4)
             STFSReader.Dispose(True, True)
             If Magic = "FFXX" Then
-                TitleId = Magic
                 ' "FFXX" saves are parsed by Read on a separate thread, so the form is not blocked
                 ' while it runs.
                 SlaveThread = New Thread(AddressOf Read)
@@ -31,7 +30,6 @@ Partial Public Class Main
                 ' "FFX2" saves are not parsed here. The form data is reset and the path is handed
                 ' to NewBoxFile instead.
                 ResetFileData()
-                TitleId = Magic
                 ItemCountForm.filepath = FilePath
                 StatusLabel.Text = ""
                 ItemCountForm.Show()

@@ -16,7 +16,7 @@ Partial Public NotInheritable Class Main
             ftpRequest.Credentials = New NetworkCredential(strUsername, strPassword)
             ftpRequest.KeepAlive = False
             ftpRequest.UseBinary = True
-            ftpRequest.Method = "<ftp method A>"
+            ftpRequest.Method = WebRequestMethods.Ftp.DeleteFile
 
             ' The passive-mode check reads the FTPadress field, not strServer, so it follows the
             ' form's setting whatever server is passed in.
@@ -34,7 +34,7 @@ Partial Public NotInheritable Class Main
             ftpRequest.Credentials = New NetworkCredential(strUsername, strPassword)
             ftpRequest.KeepAlive = False
             ftpRequest.UseBinary = True
-            ftpRequest.Method = "<ftp method B>"
+            ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
             If FTPadress.StartsWith("<address prefix>") Then
 
                 ftpRequest.UsePassive = False
@@ -87,7 +87,7 @@ Partial Public NotInheritable Class Main
 
         Dim ofd2 As New OpenFileDialog
         ofd2.Title = "<open title>"
-        ofd2.Filter = "<open filter>"
+        ofd2.Filter = "<open filter>|*.*"
         If ofd2.ShowDialog = DialogResult.OK Then
             ' Temporary data is cleared before FilePath is replaced by the newly chosen file.
             Me.CleanTMP()
@@ -211,7 +211,7 @@ Partial Public NotInheritable Class Main
 
 
             Dim crypt As decrypter = New decrypter(savefile, SaveKeys.Load(), "<key A>")
-            crypt.Decrypt(savefile, "<key B>")
+            crypt.Decrypt(savefile, "<key A>")
             MessageBox.Show("<decrypt done>", "<success title>", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
@@ -277,7 +277,7 @@ Partial Public NotInheritable Class Main
         If FilePath IsNot Nothing Then
             Me.CleanTMP()
         End If
-        FilePath = Dialogs.OpenDialog("<browse title>", "<browse filter>", "")
+        FilePath = Dialogs.OpenDialog("<browse title>", "<browse filter>|*.*", "")
         If FilePath Is Nothing Then
             Exit Sub
         End If

@@ -16,7 +16,7 @@ Namespace CLKsFATXLib
         Public Shared Function GetFATXDrives() As Drive()
             Dim paths As String = Environment.GetEnvironmentVariable("FATX_DRIVES")
             If String.IsNullOrEmpty(paths) Then Return New Drive() {}
-            Return paths.Split(Path.PathSeparator).Where(Function(p) Directory.Exists(p)).Select(Function(p, i) New Drive(p, i)).ToArray()
+            Return paths.Split(Path.PathSeparator).Where(Function(p) Directory.Exists(p) AndAlso Directory.EnumerateFileSystemEntries(p).Any()).Select(Function(p, i) New Drive(p, i)).ToArray()
         End Function
     End Class
 

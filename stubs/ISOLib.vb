@@ -18,14 +18,12 @@ Namespace ISOLib.CONPackage
         Public Const TableOffset As Integer = &HA000
 
         Private ReadOnly _path As String
-        Private ReadOnly _header As Byte()
         Private ReadOnly _files As New List(Of KeyValuePair(Of String, Byte()))
 
         Public Sub New(ByVal path As String)
             _path = path
             Dim data As Byte() = IO.File.ReadAllBytes(path)
             If data.Length < TableOffset + 4 OrElse Encoding.ASCII.GetString(data, 0, 4) <> "CON " Then Throw New InvalidDataException("Not a CON package")
-            _header = data.Take(TableOffset).ToArray()
             Dim pos As Integer = TableOffset
             Dim count As Integer = ReadInt32(data, pos)
             For i As Integer = 1 To count
@@ -53,10 +51,13 @@ Namespace ISOLib.CONPackage
             Return True
         End Function
 
-        ''' <summary>Rewrites the package and stores the SHA-1 of its contents in the header.</summary>
+        ''' <summary>
+        ''' Rewrites the package with the header as the file holds it now and stores the SHA-1 of its
+        ''' contents in the header.
+        ''' </summary>
         Public Function Save() As Boolean
             Using buffer As New MemoryStream()
-                buffer.Write(_header, 0, _header.Length)
+                buffer.Write(IO.File.ReadAllBytes(_path), 0, TableOffset)
                 WriteInt32(buffer, _files.Count)
                 For Each entry In _files
                     WriteInt32(buffer, entry.Key.Length)

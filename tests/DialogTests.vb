@@ -63,14 +63,23 @@ Public Class DialogTests
     Private Sub WaitForRead()
         Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled))
     End Sub
+
+    ''' <summary>File > Save, waiting for the worker; the message boxes it shows go to _texts.</summary>
+    Private Sub SaveAndWait()
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
+        _main.SaveToolStripMenuItem.PerformClick()
+        Assert.True(UiDriver.WaitFor(Function() _main.SaveToolStripMenuItem.Enabled AndAlso Not _main.SlaveThread.IsAlive))
+        stopBoxes()
+    End Sub
 #End Region
 
     <Fact>
-    Public Sub UsbListsDrivesProfilesAndSavesAndMainOpensTheChosenSave()
+    Public Sub UsbListsDrivesProfilesAndSavesAndMainOpensAndSavesTheChosenSave()
         Dim drive = Path.Combine(_dir, "drive")
+        Dim empty = Directory.CreateDirectory(Path.Combine(_dir, "empty")).FullName
         MakePackage(Path.Combine(drive, "Profile", "E0001", "TitleUpdate", _main.TitleId, "FFXIII-2", "SAVE0001"))
-        MakePackage(Path.Combine(drive, "<drive path 1>E0001<drive path 2>" & _main.TitleId & "<drive path 3>", "SAVE0001"))
-        Environment.SetEnvironmentVariable("FATX_DRIVES", drive)
+        Dim opened = MakePackage(Path.Combine(drive, "<drive path 1>E0001<drive path 2>" & _main.TitleId & "<drive path 3>", "SAVE0001"))
+        Environment.SetEnvironmentVariable("FATX_DRIVES", empty & Path.PathSeparator & drive)
         Dim seen As New List(Of String)
         ' The browser scans once while it loads; it is driven after that scan, as a user would.
         UiDriver.WhenShown(Function(f) TypeOf f Is Fatxplorer AndAlso CType(f, Fatxplorer).B_Scan.Enabled AndAlso CType(f, Fatxplorer).status.Text <> "",
@@ -89,6 +98,10 @@ Public Class DialogTests
         Assert.Equal({drive, "E0001|SAVE0001"}, seen)
         Assert.Equal({"E0001", "SAVE0001", _main.Temp}, {_main.Profile, _main.SaveName, _main.FilePath})
         Assert.Equal(1234D, _main.HP.Value)
+        _main.HP.Value = 4321
+        SaveAndWait()
+        Assert.Empty(_texts)
+        Assert.Equal(BE(4321), ReadPackage(opened).Skip(224409).Take(4))
 
         Global.Final_Fantasy_XIII_2.My.Forms.Fatxplorer.CloseDriveToolStripMenuItem.PerformClick()
         Assert.Equal(0D, _main.HP.Value)
@@ -96,10 +109,10 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub FtpListsStorageFoldersAndProfilesAndMainDownloadsTheChosenSave()
+    Public Sub FtpListsStorageFoldersAndProfilesAndMainDownloadsAndUploadsTheChosenSave()
         Dim root = Directory.CreateDirectory(Path.Combine(_dir, "ftp")).FullName
         MakePackage(Path.Combine(root, "Hdd1", "Content", _main.TitleId, "SAVE0001"))
-        MakePackage(Path.Combine(root, "<ftp path 1>Hdd1<ftp path 2>Content<ftp path 1>" & _main.TitleId & "<ftp path 3>SAVE0001"))
+        Dim remote = MakePackage(Path.Combine(root, "<ftp path 1>Hdd1<ftp path 2>Content<ftp path 1>" & _main.TitleId & "<ftp path 3>SAVE0001"))
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Dim port = CType(listener.LocalEndpoint, IPEndPoint).Port
@@ -118,7 +131,7 @@ Public Class DialogTests
                 Dim lists As New List(Of String)
                 UiDriver.WhenShown(Of FTPDialog)(
                     Sub(d)
-                        d.IP.Text = "127.0.0.1:" & port & "/"
+                        d.IP.Text = "127.0.0.1:" & port
                         d.UserName.Text = "fuser"
                         d.Pass.Text = "fpass"
                         d.Button1.PerformClick()
@@ -136,7 +149,12 @@ Public Class DialogTests
                 Assert.Equal({"Hdd1", "Content", "SAVE0001", _main.Temp}, {_main.Storage, _main.Profile, _main.SaveName, _main.FilePath})
                 Assert.Equal({"fuser", "fpass"}, {Global.Final_Fantasy_XIII_2.My.MySettings.Default.FTPUser, Global.Final_Fantasy_XIII_2.My.MySettings.Default.FTPPassword})
                 Assert.Equal(1234D, _main.HP.Value)
+                _main.HP.Value = 4321
+                SaveAndWait()
                 Assert.Empty(_texts)
+                Dim uploaded = Path.Combine(_dir, "SAVE0001")
+                IO.File.Copy(remote, uploaded)
+                Assert.Equal(BE(4321), ReadPackage(uploaded).Skip(224409).Take(4))
             Finally
                 server.Kill()
             End Try
@@ -145,7 +163,9 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ChangeSaveIdsEditsAndResignsThePackageSavesTheIconAndLoadsLocal()
-        _main.FilePath = MakePackage(Path.Combine(_dir, "SAVE0001"))
+        UiDriver.PickFile(MakePackage(Path.Combine(_dir, "SAVE0001")))
+        _main.LocalToolStripMenuItem.PerformClick()
+        WaitForRead()
         Dim other = MakePackage(Path.Combine(_dir, "other"), "E0000000AAAABBBB")
         Dim icon = Path.Combine(_dir, "icon.png")
         Dim seen As New List(Of String)
@@ -171,6 +191,7 @@ Public Class DialogTests
         Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
         _main.ChangeSaveIDsToolStripMenuItem.PerformClick()
         stopBoxes()
+        SaveAndWait()
         Assert.Equal({"4D530827|0102030405|E000000011112222|000102030405060708090A0B0C0D0E0F10111213",
                       "0000000000000000|E000000011112222", "E000000011112222", "True|E0000000CCCCDDDD", "E0000000AAAABBBB"}, seen)
         Dim package = IO.File.ReadAllBytes(_main.FilePath)
@@ -186,11 +207,8 @@ Public Class DialogTests
 
     <Fact>
     Public Sub Ps3StatButtonsToggleOkAppliesAndCancelCloses()
-        ' Local PS3 stops at its "<browse filter>" file filter, so the dialog is opened as the
-        ' handler opens it once a file is chosen.
         Dim file = Path.Combine(_dir, "ps3")
         IO.File.WriteAllBytes(file, New Byte(229999) {})
-        _main.FilePath = file
         Dim colors As New List(Of Color)
         UiDriver.WhenShown(Of Ps3)(
             Sub(d)
@@ -202,7 +220,9 @@ Public Class DialogTests
                 d.OkButton.PerformClick()
                 d.CancelButton.PerformClick()
             End Sub)
-        Assert.Equal(DialogResult.Cancel, Global.Final_Fantasy_XIII_2.My.Forms.Ps3.ShowDialog())
+        UiDriver.PickFile(file)
+        _main.LocalPs3ToolStripMenuItem.PerformClick()
+        Assert.Equal(DialogResult.Cancel, Global.Final_Fantasy_XIII_2.My.Forms.Ps3.DialogResult)
         Assert.Equal({Color.Blue, Color.CornflowerBlue}, colors)
         Assert.Equal({"|Done!"}, _texts)
         Assert.Equal(New Byte(229999) {}, IO.File.ReadAllBytes(file))

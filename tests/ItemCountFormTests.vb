@@ -167,7 +167,7 @@ Public Class ItemCountFormTests
 
     <Fact>
     Public Sub SaveFromADriveReplacesTheSaveInTheDriveFolder()
-        Dim folder = Path.Combine(_dir, "drive", "Content", "0000000000000000", "E000", "FFX2")
+        Dim folder = Path.Combine(_dir, "drive", "Content", "0000000000000000", "E000", MainWindow.TitleId)
         Directory.CreateDirectory(folder)
         File.WriteAllText(Path.Combine(folder, SaveName), "old")
         MainWindow.SelectedDrive = New CLKsFATXLib.Drive(Path.Combine(_dir, "drive"))

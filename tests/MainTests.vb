@@ -36,7 +36,7 @@ Public Class MainTests
     End Sub
 
 #Region "Helpers"
-    ''' <summary>A plain save: both characters' stats, one item, two equipment slots, one monster.</summary>
+    ''' <summary>A plain save: both characters' stats, one item, one slot in each equipment table, one monster.</summary>
     Private Shared Function MakeSave(Optional ByVal hp As Integer = 5000, Optional ByVal cp As Integer = 700) As Byte()
         Dim s(399999) As Byte
         Put(s, 224401, BE(cp)) : s(224405) = 200 : s(224406) = 200 : Put(s, 224409, BE(hp))
@@ -44,7 +44,7 @@ Public Class MainTests
         Put(s, 213745, BE(800)) : s(213749) = 100 : s(213750) = 100 : Put(s, 213753, BE(4000))
         Put(s, 213769, BE(900, 2)) : Put(s, 213781, BE(950, 2))
         Put(s, 303959, BE(1)) : Put(s, 303963, Ascii("it7549_01")) : Put(s, 303979, BE(5, 2))
-        Put(s, 365889, Ascii("7583_7549a")) : Put(s, 365907, Ascii("7613_7549b"))
+        Put(s, &H59541, Ascii("7613_7549b1")) : Put(s, &H5AAE9, Ascii("7583_7549a1"))
         Put(s, 322696, BE(1)) : Put(s, 322700, Ascii("m_goblin"))
         Put(s, 393984 + 650, BE(500)) : Put(s, 393984 + 654, BE(60)) : Put(s, 393984 + 658, BE(70)) : s(393984 + 665) = 25
         Return s
@@ -57,12 +57,10 @@ Public Class MainTests
         Return file
     End Function
 
-    ''' <summary>Sets the file as the open dialog would and runs the rest of the Local handler.</summary>
+    ''' <summary>Opens the file through File > Open > Local and its file dialog.</summary>
     Private Sub OpenLocal(ByVal file As String)
-        _main.CleanTMP()
-        _main.FilePath = file
-        _main.SaveName = New String(_main.ExtractSaveName(file))
-        _main.Work()
+        UiDriver.PickFile(file)
+        _main.LocalToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub OpenAndWait(ByVal file As String)
@@ -100,7 +98,7 @@ Public Class MainTests
         Assert.Equal({4000D, 800D, 100D, 900D, 950D}, {_main.HP2.Value, _main.CP2.Value, _main.cap2.Value, _main.Strengt2.Value, _main.Magic2.Value})
         Assert.Equal({"Herb|5"}, Rows(_main.ListView1))
         Assert.Equal({"Herb", "Tonic"}, _main.com_item.Items.Cast(Of String)())
-        Assert.Equal({"Blade|7650", "Ring|7620|7641"}, Rows(_main.ListView3))
+        Assert.Equal({"Ring|7620|7641", "Blade|7650"}, Rows(_main.ListView3))
         Assert.Equal({"Goblin|500|60|70|2.5"}, Rows(_main.ListView2))
         Assert.Equal({"Goblin", "Flan", "Behemoth"}, _main.ComboBox2.Items.Cast(Of String)())
     End Sub
@@ -121,7 +119,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub AddedAndEditedItemsAreWrittenToTheSave()
+    Public Sub AddedEditedAndResetItemsAreWrittenWhereTheyAreRead()
         OpenAndWait(MakePackage("FFXX", MakeSave()))
         _main.TabControl1.SelectedTab = _main.TabPage2
         _main.ListView1.Items(0).Selected = True
@@ -135,11 +133,15 @@ Public Class MainTests
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.Button16.PerformClick()
         Dim s = IO.File.ReadAllBytes(_main.save)
-        Assert.Equal({"it7549_02", "it7549_01"}, {Text(s, 303964, 16), Text(s, 303982, 16)})
-        Assert.Equal(New Byte() {9, 7}, {s(303981), s(303999)})
+        Assert.Equal(BE(2), s.Skip(303959).Take(4))
+        Assert.Equal({"it7549_02", "it7549_01"}, {Text(s, 303963, 16), Text(s, 303981, 16)})
+        Assert.Equal(New Byte() {9, 7}, {s(303980), s(303998)})
         Assert.Equal({"SM3|SM12"}, _texts)
         _main.Button14.PerformClick()
         Assert.Equal({"Tonic|Unlimited", "Herb|Unlimited"}, Rows(_main.ListView1))
+        UiDriver.AnswerMessageBox(DialogResult.OK)
+        _main.Button16.PerformClick()
+        Assert.Equal(BE(Short.MaxValue, 2), IO.File.ReadAllBytes(_main.save).Skip(303979).Take(2))
     End Sub
 
     <Fact>
@@ -150,35 +152,49 @@ Public Class MainTests
         _main.ComboBox2.SelectedItem = "Flan"
         _main.NumericUpDown1.Value = 1234
         _main.Button17.PerformClick()
-        _main.ListView2.Items(1).Selected = True
+        _main.ListView2.Items(0).Selected = True
         _main.ComboBox2.SelectedItem = "Behemoth"
         _main.Button18.PerformClick()
-        Assert.Equal({"Goblin|500|60|70|2.5", "Behemoth|1234|999|999|1"}, Rows(_main.ListView2))
+        Assert.Equal({"Behemoth|500|60|70|2.5", "Flan|1234|999|999|1"}, Rows(_main.ListView2))
         Save()
         Dim s = ReadPackage(file)
-        Assert.Equal({"m_goblin", "m_behm"}, {Text(s, 322700, 8), Text(s, 322718, 8)})
-        Assert.Equal({"gobl", "behm"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
+        Assert.Equal(BE(2), s.Skip(322696).Take(4))
+        Assert.Equal({"m_behm", "m_flan"}, {Text(s, 322700, 18), Text(s, 322718, 18)})
+        Assert.Equal({"behm", "flan"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
         Assert.Equal(BE(1234), s.Skip(393984 + 678 + 650).Take(4))
         _main.Button19.PerformClick()
         Assert.Equal(3, _main.ListView2.Items.Count)
     End Sub
 
+    ''' <summary>
+    ''' Stats, a row whose count alone is edited, an added item and monster and the equipment come
+    ''' back when the saved package is opened again; a second Save starts from the plain save.
+    ''' </summary>
     <Fact>
-    Public Sub SaveWritesStatsAndEquipmentBackEncryptedIntoThePackage()
+    Public Sub SavedPackageOpensAgainWithItsEdits()
         Dim file = MakePackage("FFXX", MakeSave())
         OpenAndWait(file)
         _main.HP2.Value = 999999
         _main.Strengt.Value = 1234
         _main.cap2.Value = 42
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
+        _main.TabControl1.SelectedTab = _main.TabPage2
+        _main.ListView1.Items(0).Selected = True
+        _main.itemvalue.Value = 7
+        _main.Button13.PerformClick()
+        _main.com_item.SelectedItem = "Tonic"
+        _main.Button12.PerformClick()
+        _main.TabControl1.SelectedTab = _main.TabPage3
+        _main.ComboBox2.SelectedItem = "Flan"
+        _main.Button17.PerformClick()
+        stopBoxes()
         Save()
-        Dim s = ReadPackage(file)
-        Assert.Equal(BE(999999), s.Skip(213753).Take(4))
-        Assert.Equal(BE(1234, 2), s.Skip(224425).Take(2))
-        Assert.Equal(New Byte() {42, 42}, s.Skip(213749).Take(2))
-        Assert.Equal(BE(700), s.Skip(224401).Take(4))
-        Assert.Equal({"7613_7549b", "7583_7549a"}, {Text(s, &H59540, 10), Text(s, &H5AAE8, 10)})
         Save()
-        Assert.Equal(BE(999999), ReadPackage(file).Skip(213753).Take(4))
+        OpenAndWait(file)
+        Assert.Equal({999999D, 1234D, 42D}, {_main.HP2.Value, _main.Strengt.Value, _main.cap2.Value})
+        Assert.Equal({"Herb|7", "Tonic|7"}, Rows(_main.ListView1))
+        Assert.Equal({"Goblin|500|60|70|2.5", "Flan|9999|999|999|1"}, Rows(_main.ListView2))
+        Assert.Equal({"Ring|7620|7641", "Blade|7650"}, Rows(_main.ListView3))
     End Sub
 
     <Fact>
@@ -193,9 +209,8 @@ Public Class MainTests
         UiDriver.PickFile(file)
         UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
         _main.DecryptAPPDATToolStripMenuItem.PerformClick()
-        Assert.Equal(encrypted, IO.File.ReadAllBytes(file))
-        Assert.Equal("<success title>|<encrypt done>", _texts(0))
-        Assert.StartsWith("<error title>|", _texts(1))
+        Assert.Equal(New Byte(&H200) {}, IO.File.ReadAllBytes(file))
+        Assert.Equal({"<success title>|<encrypt done>", "<success title>|<decrypt done>"}, _texts)
     End Sub
 
     <Fact>
@@ -218,7 +233,7 @@ Public Class MainTests
     <Fact>
     Public Sub ValidateStfsReadsFfxxSendsFfx2OnAndRefusesTheRest()
         OpenAndWait(MakePackage("FFXX", MakeSave(), "A"))
-        Assert.Equal("FFXX", _main.TitleId)
+        Assert.Equal("1370", _main.TitleId)
 
         Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
         OpenLocal(MakePackage("FFX2", MakeSave(), "B"))
@@ -245,6 +260,16 @@ Public Class MainTests
     Public Sub ValuesReadFromASaveAreClampedToTheirBoxes()
         OpenAndWait(MakePackage("FFXX", MakeSave(hp:=2000000, cp:=-5)))
         Assert.Equal({999999D, 0D}, {_main.HP.Value, _main.CP.Value})
+    End Sub
+
+    <Fact>
+    Public Sub AnErrorWhileReadingShowsItsOwnMessage()
+        Dim s = MakeSave()
+        s(&H59541 + 10) = 1
+        UiDriver.AnswerMessageBox(DialogResult.OK, _texts)
+        OpenLocal(MakePackage("FFXX", s))
+        Assert.True(UiDriver.WaitFor(Function() _texts.Any()))
+        Assert.EndsWith("|Value cannot be null.", _texts.Single())
     End Sub
 #End Region
 
