@@ -202,7 +202,9 @@ Public NotInheritable Class Functions
             If SourceArrays(I) Is Nothing OrElse SourceArrays(I).Length = 0 Then
                 Continue For
             Else
-                Array.Resize(Of Object)(TargetArray, TargetArray.Length + SourceArrays(I).Length)
+                Dim Grown As Array = Array.CreateInstance(TargetArray.GetType().GetElementType(), TargetArray.Length + SourceArrays(I).Length)
+                Array.Copy(TargetArray, Grown, TargetArray.Length)
+                TargetArray = Grown
                 ' The copy starts at the old end of the target, which is the new length minus the
                 ' source length. Example: target {1, 2} with sources {3} and {4, 5} becomes {1, 2,
                 ' 3, 4, 5}.
@@ -316,7 +318,7 @@ Public NotInheritable Class Functions
     ''' </summary>
     ''' <param name="Hex"></param>
     Public Shared Function IsValidHex(ByVal Hex As String) As Boolean
-        Return New Regex("[^a-f0-9]", RegexOptions.IgnoreCase).IsMatch(Hex)
+        Return Not New Regex("[^a-f0-9]", RegexOptions.IgnoreCase).IsMatch(Hex)
     End Function
 
     ''' <summary>
@@ -324,7 +326,7 @@ Public NotInheritable Class Functions
     ''' </summary>
     ''' <param name="Unicode"></param>
     Public Shared Function IsValidUnicode(ByVal Unicode As String) As Boolean
-        Return New Regex("[^0-9A-F]", RegexOptions.IgnoreCase).IsMatch(Unicode)
+        Return Not New Regex("[^0-9A-F]", RegexOptions.IgnoreCase).IsMatch(Unicode)
     End Function
 
     ''' <summary>
@@ -332,7 +334,7 @@ Public NotInheritable Class Functions
     ''' </summary>
     ''' <param name="Numeric"></param>
     Public Shared Function IsValidNumeric(ByVal Numeric As Long) As Boolean
-        Return New Regex("[^0-9]", RegexOptions.IgnoreCase).IsMatch(Numeric.ToString())
+        Return Not New Regex("[^0-9]", RegexOptions.IgnoreCase).IsMatch(Numeric.ToString())
     End Function
 
     ''' <summary>
@@ -340,7 +342,7 @@ Public NotInheritable Class Functions
     ''' </summary>
     ''' <param name="String"></param>
     Public Shared Function IsValidASCII(ByVal [String] As String) As Boolean
-        Return New Regex("[^ -~]", RegexOptions.IgnoreCase).IsMatch([String])
+        Return Not New Regex("[^ -~]", RegexOptions.IgnoreCase).IsMatch([String])
     End Function
 
     ''' <summary>
@@ -348,7 +350,7 @@ Public NotInheritable Class Functions
     ''' </summary>
     ''' <param name="BitString"></param>
     Public Shared Function IsValidBitString(ByVal BitString As String) As Boolean
-        Return New Regex("[^0-1]").IsMatch(BitString)
+        Return Not New Regex("[^0-1]").IsMatch(BitString)
     End Function
 
 #Region "Rounding Data Functions"
@@ -523,7 +525,7 @@ Public NotInheritable Class Functions
     Public Shared Function PowMax(ByVal Bits As Integer, Optional ByVal Signed As Boolean = True) As Object
         ' Signed values keep one bit for the sign. Example: Bits 8 gives 127 signed and 255
         ' unsigned. Signed results come back as Long, unsigned ones as ULong.
-        Dim Value As Object = Math.Round(2 ^ IIf(Signed, Bits - 1, Bits) - 1, 1)
+        Dim Value As ULong = If(Signed, CULng(Long.MaxValue), ULong.MaxValue) >> (64 - Bits)
 
         If Signed Then
             Return CLng(Value)

@@ -15,6 +15,7 @@ Public Class CompressionTests
         End Using
         Assert.Equal(_plain, framework.ToArray())
         Assert.Equal(_plain, New Compression.GZip().TransformBlock(packed, Compression.Mode.Decompress))
+        Assert.Equal(_plain.Skip(5).Take(5), New Compression.GZip().TransformBlock(New Compression.GZip().TransformBlock(_plain, 5UI, 10UI, Compression.Mode.Compress), Compression.Mode.Decompress))
     End Sub
 
     <Fact>
@@ -27,6 +28,7 @@ Public Class CompressionTests
         End Using
         Assert.Equal(_plain, framework.ToArray())
         Assert.Equal(_plain, New Compression.Deflate().TransformBlock(packed, Compression.Mode.Decompress))
+        Assert.Equal(_plain.Skip(5).Take(5), New Compression.Deflate().TransformBlock(New Compression.Deflate().TransformBlock(_plain, 5UI, 10UI, Compression.Mode.Compress), Compression.Mode.Decompress))
     End Sub
 
 End Class

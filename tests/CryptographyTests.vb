@@ -14,7 +14,7 @@ Public Class KeyedHashTests
 
     <Fact>
     Public Sub EachKeyedHashMatchesTheFrameworkInOneGoAndBlockByBlock()
-        Dim data As Byte() = Text.Encoding.ASCII.GetBytes("SAVEDATA-BLOCK-0001")
+        Dim data As Byte() = Text.Encoding.ASCII.GetBytes(String.Concat(Enumerable.Repeat("SAVEDATA-BLOCK-0001", 8)))
         Dim cases As New List(Of Tuple(Of Object, KeyedHashAlgorithm)) From {
             Tuple.Create(Of Object, KeyedHashAlgorithm)(New Algorithms.HMACSHA1(Key(20)), New HMACSHA1(Key(20))),
             Tuple.Create(Of Object, KeyedHashAlgorithm)(New Algorithms.HMACMD5(Key(16)), New HMACMD5(Key(16))),
@@ -25,9 +25,10 @@ Public Class KeyedHashTests
             Tuple.Create(Of Object, KeyedHashAlgorithm)(New Algorithms.MACTripleDES(Key(24)), New MACTripleDES(Key(24)))}
         For Each c In cases
             Dim expected As Byte() = c.Item2.ComputeHash(data)
+            c.Item1.TransformBlock(data, 70UI)
+            Assert.Equal(expected, c.Item1.TransformFinalBlock(data, 70UI, CUInt(data.Length - 70)))
+            Assert.Equal(expected, c.Item1.GetHashBytes)
             Assert.Equal(expected, c.Item1.Compute(data))
-            c.Item1.TransformBlock(data, 8UI)
-            Assert.Equal(expected, c.Item1.TransformFinalBlock(data, 8UI, CUInt(data.Length - 8)))
         Next
         Assert.ThrowsAny(Of Exception)(Function() New Algorithms.HMACSHA2(Key(31)))
         Assert.ThrowsAny(Of Exception)(Function() New Algorithms.MACTripleDES(Key(20)))
@@ -46,6 +47,8 @@ Public Class CipherTests
         Assert.Equal(48, sealed.Length)
         Assert.Equal(_plain, first.TransformFinalBlock(sealed, Mode.Decrypt))
         Assert.Equal(_plain, New Encryption.AES(first.Key, first.InitializationVector).TransformFinalBlock(sealed, Mode.Decrypt))
+        Dim pieces As New Encryption.AES(first.Key, first.InitializationVector)
+        Assert.Equal(_plain, pieces.TransformBlock(sealed, 0UI, 16UI, Mode.Decrypt).Concat(pieces.TransformBlock(sealed, 16UI, 16UI, Mode.Decrypt)).Concat(pieces.TransformFinalBlock(sealed, 32UI, 16UI, Mode.Decrypt)))
     End Sub
 
     <Fact>
@@ -64,6 +67,8 @@ Public Class CipherTests
         Assert.NotEqual(_plain, sealed)
         Assert.Equal(_plain, New RC4(key).Decrypt(sealed))
         Assert.ThrowsAny(Of Exception)(Function() New RC4(New Byte(256) {}))
+        ' The published RC4 vector for key "Key" and text "Plaintext", between bytes left as they are.
+        Assert.Equal("3C3CBBF316E8D940AF0AD33E3E", BitConverter.ToString(New RC4(Text.Encoding.ASCII.GetBytes("Key")).Encrypt(Text.Encoding.ASCII.GetBytes("<<Plaintext>>"), 2, 9)).Replace("-", ""))
     End Sub
 
 End Class
@@ -72,6 +77,7 @@ Public Class SignerTests
 
     Private ReadOnly _data As Byte() = Text.Encoding.ASCII.GetBytes("profile 0123456789ABCDEF")
     Private ReadOnly _hash As Byte() = SHA1.Create().ComputeHash(_data)
+    Private ReadOnly _framedHash As Byte() = New Byte() {7}.Concat(_hash).Concat(New Byte() {7}).ToArray()
 
     <Fact>
     Public Sub Pkcs1SignsWithANewKeyAndThePublicKeyAloneVerifies()
@@ -81,7 +87,7 @@ Public Class SignerTests
         Assert.True(verifier.PublicKeyOnly)
         Assert.True(verifier.VerifyData(_data, signer.SignData(_data)))
         Assert.False(verifier.VerifyData(Text.Encoding.ASCII.GetBytes("profile 0123456789ABCDEE"), signer.SignData(_data)))
-        Assert.True(verifier.VerifyHash(_hash, signer.SignHash(_hash, 0UI, 20UI)))
+        Assert.True(verifier.VerifyHash(_hash, signer.SignHash(_framedHash, 1UI, 20UI)))
         Assert.True(verifier.ValidateSignature(_hash, signer.GenerateSignature(_hash)))
     End Sub
 
@@ -94,7 +100,7 @@ Public Class SignerTests
         Assert.True(verifier.PublicKeyOnly)
         Assert.True(verifier.VerifyData(_data, signer.SignData(_data)))
         Assert.False(verifier.VerifyData(Text.Encoding.ASCII.GetBytes("profile 0123456789ABCDEE"), signer.SignData(_data)))
-        Assert.True(verifier.VerifyHash(_hash, signer.SignHash(_hash, 0UI, 20UI)))
+        Assert.True(verifier.VerifyHash(_hash, signer.SignHash(_framedHash, 1UI, 20UI)))
         Assert.True(verifier.ValidateSignature(_hash, signer.GenerateSignature(_hash)))
     End Sub
 

@@ -38,20 +38,20 @@ Public Class FunctionsTests
         Assert.False(Functions.IsValidXboxString("New Game"))
         Assert.False(Functions.IsValidXboxString(""))
         Assert.Equal(8, Functions.LenB("SAVE"))
-        ' The IsValid checks answer True when the text holds a character outside their set.
-        Assert.Equal({False, True}, {Functions.IsValidHex("0aF9"), Functions.IsValidHex("0aG9")})
-        Assert.Equal({False, True}, {Functions.IsValidUnicode("00E9"), Functions.IsValidUnicode("00 E9")})
-        Assert.Equal({False, True}, {Functions.IsValidNumeric(120), Functions.IsValidNumeric(-120)})
-        Assert.Equal({False, True}, {Functions.IsValidASCII("Gil ~ 99"), Functions.IsValidASCII("Gil" & vbTab)})
-        Assert.Equal({False, True}, {Functions.IsValidBitString("0110"), Functions.IsValidBitString("0120")})
+        ' The IsValid checks answer True when every character of the text is in their set.
+        Assert.Equal({True, False}, {Functions.IsValidHex("0aF9"), Functions.IsValidHex("0aG9")})
+        Assert.Equal({True, False}, {Functions.IsValidUnicode("00E9"), Functions.IsValidUnicode("00 E9")})
+        Assert.Equal({True, False}, {Functions.IsValidNumeric(120), Functions.IsValidNumeric(-120)})
+        Assert.Equal({True, False}, {Functions.IsValidASCII("Gil ~ 99"), Functions.IsValidASCII("Gil" & vbTab)})
+        Assert.Equal({True, False}, {Functions.IsValidBitString("0110"), Functions.IsValidBitString("0120")})
     End Sub
 
     <Fact>
     Public Sub ArraysAreJoinedAndReversed()
-        Dim target As Array = New Object() {1, 2}
-        Functions.CombineArrays(target, New Object() {3}, Nothing, New Object() {4, 5})
-        Assert.Equal(New Object() {1, 2, 3, 4, 5}, DirectCast(target, Object()))
-        Dim source As Array = New Object() {6}
+        Dim target As Array = New Byte() {1, 2}
+        Functions.CombineArrays(target, New Byte() {3}, Nothing, New Byte() {4, 5})
+        Assert.Equal(New Byte() {1, 2, 3, 4, 5}, DirectCast(target, Byte()))
+        Dim source As Array = New Byte() {6}
         Functions.CombineArrays(target, source)
         Assert.Equal(6, target.Length)
         Dim value As Byte() = {&H12, &H34, &H56, &H78}
@@ -75,7 +75,7 @@ Public Class FunctionsTests
         Assert.Equal("1.5:1", Functions.GetRatio(3, 2))
         Assert.Equal("33.33%", Functions.GetPercentage(1, 3, 2))
         Assert.Equal({2L, 5L}, {Functions.GetSmallerNumber(5, 2), Functions.GetLargerNumber(2, 5)})
-        Assert.Equal({-128L, 127L, 255UL, 0}, {Functions.PowMin(8), Functions.PowMax(8), Functions.PowMax(8, False), Functions.PowMin(8, False)})
+        Assert.Equal({-128L, 127L, 255UL, 0, Long.MaxValue}, {Functions.PowMin(8), Functions.PowMax(8), Functions.PowMax(8, False), Functions.PowMin(8, False), Functions.PowMax(64)})
     End Sub
 
     <Fact>

@@ -10,8 +10,7 @@ Public NotInheritable Class HMACSHA2
     Private M_Hash As Byte()
     Public Sub New()
         M_HMAC = New HMACSHA256
-        ' TransformBlock copies its input segment into this 32-byte buffer, so Length passed there
-        ' must not exceed 32.
+        ' GetHashBytes returns these 32 zero bytes until a hash is computed.
         M_Hash = New Byte(31) {}
     End Sub
     Public Sub New(ByVal Key As Byte())
@@ -52,7 +51,7 @@ Public NotInheritable Class HMACSHA2
     ''' throws OverflowException for Index or Length above Integer.MaxValue.
     ''' </summary>
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32)
-        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Hash, 0)
+        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), Nothing, 0)
         'Transform the supplied buffer.
     End Sub
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Length As UInt32)
@@ -68,7 +67,8 @@ Public NotInheritable Class HMACSHA2
         ' Ends the running computation started by TransformBlock; the next TransformBlock starts a
         ' new one.
         M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
-        Return M_HMAC.Hash
+        M_Hash = M_HMAC.Hash
+        Return M_Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -82,7 +82,8 @@ Public NotInheritable Class HMACSHA2
     Public Function Compute(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
         ' One-shot computation over Buffer(Index) to Buffer(Index + Length - 1); e.g. Index 4,
         ' Length 10 hashes bytes 4 to 13.
-        Return M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        M_Hash = M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        Return M_Hash
         'Compute the hash for the supplied buffer and return it.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -114,7 +115,7 @@ Public NotInheritable Class HMACSHA3
     Private M_Hash As Byte()
     Public Sub New()
         M_HMAC = New HMACSHA384
-        ' TransformBlock copies its input segment here, so Length there must not exceed 48.
+        ' GetHashBytes returns these 48 zero bytes until a hash is computed.
         M_Hash = New Byte(47) {}
     End Sub
     Public Sub New(ByVal Key As Byte())
@@ -146,7 +147,7 @@ Public NotInheritable Class HMACSHA3
         End Get
     End Property
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32)
-        M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Hash, 0)
+        M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), Nothing, 0)
         'Transform the supplied buffer.
     End Sub
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Length As UInt32)
@@ -159,7 +160,8 @@ Public NotInheritable Class HMACSHA3
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
         M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
-        Return M_HMAC.Hash
+        M_Hash = M_HMAC.Hash
+        Return M_Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -171,7 +173,8 @@ Public NotInheritable Class HMACSHA3
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        M_Hash = M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        Return M_Hash
         'Compute the hash for the supplied buffer and return it.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -202,7 +205,7 @@ Public NotInheritable Class HMACSHA5
     Private M_Hash As Byte()
     Public Sub New()
         M_HMAC = New HMACSHA512
-        ' TransformBlock copies its input segment here, so Length there must not exceed 64.
+        ' GetHashBytes returns these 64 zero bytes until a hash is computed.
         M_Hash = New Byte(63) {}
     End Sub
     Public Sub New(ByVal Key As Byte())
@@ -234,7 +237,7 @@ Public NotInheritable Class HMACSHA5
         End Get
     End Property
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32)
-        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Hash, 0)
+        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), Nothing, 0)
         'Transform the supplied buffer.
     End Sub
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Length As UInt32)
@@ -247,7 +250,8 @@ Public NotInheritable Class HMACSHA5
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
         M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
-        Return M_HMAC.Hash
+        M_Hash = M_HMAC.Hash
+        Return M_Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -259,7 +263,8 @@ Public NotInheritable Class HMACSHA5
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        M_Hash = M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        Return M_Hash
         'Compute the hash for the supplied buffer and return it.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -290,7 +295,7 @@ Public NotInheritable Class HMACRIPEMD160
     Private M_Hash As Byte()
     Public Sub New()
         M_HMAC = New System.Security.Cryptography.HMACRIPEMD160
-        ' TransformBlock copies its input segment here, so Length there must not exceed 20.
+        ' GetHashBytes returns these 20 zero bytes until a hash is computed.
         M_Hash = New Byte(19) {}
     End Sub
     Public Sub New(ByVal Key As Byte())
@@ -322,7 +327,7 @@ Public NotInheritable Class HMACRIPEMD160
         End Get
     End Property
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32)
-        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Hash, 0)
+        Dim e As Integer = M_HMAC.TransformBlock(Buffer, CInt(Index), CInt(Length), Nothing, 0)
         'Transform the supplied buffer.
     End Sub
     Public Sub TransformBlock(ByVal Buffer As Byte(), ByVal Length As UInt32)
@@ -335,7 +340,8 @@ Public NotInheritable Class HMACRIPEMD160
     End Sub
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
         M_HMAC.TransformFinalBlock(Buffer, CInt(Index), CInt(Length))
-        Return M_HMAC.Hash
+        M_Hash = M_HMAC.Hash
+        Return M_Hash
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function TransformFinalBlock(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()
@@ -347,7 +353,8 @@ Public NotInheritable Class HMACRIPEMD160
         'Transform the final block in the supplied buffer and return the hash.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32) As Byte()
-        Return M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        M_Hash = M_HMAC.ComputeHash(Buffer, CInt(Index), CInt(Length))
+        Return M_Hash
         'Compute the hash for the supplied buffer and return it.
     End Function
     Public Function Compute(ByVal Buffer As Byte(), ByVal Length As UInt32) As Byte()

@@ -70,7 +70,7 @@ Namespace Algorithms
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger)
             ' Convert.ToInt32 throws OverflowException for any value above Int32.MaxValue, e.g.
             ' Length 3000000000, before the library is called.
-            Dim x As Integer = csp.TransformBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length), hashBytes, 0)
+            Dim x As Integer = csp.TransformBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length), Nothing, 0)
         End Sub
 
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Length As UInteger)
@@ -86,7 +86,8 @@ Namespace Algorithms
 #Region "TransformFinalBlock Routine"
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
             csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
-            Return csp.Hash
+            hashBytes = csp.Hash
+            Return hashBytes
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -101,7 +102,8 @@ Namespace Algorithms
 #Region "Compute Routine"
         Public Function Compute(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
             ' ComputeHash hashes the given range in one call and returns a new array.
-            Return csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            hashBytes = csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return hashBytes
         End Function
 
         Public Function Compute(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -198,7 +200,7 @@ Namespace Algorithms
 
 #Region "TransformBlock Routine"
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger)
-            csp.TransformBlock(Buffer, Index, Length, hashBytes, 0)
+            csp.TransformBlock(Buffer, Index, Length, Nothing, 0)
         End Sub
 
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Length As UInteger)
@@ -214,7 +216,8 @@ Namespace Algorithms
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
             ' Values above Int32.MaxValue throw OverflowException in Convert.ToInt32.
             csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
-            Return csp.Hash
+            hashBytes = csp.Hash
+            Return hashBytes
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -228,7 +231,8 @@ Namespace Algorithms
 
 #Region "Compute Routine"
         Public Function Compute(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
-            Return csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            hashBytes = csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return hashBytes
         End Function
 
         Public Function Compute(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -319,7 +323,7 @@ Namespace Algorithms
 #Region "TransformBlock Routine"
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger)
             ' Convert.ToInt32 throws OverflowException for values above Int32.MaxValue.
-            Dim x As Integer = csp.TransformBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length), hashBytes, 0)
+            Dim x As Integer = csp.TransformBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length), Nothing, 0)
         End Sub
 
         Public Sub TransformBlock(ByVal Buffer() As Byte, ByVal Length As UInteger)
@@ -334,7 +338,8 @@ Namespace Algorithms
 #Region "TransformFinalBlock Routine"
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
             csp.TransformFinalBlock(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
-            Return csp.Hash
+            hashBytes = csp.Hash
+            Return hashBytes
         End Function
 
         Public Function TransformFinalBlock(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()
@@ -348,7 +353,8 @@ Namespace Algorithms
 
 #Region "Compute Routine"
         Public Function Compute(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger) As Byte()
-            Return csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            hashBytes = csp.ComputeHash(Buffer, Convert.ToInt32(Index), Convert.ToInt32(Length))
+            Return hashBytes
         End Function
 
         Public Function Compute(ByVal Buffer() As Byte, ByVal Length As UInteger) As Byte()

@@ -27,6 +27,7 @@ Namespace Compression
   Public Function TransformBlock(ByVal Buffer() As Byte, ByVal Index As UInteger, ByVal Length As UInteger, ByVal Mode As Mode) As Byte()
    If (Buffer Is Nothing) Then Return Nothing
    Dim InStream As System.IO.MemoryStream = New System.IO.MemoryStream(Buffer)
+   InStream.Position = Index
    Dim OutStream As System.IO.MemoryStream = New System.IO.MemoryStream()
    If (Mode = Compression.Mode.Compress) Then
     Me.BufferStream = New DeflateStream(OutStream, CompressionMode.Compress, True)

@@ -74,15 +74,17 @@ Public NotInheritable Class AES
         End Set
     End Property
     Public Function TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32, ByVal Mode As Mode) As Byte()
-        ' With Index 0 and Length 32 this allocates 32 bytes. Length should be a multiple of the
-        ' 16-byte AES block.
-        M_Buffer = New Byte(CInt((Length - Index) - 1)) {}
+        ' Length 32 allocates 32 bytes. Length should be a multiple of the 16-byte AES block. The
+        ' decryptor may write fewer bytes than Length, so the result is cut to the bytes written.
+        M_Buffer = New Byte(CInt(Length) - 1) {}
+        Dim Written As Integer
         ' Only Mode.Decrypt selects the decryptor; every other value encrypts.
         If Mode = Mode.Decrypt Then
-            M_DecryptionTransform.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Buffer, 0)
+            Written = M_DecryptionTransform.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Buffer, 0)
         Else
-            M_EncryptionTransform.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Buffer, 0)
+            Written = M_EncryptionTransform.TransformBlock(Buffer, CInt(Index), CInt(Length), M_Buffer, 0)
         End If
+        Array.Resize(Of Byte)(M_Buffer, Written)
         Return M_Buffer
     End Function
     Public Function TransformBlock(ByVal Buffer As Byte(), ByVal Length As UInt32, ByVal Mode As Mode) As Byte()

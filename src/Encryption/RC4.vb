@@ -55,10 +55,11 @@ Public NotInheritable Class RC4
 			state(tmp2) = i
 			Index += 1
 		Loop Until Index > 255
-		' Keystream indices continue from the final key-schedule index. Changing this start
-		' changes every output byte, so existing ciphertext would no longer decrypt.
-		tmp = tmp2
-		For Index = 0 To e.Length - 1
+		' Keystream indices start again from 0 after the key schedule, and the keystream is
+		' applied to the l bytes from index k.
+		tmp = 0
+		tmp2 = 0
+		For Index = k To k + l - 1
 			tmp = (tmp + 1) Mod 256
 			tmp2 = CInt(tmp2 + state(tmp)) Mod 256
 			i = state(tmp)

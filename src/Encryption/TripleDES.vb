@@ -111,17 +111,19 @@ Public NotInheritable Class TripleDES
     ''' <param name="Mode">The mode for operation of the TripleDES key.</param>
     ''' <returns>The buffer with the data converted.</returns>
     Public Function TransformBlock(Buffer As Byte(), Index As UInteger, Length As UInteger, Mode As Final_Fantasy_XIII_2.Encryption.Mode) As Byte()
-        ' The result holds Length minus Index bytes, so Index 0 and Length 16 give 16 bytes. The
-        ' subtraction is checked, so an Index above Length throws an OverflowException.
-        BufferReturnValue = New Byte(CInt(Length - Index) - 1) {}
+        ' The result holds the bytes the transform wrote, at most Length. The decryptor may keep
+        ' back the last block it was given until the next call.
+        BufferReturnValue = New Byte(CInt(Length) - 1) {}
+        Dim Written As Integer
         If Mode = Final_Fantasy_XIII_2.Encryption.Mode.Decrypt Then
             ' TransformBlock adds or removes no padding, so Length should be a multiple of the
             ' 8-byte block. In chaining modes the transform carries state from one call to the
             ' next.
-            Decryptor.TransformBlock(Buffer, CInt(Index), CInt(Length), BufferReturnValue, 0)
+            Written = Decryptor.TransformBlock(Buffer, CInt(Index), CInt(Length), BufferReturnValue, 0)
         Else
-            Encryptor.TransformBlock(Buffer, CInt(Index), CInt(Length), BufferReturnValue, 0)
+            Written = Encryptor.TransformBlock(Buffer, CInt(Index), CInt(Length), BufferReturnValue, 0)
         End If
+        Array.Resize(Of Byte)(BufferReturnValue, Written)
         Return BufferReturnValue
     End Function
     ''' <summary>

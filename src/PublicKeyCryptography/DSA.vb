@@ -143,7 +143,7 @@ Namespace PublicKeyCryptography
   ''' </summary>
   Public Function SignHash(ByVal Hash() As Byte, ByVal Index As UInteger, ByVal Length As UInteger, _
 ByVal Optional Algorithm As String = "SHA1") As Byte()
-   Return Me.HashController.SignHash(Hash, Algorithm)
+   Return Me.HashController.SignHash(Hash.Skip(CInt(Index)).Take(CInt(Length)).ToArray(), Algorithm)
   End Function
   ''' <summary>
   ''' Verify DSA signature

@@ -97,7 +97,7 @@ Public NotInheritable Class PKCS1
         Return RSA.VerifyData(Buffer, Algorithm, Signature)
     End Function
     Public Function SignHash(ByVal Hash As Byte(), ByVal Index As UInteger, ByVal Length As UInteger, Optional Algorithm As String = "1.3.14.3.2.26") As Byte()
-        Return RSA.SignHash(Hash, Algorithm)
+        Return RSA.SignHash(Hash.Skip(CInt(Index)).Take(CInt(Length)).ToArray(), Algorithm)
     End Function
     Public Function VerifyHash(ByVal Hash As Byte(), ByVal Signature As Byte(), Optional Algorithm As String = "1.3.14.3.2.26") As Boolean
         Return RSA.VerifyHash(Hash, Algorithm, Signature)
