@@ -155,13 +155,16 @@ Public Class MainTests
         _main.ListView2.Items(0).Selected = True
         _main.ComboBox2.SelectedItem = "Behemoth"
         _main.Button18.PerformClick()
-        Assert.Equal({"Behemoth|500|60|70|2.5", "Flan|1234|999|999|1"}, Rows(_main.ListView2))
+        _main.ListView2.Items(1).Selected = True
+        _main.NumericUpDown1.Value = 4321
+        _main.Button18.PerformClick()
+        Assert.Equal({"Behemoth|500|60|70|2.5", "Flan|4321|999|999|1"}, Rows(_main.ListView2))
         Save()
         Dim s = ReadPackage(file)
         Assert.Equal(BE(2), s.Skip(322696).Take(4))
         Assert.Equal({"m_behm", "m_flan"}, {Text(s, 322700, 18), Text(s, 322718, 18)})
         Assert.Equal({"behm", "flan"}, {Text(s, 393984, 4), Text(s, 393984 + 678, 4)})
-        Assert.Equal(BE(1234), s.Skip(393984 + 678 + 650).Take(4))
+        Assert.Equal(BE(4321), s.Skip(393984 + 678 + 650).Take(4))
         _main.Button19.PerformClick()
         Assert.Equal(3, _main.ListView2.Items.Count)
     End Sub
