@@ -149,6 +149,7 @@ Public Class MainTests
         Dim file = MakePackage("FFXX", MakeSave())
         OpenAndWait(file)
         _main.TabControl1.SelectedTab = _main.TabPage3
+        Dim stopBoxes = UiDriver.DismissMessageBoxes(_texts)
         _main.ComboBox2.SelectedItem = "Flan"
         _main.NumericUpDown1.Value = 1234
         _main.Button17.PerformClick()
@@ -158,6 +159,7 @@ Public Class MainTests
         _main.ListView2.Items(1).Selected = True
         _main.NumericUpDown1.Value = 4321
         _main.Button18.PerformClick()
+        stopBoxes()
         Assert.Equal({"Behemoth|500|60|70|2.5", "Flan|4321|999|999|1"}, Rows(_main.ListView2))
         Save()
         Dim s = ReadPackage(file)
