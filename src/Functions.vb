@@ -106,8 +106,8 @@ Public NotInheritable Class Functions
     ''' <param name="Arg0"></param>
     ''' <param name="Arg1"></param>
     Public Shared Function CompareBytes(ByRef Arg0 As Byte(), ByRef Arg1 As Byte()) As Boolean
-        ' Nothing on either side gives False instead of an exception.
-        If Arg0 Is Nothing OrElse Arg1 Is Nothing Then Return False
+        ' Nothing on either side, or arrays of different sizes, give False.
+        If Arg0 Is Nothing OrElse Arg1 Is Nothing OrElse Arg0.Length <> Arg1.Length Then Return False
         Return CompareBytes(Arg0, Arg1, Arg0.Length)
     End Function
 
@@ -119,7 +119,7 @@ Public NotInheritable Class Functions
     Public Shared Function CompareBytes(ByRef Arg0 As Byte(), ByRef Arg1 As Byte(), ByVal Length As Integer) As Boolean
         If Arg0 Is Nothing OrElse Arg1 Is Nothing Then
             Return False
-        ElseIf Not Arg0.Length = Arg1.Length Then
+        ElseIf Arg0.Length < Length OrElse Arg1.Length < Length Then
             Return False
         End If
 
@@ -446,11 +446,10 @@ Public NotInheritable Class Functions
         Dim MS As New MemoryStream
 
         ' Saving to memory and decoding again gives an image whose RawFormat is the requested
-        ' format. The Image passed in is left as it was and is not disposed.
+        ' format. The Image passed in is left as it was and is not disposed. The new image reads
+        ' from MS for as long as it is used, so MS stays open.
         Image.Save(MS, Format)
         Image = Image.FromStream(MS)
-
-        MS.Close()
 
         Return Image
     End Function

@@ -49,6 +49,10 @@ Public Class CipherTests
         Assert.Equal(_plain, New Encryption.AES(first.Key, first.InitializationVector).TransformFinalBlock(sealed, Mode.Decrypt))
         Dim pieces As New Encryption.AES(first.Key, first.InitializationVector)
         Assert.Equal(_plain, pieces.TransformBlock(sealed, 0UI, 16UI, Mode.Decrypt).Concat(pieces.TransformBlock(sealed, 16UI, 16UI, Mode.Decrypt)).Concat(pieces.TransformFinalBlock(sealed, 32UI, 16UI, Mode.Decrypt)))
+        Dim rekeyed As New Encryption.AES()
+        rekeyed.Key = first.Key
+        rekeyed.InitializationVector = first.InitializationVector
+        Assert.Equal(sealed, rekeyed.TransformFinalBlock(_plain, Mode.Encrypt))
     End Sub
 
     <Fact>
@@ -58,6 +62,10 @@ Public Class CipherTests
         Assert.Equal(40, sealed.Length)
         Assert.Equal(_plain, first.TransformFinalBlock(sealed, Mode.Decrypt))
         Assert.Equal(_plain, New Encryption.TripleDES(first.Key, first.InitializationVector).TransformFinalBlock(sealed, Mode.Decrypt))
+        Dim rekeyed As New Encryption.TripleDES()
+        rekeyed.Key = first.Key
+        rekeyed.InitializationVector = first.InitializationVector
+        Assert.Equal(sealed, rekeyed.TransformFinalBlock(_plain, Mode.Encrypt))
     End Sub
 
     <Fact>

@@ -28,6 +28,7 @@ Public Class FunctionsTests
         Assert.True(Functions.CompareBytes(New Byte() {1, 2}, New Byte() {1, 2}))
         Assert.False(Functions.CompareBytes(New Byte() {1, 2}, New Byte() {1, 3}))
         Assert.False(Functions.CompareBytes(New Byte() {1, 2}, New Byte() {1, 2, 3}))
+        Assert.True(Functions.CompareBytes(New Byte() {1, 2, 3}, New Byte() {1, 2}, 2))
     End Sub
 
     <Fact>

@@ -2,8 +2,8 @@ Imports System.Security
 Imports System.Security.Cryptography
 Namespace Encryption
 ''' <summary>
-''' Wraps AesCryptoServiceProvider with one encryptor and one decryptor built in the constructor and
-''' kept for the object's lifetime.
+''' Wraps AesCryptoServiceProvider with one encryptor and one decryptor, built in the constructor and
+''' again whenever Key, InitializationVector, KeySize or CipherMode is set.
 ''' </summary>
 Public NotInheritable Class AES
     Private M_CSP As AesCryptoServiceProvider
@@ -14,8 +14,8 @@ Public NotInheritable Class AES
         M_CSP = New AesCryptoServiceProvider
         M_CSP.GenerateKey()
         M_CSP.GenerateIV()
-        ' The transforms capture the key, IV and mode as they are now; later changes through Key,
-        ' InitializationVector, KeySize or CipherMode do not reach them.
+        ' The transforms capture the key, IV and mode as they are now; the setters below build
+        ' them again.
         M_EncryptionTransform = M_CSP.CreateEncryptor(M_CSP.Key, M_CSP.IV)
         M_DecryptionTransform = M_CSP.CreateDecryptor(M_CSP.Key, M_CSP.IV)
     End Sub
@@ -37,6 +37,8 @@ Public NotInheritable Class AES
         End Get
         Set(value As Byte())
             M_CSP.Key = value
+            M_EncryptionTransform = M_CSP.CreateEncryptor()
+            M_DecryptionTransform = M_CSP.CreateDecryptor()
         End Set
     End Property
     Public Property InitializationVector As Byte()
@@ -45,6 +47,8 @@ Public NotInheritable Class AES
         End Get
         Set(value As Byte())
             M_CSP.IV = value
+            M_EncryptionTransform = M_CSP.CreateEncryptor()
+            M_DecryptionTransform = M_CSP.CreateDecryptor()
         End Set
     End Property
     Public Property KeySize As Integer
@@ -53,6 +57,8 @@ Public NotInheritable Class AES
         End Get
         Set(value As Integer)
             M_CSP.KeySize = value
+            M_EncryptionTransform = M_CSP.CreateEncryptor()
+            M_DecryptionTransform = M_CSP.CreateDecryptor()
         End Set
     End Property
     Public ReadOnly Property LegalBlockSizes As KeySizes()
@@ -71,6 +77,8 @@ Public NotInheritable Class AES
         End Get
         Set(value As CipherMode)
             M_CSP.Mode = value
+            M_EncryptionTransform = M_CSP.CreateEncryptor()
+            M_DecryptionTransform = M_CSP.CreateDecryptor()
         End Set
     End Property
     Public Function TransformBlock(ByVal Buffer As Byte(), ByVal Index As UInt32, ByVal Length As UInt32, ByVal Mode As Mode) As Byte()

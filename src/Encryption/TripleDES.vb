@@ -10,9 +10,8 @@ Public NotInheritable Class TripleDES
     Public Sub New()
         TripleDES.GenerateKey()
         TripleDES.GenerateIV()
-        ' Encryptor and Decryptor take the key, IV and mode as they are now. Later changes to Key,
-        ' InitializationVector, KeySize or CipherMode show in those properties but not in these
-        ' two transforms.
+        ' Encryptor and Decryptor take the key, IV and mode as they are now. Setting Key,
+        ' InitializationVector, KeySize or CipherMode builds them again.
         Encryptor = TripleDES.CreateEncryptor(Key, InitializationVector)
         Decryptor = TripleDES.CreateDecryptor(Key, InitializationVector)
     End Sub
@@ -43,6 +42,8 @@ Public NotInheritable Class TripleDES
         End Get
         Set(Value As Byte())
             TripleDES.Key = Value
+            Encryptor = TripleDES.CreateEncryptor()
+            Decryptor = TripleDES.CreateDecryptor()
         End Set
     End Property
 
@@ -55,6 +56,8 @@ Public NotInheritable Class TripleDES
         End Get
         Set(Value As Byte())
             TripleDES.IV = Value
+            Encryptor = TripleDES.CreateEncryptor()
+            Decryptor = TripleDES.CreateDecryptor()
         End Set
     End Property
 
@@ -66,9 +69,10 @@ Public NotInheritable Class TripleDES
             Return TripleDES.KeySize
         End Get
         Set(Value As Integer)
-            ' Setting a different size drops the current key, so the next read of Key returns a
-            ' newly generated one.
+            ' Setting a different size drops the current key, so a newly generated one is used.
             TripleDES.KeySize = Value
+            Encryptor = TripleDES.CreateEncryptor()
+            Decryptor = TripleDES.CreateDecryptor()
         End Set
     End Property
 
@@ -97,8 +101,9 @@ Public NotInheritable Class TripleDES
             Return TripleDES.Mode
         End Get
         Set(Value As CipherMode)
-            ' Existing Encryptor and Decryptor keep the mode they were created with.
             TripleDES.Mode = Value
+            Encryptor = TripleDES.CreateEncryptor()
+            Decryptor = TripleDES.CreateDecryptor()
         End Set
     End Property
 
@@ -189,6 +194,7 @@ Public NotInheritable Class TripleDES
     Public Sub Dispose()
         Encryptor.Dispose()
         Decryptor.Dispose()
+        TripleDES.Dispose()
         Finalize()
     End Sub
 

@@ -114,6 +114,7 @@ Public NotInheritable Class PKCS1
 		Return SignatureFormatter.CreateSignature(Hash)
 	End Function
 	Public Sub Dispose()
+		RSA.Dispose()
 		GC.SuppressFinalize(Me)
 	End Sub
 End Class
