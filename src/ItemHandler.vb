@@ -7,7 +7,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
     Private Class_C_NewList As List(Of Items)
 
     Public Sub New(ByVal TxtLocation As String)
-        ' A file is rejected when it is missing, zero bytes long, or cannot be opened exclusively.
+        ' A file is rejected when it is missing, zero bytes long, or cannot be opened for reading.
         If Not IsUsableFile(TxtLocation) Then Throw New Exception(StringTable.GetString(10171))
         Class_C_NewList = New List(Of Items)()
         LoadItems(TxtLocation)
@@ -107,8 +107,9 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
     End Sub
 
     Public Sub Clear()
-        ' Items already handed out through Monsters or the lookups are disposed too. This must not
-        ' run after Dispose, because the list is Nothing then.
+        ' Items already handed out through Monsters or the lookups are disposed too. After Dispose
+        ' the list is Nothing and there is nothing left to clear.
+        If Class_C_NewList Is Nothing Then Return
         For Each Mob As Items In Class_C_NewList
             Mob.Dispose()
         Next
@@ -118,8 +119,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
     Private Function IsUsableFile(ByRef txt As String) As Boolean
         If Not System.IO.File.Exists(txt) OrElse FileLen(txt) = 0 Then Return False
         Try
-            ' FileShare.None makes a file held open by another process count as unusable.
-            Call New System.IO.FileStream(txt, System.IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None).Close()
+            Call New System.IO.FileStream(txt, System.IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite).Close()
         Catch ex As Exception
             Return False
         End Try

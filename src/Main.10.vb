@@ -143,7 +143,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
     End Sub
     Private Sub AddNewListItem(sender As Object, e As EventArgs)
 
-        If FilePath Is Nothing Then
+        If FilePath Is Nothing OrElse ComboBox02.SelectedItem Is Nothing Then
             Return
         End If
 
@@ -169,8 +169,6 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
         Next
 
-        ' This needs an item selected in ComboBox02; unlike the edit path, nothing here catches
-        ' the exception.
         Dim NewItem As ListViewItem = New ListViewItem(ComboBox02.SelectedItem.ToString())
         NewItem.SubItems.Add(IIf(NumericUpDown01.Value = 0, 1, NumericUpDown01.Value))
         NewItem.ForeColor = Color.Green

@@ -44,7 +44,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub AddItemFromPath(ByVal sender As Object, ByVal e As System.EventArgs)
-        If FilePath Is Nothing Then
+        If FilePath Is Nothing OrElse ComboBox04.SelectedItem Is Nothing Then
             Return
         End If
         Dim countText As String = Label12.Text
@@ -56,7 +56,7 @@ Partial Public Class Main
         End If
 
         For Each item In ListView02.Items
-            If item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
+            If item.Text = CStr(ComboBox04.SelectedItem) Then
                 MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             End If
@@ -76,12 +76,12 @@ Partial Public Class Main
         If ListView02.Items.Count = 0 Then
             Return
         End If
-        If ListView02.SelectedItems.Count = 0 Then
+        If ListView02.SelectedItems.Count = 0 OrElse ComboBox04.SelectedItem Is Nothing Then
             Return
         End If
         Dim item As ListViewItem
         For Each item In ListView02.Items
-            If Not item.Selected AndAlso item.Text.Contains(CStr(ComboBox04.SelectedItem)) Then
+            If Not item.Selected AndAlso item.Text = CStr(ComboBox04.SelectedItem) Then
                 Dim result As DialogResult = MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return
             End If

@@ -29,7 +29,7 @@ Partial Public NotInheritable Class Main
 
         Dim StringInfo As String, LineInfo As String, Splitting As String()
 
-        For ItemNum As Integer = 0 To _currentIndex
+        For ItemNum As Integer = 0 To _currentIndex - 1
             ' DoEvents keeps the form responsive during long reads.
             Application.DoEvents()
             StatusLabel.Text = FormatStatusText(ProgressText(ItemNum, _currentIndex, 0) & StringTable.GetString(13266))

@@ -107,7 +107,7 @@ Partial Public Class Main
 
     Public Sub closefile()
 
-        Me.Enabled = False
+        Me.enable = False
         driveon = False
         FTPLoaded = False
         FilePath = Nothing
@@ -126,6 +126,7 @@ Partial Public Class Main
         If driveon Then
             ResetFileData()
             Me.Update()
+            driveon = False
             StatusLabel.Text = ""
 
         Else

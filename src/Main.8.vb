@@ -160,12 +160,12 @@ Partial Public Class Main
         If Not Directory.Exists(Application.StartupPath & "\" & gamename.TrimEnd("\"c)) Then
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\" & gamename.TrimEnd("\"c))
         End If
-        If Not System.IO.File.Exists(Application.StartupPath & gamename & SaveName) Then
-            System.IO.File.Copy(FilePath, Application.StartupPath & gamename & SaveName)
+        If Not System.IO.File.Exists(Application.StartupPath & "\" & gamename & "\" & SaveName) Then
+            System.IO.File.Copy(FilePath, Application.StartupPath & "\" & gamename & "\" & SaveName)
             Dim b As DialogResult = MessageBox.Show("Savegame 'data' has been Backed up to (CPU)\SavegamesBackups\", "")
         ElseIf MessageBox.Show("There is already a Backup of 'data', do you want to Override it?.", "Unknown", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-            System.IO.File.Delete(Application.StartupPath & gamename & SaveName)
-            System.IO.File.Copy(FilePath, Application.StartupPath & gamename & SaveName)
+            System.IO.File.Delete(Application.StartupPath & "\" & gamename & "\" & SaveName)
+            System.IO.File.Copy(FilePath, Application.StartupPath & "\" & gamename & "\" & SaveName)
         End If
         Return Nothing
     End Function

@@ -26,6 +26,7 @@ Partial Public NotInheritable Class Main
             End If
 
             Dim ftpResponse As FtpWebResponse = DirectCast(ftpRequest.GetResponse, FtpWebResponse)
+            ftpResponse.Close()
 
 
             ' An FtpWebRequest serves only one request, so the second request is built from
@@ -196,6 +197,7 @@ Partial Public NotInheritable Class Main
             If ch_chunk = "CHUN" Then
 
                 MessageBox.Show("<chunk message>", "<warning title>", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                r.Close(True, False)
                 Exit Sub
             End If
 
@@ -243,6 +245,7 @@ Partial Public NotInheritable Class Main
             If ch_chunk = "CHUN" Then
 
                 MessageBox.Show("<chunk message>", "<warning title>", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                r.Close(True, False)
                 Exit Sub
             End If
 

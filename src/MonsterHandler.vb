@@ -7,8 +7,7 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
     Implements IDisposable
     Private _list As List(Of Monster)
     Sub New(ByVal TxtLocation As String)
-        ' The check also opens the file for exclusive read-write, so a read-only file or one held
-        ' open elsewhere is reported as not found.
+        ' The check also opens the file for reading, as Load_TextFile does.
         If Not File_Exists(TxtLocation) Then Throw New Exception("Could not find ff13 monster list") ' could not find monster list
         _list = New List(Of Monster)
         Load_TextFile(TxtLocation)
@@ -109,6 +108,7 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
     End Sub
 
     Public Sub Clear() ' Clear monster handler
+        If _list Is Nothing Then Return
         For Each m As Monster In _list
             m.Dispose()
         Next m
@@ -117,7 +117,7 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
     Private Function File_Exists(ByRef e As String) As Boolean
         If Not File.Exists(e) OrElse Len(e) = 0 Then Return False
         Try
-            Call New FileStream(e, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+            Call New FileStream(e, FileMode.Open, FileAccess.Read, FileShare.ReadWrite).Close()
         Catch ex As Exception
             Return False
         End Try
@@ -193,8 +193,7 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
                 Return _txt2
             End Get
             Set(ByVal value As String)
-                ' Text2 is checked with IsHex, not with FString as Text1 is.
-                If String.IsNullOrEmpty(value) OrElse Not IsHex(value) Then Return
+                If String.IsNullOrEmpty(value) OrElse Not FString(value) Then Return
                 _txt2 = value
             End Set
         End Property

@@ -106,6 +106,7 @@ Public Class DialogTests
         Global.Final_Fantasy_XIII_2.My.Forms.Fatxplorer.CloseDriveToolStripMenuItem.PerformClick()
         Assert.Equal(0D, _main.HP.Value)
         Assert.Null(_main.saveinfo)
+        Assert.False(_main.driveon)
     End Sub
 
     <Fact>

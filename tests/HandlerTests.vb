@@ -23,6 +23,18 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub ListsHeldOpenForReadingElsewhereStillLoad()
+        File.WriteAllText(_file, "7583_A:Iron Blade")
+        Using held As New FileStream(_file, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal(1, New ItemHandler(_file).Count)
+        End Using
+        File.WriteAllText(_file, "Goblin=6D5F676F626C696E:gobl:0102:0304:05")
+        Using held As New FileStream(_file, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal(1, New MonsterHandler(_file).Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RejectsMissingFilesAndLinesWithoutExactlyOneColon()
         Assert.ThrowsAny(Of Exception)(Function() New ItemHandler(_file & ".missing"))
         File.WriteAllText(_file, "7583_A:Iron Blade" & vbLf & vbLf & "7613_B:Ring")

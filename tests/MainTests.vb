@@ -36,7 +36,10 @@ Public Class MainTests
     End Sub
 
 #Region "Helpers"
-    ''' <summary>A plain save: both characters' stats, one item, one slot in each equipment table, one monster.</summary>
+    ''' <summary>
+    ''' A plain save: both characters' stats, one item (the slot after it holds an entry the count
+    ''' leaves out), one slot in each equipment table, one monster.
+    ''' </summary>
     Private Shared Function MakeSave(Optional ByVal hp As Integer = 5000, Optional ByVal cp As Integer = 700) As Byte()
         Dim s(399999) As Byte
         Put(s, 224401, BE(cp)) : s(224405) = 200 : s(224406) = 200 : Put(s, 224409, BE(hp))
@@ -44,6 +47,7 @@ Public Class MainTests
         Put(s, 213745, BE(800)) : s(213749) = 100 : s(213750) = 100 : Put(s, 213753, BE(4000))
         Put(s, 213769, BE(900, 2)) : Put(s, 213781, BE(950, 2))
         Put(s, 303959, BE(1)) : Put(s, 303963, Ascii("it7549_01")) : Put(s, 303979, BE(5, 2))
+        Put(s, 303981, Ascii("it7549_02")) : Put(s, 303997, BE(3, 2))
         Put(s, &H59541, Ascii("7613_7549b1")) : Put(s, &H5AAE9, Ascii("7583_7549a1"))
         Put(s, 322696, BE(1)) : Put(s, 322700, Ascii("m_goblin"))
         Put(s, 393984 + 650, BE(500)) : Put(s, 393984 + 654, BE(60)) : Put(s, 393984 + 658, BE(70)) : s(393984 + 665) = 25
@@ -122,6 +126,8 @@ Public Class MainTests
     Public Sub AddedEditedAndResetItemsAreWrittenWhereTheyAreRead()
         OpenAndWait(MakePackage("FFXX", MakeSave()))
         _main.TabControl1.SelectedTab = _main.TabPage2
+        _main.Button12.PerformClick()
+        Assert.Equal({"Herb|5"}, Rows(_main.ListView1))
         _main.ListView1.Items(0).Selected = True
         _main.com_item.SelectedItem = "Tonic"
         _main.itemvalue.Value = 9
