@@ -298,7 +298,7 @@ Public NotInheritable Class FTPDialog
             Button1.Enabled = True
             Exit Sub
         End If
-        My.Settings.FTPPassword = Pass.Text
+        My.Settings.FTPPassword = If(CheckBox1.Checked, Pass.Text, "")
         My.Settings.FTPUser = UserName.Text
         My.Forms.Main.FTPadress = New String(CType("ftp://" & IP.Text & IIf(CheckBox1.Checked, "/", ""), Char()))
         My.Forms.Main.Username = New String(UserName.Text.ToArray)

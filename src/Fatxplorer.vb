@@ -70,6 +70,10 @@ Partial Public NotInheritable Class Fatxplorer
 
                             driveList.Add(d)
 
+                        Else
+
+                            d.Close()
+
                         End If
 
                     Catch ex As Exception

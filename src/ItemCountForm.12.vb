@@ -147,7 +147,7 @@ Partial Public NotInheritable Class ItemCountForm
                 w.Write(oldstr)
                 w.WriteHexString(StringTable.GetString(8928))
                 w.Seek(227412 + (itemcount * 20))
-                Dim c1 = Str(ju).PadLeft(7, CChar("0"))
+                Dim c1 = Trim(Str(ju)).PadLeft(7, CChar("0"))
                 w.Write(StringTable.GetString(8997) & Trim(c1))
                 w.WriteHexString(StringTable.GetString(9014))
                 ' The counter ju is shared with the key item loop, so key entries continue the
@@ -177,7 +177,7 @@ Partial Public NotInheritable Class ItemCountForm
                 w.Write(oldstr)
                 w.WriteHexString(StringTable.GetString(8928))
                 w.Seek(232216 + (keycount * 20))
-                Dim c1 = Str(ju).PadLeft(7, CChar("0"))
+                Dim c1 = Trim(Str(ju)).PadLeft(7, CChar("0"))
                 w.Write(StringTable.GetString(8997) & Trim(c1))
                 w.WriteHexString(StringTable.GetString(9014))
                 ' Only written key rows go back to white, while normal rows keep their colour.

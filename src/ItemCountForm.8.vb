@@ -53,7 +53,7 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub HandleAddItemClick(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
-        If Equals(Label2.Text.Substring(0, 2), _
+        If Label2.Text.StartsWith( _
             "N/A") Then : Return : End If
         If Label1.Text = Label2.Text.Substring(0, 2) Then
             MessageBox.Show("Cannot modify the rank of this equipment due " _

@@ -92,19 +92,22 @@ Public Class STFS
             Dim STFS1 As ISOLib.CONPackage.Initialize
             Dim WriteX As Writer = New Writer(My.Forms.Main.FilePath, Endian.Little, 0, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
             WriteX.Position = 881
-            ' Each field must keep the hex width it was read with: 16, 40 and 10 digits for 8, 20
+            ' Each field is cut to the hex width it was read with: 16, 40 and 10 digits for 8, 20
             ' and 5 bytes.
-            WriteX.WriteHexString(ProfileID.Text)
+            WriteX.WriteHexString(Strings.Left(ProfileID.Text, 16))
             WriteX.Position = 1021
-            WriteX.WriteHexString(DeviceID.Text)
+            WriteX.WriteHexString(Strings.Left(DeviceID.Text, 40))
             WriteX.Position = 876
-            WriteX.WriteHexString(ConsoleID.Text)
+            WriteX.WriteHexString(Strings.Left(ConsoleID.Text, 10))
             WriteX.Flush()
             WriteX.Close(True, False)
             Application.DoEvents()
             STFS1 = New ISOLib.CONPackage.Initialize(My.Forms.Main.FilePath)
             Dim saved As Boolean = STFS1.SaveSTFS()
             STFS1.Dispose()
+            If Not saved Then
+                Throw New IOException("The package could not be signed.")
+            End If
             Application.DoEvents()
             If File.Exists(My.Forms.Main.kv) Then
                 File.Delete(My.Forms.Main.kv)

@@ -135,6 +135,10 @@ Public Class DialogTests
                         d.IP.Text = "127.0.0.1:" & port
                         d.UserName.Text = "fuser"
                         d.Pass.Text = "fpass"
+                        d.CheckBox1.Checked = False
+                        d.Button1.PerformClick()
+                        lists.Add(Global.Final_Fantasy_XIII_2.My.MySettings.Default.FTPPassword)
+                        d.CheckBox1.Checked = True
                         d.Button1.PerformClick()
                         d.ComboBox1.SelectedItem = "Hdd1"
                         For Each c In {d.ComboBox1, d.ComboBox2, d.ComboBox3}
@@ -146,7 +150,7 @@ Public Class DialogTests
                 _main.FTPToolStripMenuItem.PerformClick()
                 WaitForRead()
                 stopBoxes()
-                Assert.Equal({"3>SAVE0001,Hdd1", "Content", "SAVE0001"}, lists)
+                Assert.Equal({"", "3>SAVE0001,Hdd1", "Content", "SAVE0001"}, lists)
                 Assert.Equal({"Hdd1", "Content", "SAVE0001", _main.Temp}, {_main.Storage, _main.Profile, _main.SaveName, _main.FilePath})
                 Assert.Equal({"fuser", "fpass"}, {Global.Final_Fantasy_XIII_2.My.MySettings.Default.FTPUser, Global.Final_Fantasy_XIII_2.My.MySettings.Default.FTPPassword})
                 Assert.Equal(1234D, _main.HP.Value)
@@ -177,7 +181,7 @@ Public Class DialogTests
                 seen.Add(d.ProfileID.Text & "|" & Global.Final_Fantasy_XIII_2.My.MySettings.Default.ProfileID)
                 d.Button2.PerformClick()
                 seen.Add(d.ProfileID.Text)
-                d.ProfileID.Text = "E0000000CCCCDDDD"
+                d.ProfileID.Text = "E0000000CCCCDDDDEE"
                 d.B_Save.PerformClick()
                 UiDriver.PickFile(icon)
                 d.SaveToolStripMenuItem.PerformClick()
@@ -194,9 +198,9 @@ Public Class DialogTests
         stopBoxes()
         SaveAndWait()
         Assert.Equal({"4D530827|0102030405|E000000011112222|000102030405060708090A0B0C0D0E0F10111213",
-                      "0000000000000000|E000000011112222", "E000000011112222", "True|E0000000CCCCDDDD", "E0000000AAAABBBB"}, seen)
+                      "0000000000000000|E000000011112222", "E000000011112222", "True|E0000000CCCCDDDDEE", "E0000000AAAABBBB"}, seen)
         Dim package = IO.File.ReadAllBytes(_main.FilePath)
-        Assert.Equal(Hex("E0000000CCCCDDDD"), package.Skip(881).Take(8))
+        Assert.Equal(Hex("E0000000CCCCDDDD00"), package.Skip(881).Take(9))
         Using sha = SHA1.Create()
             Assert.Equal(sha.ComputeHash(package, &H344, package.Length - &H344), package.Skip(&H32C).Take(20))
         End Using

@@ -158,9 +158,11 @@ Public Class ItemCountFormTests
     Public Sub SaveWritesTheEditsEncryptedBackIntoThePackage()
         Dim editor = OpenEditor()
         editor.gilInput.Value = 777
+        editor.textFilesCombo.SelectedItem = "weapons"
         SaveThroughTheMenu(editor)
         Dim save = ReadPackage(_package)
         Assert.Equal({0, 0, 3, 9}, save.Skip(18364).Take(4).Select(Function(b) CInt(b)))
+        Assert.Equal(StringTable.GetString(8997) & "0000000", Encoding.ASCII.GetString(save, 227412, 11))
         Dim package As Byte() = File.ReadAllBytes(_package)
         Assert.NotEqual(save, package.Skip(package.Length - save.Length).ToArray())
     End Sub
