@@ -1,4 +1,0 @@
-Partial Public NotInheritable Class ItemCountForm
-    Inherits Form
-
-End Class
