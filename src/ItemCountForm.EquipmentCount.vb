@@ -1,22 +1,20 @@
-Imports Singletons
-
 Partial Public NotInheritable Class ItemCountForm
     Inherits Form
 
     Private Function CountMatchingItems(ByVal e As Boolean) As Object
         Dim firstCount As Integer = 0
         Dim secondCount As Integer = 0
-        Dim handler As ItemHandler = SingletonHolder072.Execute(InternalHolder026.Execute(SingletonHolder093.Execute(), StringTable.GetString(8739)))
-        For Each lvi As ListViewItem In ProtectedHandle011.Invoke(ItemListView())
-            Dim itemText As String = StaticHolder119.Invoke(lvi)
-            Dim item As ItemHandler.Items = InstanceHolder015.Invoke(handler, itemText)
-            InstanceHolder078.Invoke(lvi, itemText)
-            Dim itemName As String = SlotHolder066.Invoke(item)
+        Dim handler As ItemHandler = New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
+        For Each lvi As ListViewItem In ItemListView.Items
+            Dim itemText As String = lvi.Text
+            Dim item As ItemHandler.Items = handler.GetItem(itemText)
+            lvi.Text = itemText
+            Dim itemName As String = item.inffile
             ' The second test sits in ElseIf, so an item that matches both categories counts only
             ' toward the first.
-            If ProtectedHandle037.Invoke(InstanceHolder16.Invoke(itemName), StringTable.GetString(7583)) Then
+            If Trim(itemName).StartsWith(StringTable.GetString(7583)) Then
                 firstCount += 1
-            ElseIf ProtectedHandle037.Invoke(InstanceHolder16.Invoke(itemName), StringTable.GetString(7613)) Then
+            ElseIf Trim(itemName).StartsWith(StringTable.GetString(7613)) Then
                 secondCount += 1
             End If
         Next
@@ -28,7 +26,7 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub ShowCountOnRequest(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Any exception is caught and discarded, so a failure here shows nothing to the user.
-            ProtectedHandle018.Invoke(ThirdComboBox(), StaticHolder119.Invoke(InstanceHolder19.Invoke(ProtectedHolder015.Invoke(ItemListView()), 0)))
+            ThirdComboBox.Text = ItemListView.SelectedItems(0).Text
         Catch ex As Exception
         End Try
     End Sub

@@ -1,5 +1,3 @@
-Imports Singletons
-
 Partial Public NotInheritable Class ItemCountForm
     Inherits Form
 
@@ -22,7 +20,7 @@ Partial Public NotInheritable Class ItemCountForm
         hardwat = New ListViewItem(SecondarySelector.SelectedItem.ToString())
         ' A quantity of zero is stored as 1, so no entry is written with a zero count.
         hardwat.SubItems.Add(IIf(PrimaryCounter.Value = 0, 1, PrimaryCounter.Value))
-        StaticHolder067.Invoke(hardwat, DefaultHolder48.InvokeStatic())
+        hardwat.BackColor = Color.LightGreen
         ItemList.Items.Add(hardwat)
         TertiaryLabel.Text = CStr(ItemList.Items.Count)
     End Sub
@@ -34,7 +32,7 @@ Partial Public NotInheritable Class ItemCountForm
         Try
             ItemList.SelectedItems(0).SubItems(0).Text = SecondarySelector.Text
             ItemList.SelectedItems(0).SubItems(1).Text = CStr(IIf(PrimaryCounter.Value = 0, 1, PrimaryCounter.Value))
-            StaticHolder067.Invoke(ItemList.SelectedItems(0), DefaultHolder48.InvokeStatic())
+            ItemList.SelectedItems(0).BackColor = Color.LightGreen
         Catch ex As Exception
         End Try
     End Sub
@@ -49,12 +47,12 @@ Partial Public NotInheritable Class ItemCountForm
         Dim num As Integer = 0
         For Each wat As String In SecondarySelector.Items
             num = num + 1
-            StatusText.Text = InstanceHolder136.InvokeStatic(InternalHandle035.InvokeStatic(SlotHolder087.InvokeStatic(num, SecondarySelector.Items.Count, 0) & StringTable.GetString(8647)))
+            StatusText.Text = LTrim(RTrim(ProgressText(num, SecondarySelector.Items.Count, 0) & StringTable.GetString(8647)))
             Dim hardwat As ListViewItem = New ListViewItem(wat)
             ' The 7419 version always gets a fixed text; otherwise a zero counter becomes a
             ' fixed text instead of the number.
             hardwat.SubItems.Add(If(PrimarySelector.SelectedItem = StringTable.GetString(7419), StringTable.GetString(2460), If(PrimaryCounter.Value = 0, StringTable.GetString(8678), PrimaryCounter.Value)))
-            StaticHolder067.Invoke(hardwat, DefaultHolder48.InvokeStatic())
+            hardwat.BackColor = Color.LightGreen
             ' DoEvents lets the progress text repaint during the loop.
             Application.DoEvents()
             ItemList.Items.Add(hardwat)
@@ -90,7 +88,7 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub ExportFile(ByVal sender As Object, ByVal e As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(LevelSelector, SingletonHolder048.Invoke(LevelSelector))
+        LevelSelector.Value = LevelSelector.Maximum
     End Sub
 
     Private Sub InsertEntry(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -103,7 +101,7 @@ Partial Public NotInheritable Class ItemCountForm
         Dim hardwat As ListViewItem = New ListViewItem(FilterComboBox.SelectedItem.ToString())
         hardwat.SubItems.Add(StringTable.GetString(7620))
         hardwat.SubItems.Add(StringTable.GetString(7641))
-        StaticHolder067.Invoke(hardwat, DefaultHolder48.InvokeStatic())
+        hardwat.BackColor = Color.LightGreen
         ItemListView.Items.Add(hardwat)
         ' The count is incremented by parsing the label, so ThirdLabel must always hold a
         ' number.

@@ -1,5 +1,3 @@
-Imports Singletons
-
 Partial Public Class ItemCountForm
     Inherits System.Windows.Forms.Form
 
@@ -9,35 +7,33 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyAllSettings(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        ' Both arguments name the same box. The inner call is evaluated before the outer one runs,
-        ' so the value passed in is read from the box as it stood before this line.
-        SingletonHolder0422.Invoke(GetDelayValueBox(), SingletonHolder048.Invoke(GetDelayValueBox()))
-        SingletonHolder0422.Invoke(GetStepValueBox(), SingletonHolder048.Invoke(GetStepValueBox()))
-        SingletonHolder0422.Invoke(GetEndValueBox(), SingletonHolder048.Invoke(GetEndValueBox()))
+        GetDelayValueBox.Value = GetDelayValueBox.Maximum
+        GetStepValueBox.Value = GetStepValueBox.Maximum
+        GetEndValueBox.Value = GetEndValueBox.Maximum
         ' The mode list gets the fixed value 6 between the third box and the last box. Every group
         ' handler places its list call at this same point in the sequence.
-        InstanceHolder146.Invoke(GetModeComboBox(), 6)
-        SingletonHolder0422.Invoke(GetStartValueBox(), SingletonHolder048.Invoke(GetStartValueBox()))
+        GetModeComboBox.SelectedIndex = 6
+        GetStartValueBox.Value = GetStartValueBox.Maximum
     End Sub
     ''' <summary>
-    ''' Each single-box handler refreshes one box with the same read-then-write call its group
-    ''' handler uses for that box.
+    ''' Each single-box handler sets one box to its maximum, as its group handler does for that
+    ''' box.
     ''' </summary>
     Private Sub ApplySettingOne(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetOffsetYBox(), SingletonHolder048.Invoke(GetOffsetYBox()))
+        GetOffsetYBox.Value = GetOffsetYBox.Maximum
     End Sub
     Private Sub ApplySettingTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetOffsetXBox(), SingletonHolder048.Invoke(GetOffsetXBox()))
+        GetOffsetXBox.Value = GetOffsetXBox.Maximum
     End Sub
     Private Sub ApplySettingThree(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetHeightBox(), SingletonHolder048.Invoke(GetHeightBox()))
+        GetHeightBox.Value = GetHeightBox.Maximum
     End Sub
     Private Sub ApplySettingFour(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetWidthBox(), SingletonHolder048.Invoke(GetWidthBox()))
+        GetWidthBox.Value = GetWidthBox.Maximum
     End Sub
     ''' <summary>
     ''' Repeats ApplySettingOne to ApplySettingFour in that order, with the format list set to 6
@@ -45,27 +41,27 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetOffsetYBox(), SingletonHolder048.Invoke(GetOffsetYBox()))
-        SingletonHolder0422.Invoke(GetOffsetXBox(), SingletonHolder048.Invoke(GetOffsetXBox()))
-        SingletonHolder0422.Invoke(GetHeightBox(), SingletonHolder048.Invoke(GetHeightBox()))
-        InstanceHolder146.Invoke(GetFormatComboBox(), 6)
-        SingletonHolder0422.Invoke(GetWidthBox(), SingletonHolder048.Invoke(GetWidthBox()))
+        GetOffsetYBox.Value = GetOffsetYBox.Maximum
+        GetOffsetXBox.Value = GetOffsetXBox.Maximum
+        GetHeightBox.Value = GetHeightBox.Maximum
+        GetFormatComboBox.SelectedIndex = 6
+        GetWidthBox.Value = GetWidthBox.Maximum
     End Sub
     Private Sub ApplySettingFive(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetLimitBox(), SingletonHolder048.Invoke(GetLimitBox()))
+        GetLimitBox.Value = GetLimitBox.Maximum
     End Sub
     Private Sub ApplySettingSix(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetThresholdBox(), SingletonHolder048.Invoke(GetThresholdBox()))
+        GetThresholdBox.Value = GetThresholdBox.Maximum
     End Sub
     Private Sub ApplySettingSeven(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetQualityBox(), SingletonHolder048.Invoke(GetQualityBox()))
+        GetQualityBox.Value = GetQualityBox.Maximum
     End Sub
     Private Sub ApplySettingEight(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetScaleBox(), SingletonHolder048.Invoke(GetScaleBox()))
+        GetScaleBox.Value = GetScaleBox.Maximum
     End Sub
     ''' <summary>
     ''' Same layout for the limit, threshold, quality and scale boxes of ApplySettingFive to
@@ -73,27 +69,27 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupThree(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(GetLimitBox(), SingletonHolder048.Invoke(GetLimitBox()))
-        SingletonHolder0422.Invoke(GetThresholdBox(), SingletonHolder048.Invoke(GetThresholdBox()))
-        SingletonHolder0422.Invoke(GetQualityBox(), SingletonHolder048.Invoke(GetQualityBox()))
-        InstanceHolder146.Invoke(GetLanguageComboBox(), 6)
-        SingletonHolder0422.Invoke(GetScaleBox(), SingletonHolder048.Invoke(GetScaleBox()))
+        GetLimitBox.Value = GetLimitBox.Maximum
+        GetThresholdBox.Value = GetThresholdBox.Maximum
+        GetQualityBox.Value = GetQualityBox.Maximum
+        GetLanguageComboBox.SelectedIndex = 6
+        GetScaleBox.Value = GetScaleBox.Maximum
     End Sub
     Private Sub ApplySettingNine(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric4(), SingletonHolder048.Invoke(Numeric4()))
+        Numeric4.Value = Numeric4.Maximum
     End Sub
     Private Sub ApplySettingTen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric3(), SingletonHolder048.Invoke(Numeric3()))
+        Numeric3.Value = Numeric3.Maximum
     End Sub
     Private Sub ApplySettingEleven(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric2(), SingletonHolder048.Invoke(Numeric2()))
+        Numeric2.Value = Numeric2.Maximum
     End Sub
     Private Sub ApplySettingTwelve(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric1(), SingletonHolder048.Invoke(Numeric1()))
+        Numeric1.Value = Numeric1.Maximum
     End Sub
     ''' <summary>
     ''' Mirrors ApplySettingNine to ApplySettingTwelve, Numeric4 down to Numeric1, with Combo1 set
@@ -101,27 +97,27 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupFour(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric4(), SingletonHolder048.Invoke(Numeric4()))
-        SingletonHolder0422.Invoke(Numeric3(), SingletonHolder048.Invoke(Numeric3()))
-        SingletonHolder0422.Invoke(Numeric2(), SingletonHolder048.Invoke(Numeric2()))
-        InstanceHolder146.Invoke(Combo1(), 6)
-        SingletonHolder0422.Invoke(Numeric1(), SingletonHolder048.Invoke(Numeric1()))
+        Numeric4.Value = Numeric4.Maximum
+        Numeric3.Value = Numeric3.Maximum
+        Numeric2.Value = Numeric2.Maximum
+        Combo1.SelectedIndex = 6
+        Numeric1.Value = Numeric1.Maximum
     End Sub
     Private Sub ApplySettingThirteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric8(), SingletonHolder048.Invoke(Numeric8()))
+        Numeric8.Value = Numeric8.Maximum
     End Sub
     Private Sub ApplySettingFourteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric7(), SingletonHolder048.Invoke(Numeric7()))
+        Numeric7.Value = Numeric7.Maximum
     End Sub
     Private Sub ApplySettingFifteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric6(), SingletonHolder048.Invoke(Numeric6()))
+        Numeric6.Value = Numeric6.Maximum
     End Sub
     Private Sub ApplySettingSixteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric5(), SingletonHolder048.Invoke(Numeric5()))
+        Numeric5.Value = Numeric5.Maximum
     End Sub
     ''' <summary>
     ''' Mirrors ApplySettingThirteen to ApplySettingSixteen, Numeric8 down to Numeric5, with Combo2
@@ -129,27 +125,27 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupFive(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(Numeric8(), SingletonHolder048.Invoke(Numeric8()))
-        SingletonHolder0422.Invoke(Numeric7(), SingletonHolder048.Invoke(Numeric7()))
-        SingletonHolder0422.Invoke(Numeric6(), SingletonHolder048.Invoke(Numeric6()))
-        InstanceHolder146.Invoke(Combo2(), 6)
-        SingletonHolder0422.Invoke(Numeric5(), SingletonHolder048.Invoke(Numeric5()))
+        Numeric8.Value = Numeric8.Maximum
+        Numeric7.Value = Numeric7.Maximum
+        Numeric6.Value = Numeric6.Maximum
+        Combo2.SelectedIndex = 6
+        Numeric5.Value = Numeric5.Maximum
     End Sub
     Private Sub ApplySettingSeventeen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(FourthNumericUpDown(), SingletonHolder048.Invoke(FourthNumericUpDown()))
+        FourthNumericUpDown.Value = FourthNumericUpDown.Maximum
     End Sub
     Private Sub ApplySettingEighteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(ThirdNumericUpDown(), SingletonHolder048.Invoke(ThirdNumericUpDown()))
+        ThirdNumericUpDown.Value = ThirdNumericUpDown.Maximum
     End Sub
     Private Sub ApplySettingNineteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(SecondNumericUpDown(), SingletonHolder048.Invoke(SecondNumericUpDown()))
+        SecondNumericUpDown.Value = SecondNumericUpDown.Maximum
     End Sub
     Private Sub ApplySettingTwenty(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(FirstNumericUpDown(), SingletonHolder048.Invoke(FirstNumericUpDown()))
+        FirstNumericUpDown.Value = FirstNumericUpDown.Maximum
     End Sub
     ''' <summary>
     ''' Mirrors ApplySettingSeventeen to ApplySettingTwenty, fourth box down to first, with the
@@ -157,11 +153,11 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupSix(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SingletonHolder0422.Invoke(FourthNumericUpDown(), SingletonHolder048.Invoke(FourthNumericUpDown()))
-        SingletonHolder0422.Invoke(ThirdNumericUpDown(), SingletonHolder048.Invoke(ThirdNumericUpDown()))
-        SingletonHolder0422.Invoke(SecondNumericUpDown(), SingletonHolder048.Invoke(SecondNumericUpDown()))
-        InstanceHolder146.Invoke(FirstComboBox(), 6)
-        SingletonHolder0422.Invoke(FirstNumericUpDown(), SingletonHolder048.Invoke(FirstNumericUpDown()))
+        FourthNumericUpDown.Value = FourthNumericUpDown.Maximum
+        ThirdNumericUpDown.Value = ThirdNumericUpDown.Maximum
+        SecondNumericUpDown.Value = SecondNumericUpDown.Maximum
+        FirstComboBox.SelectedIndex = 6
+        FirstNumericUpDown.Value = FirstNumericUpDown.Maximum
     End Sub
     ''' <summary>
     ''' Unlike the Apply handlers, these picture handlers have no filepath check, so they run even
@@ -169,24 +165,23 @@ Partial Public Class ItemCountForm
     ''' BannerPicture.
     ''' </summary>
     Private Sub LoadPictureOne(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ' The list's value passes through two calls before GetImageByName looks up the image by
-        ' name. The other picture handlers use the same chain, each with its own list and picture
-        ' box.
-        ProtectedHandle024.Invoke(BannerPicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(ModeCombo()))))
+        ' GetImageByName looks up the image by the list's text. The other picture handlers do the
+        ' same, each with its own list and picture box.
+        BannerPicture.Image = Me.GetImageByName(CStr(ModeCombo.SelectedItem))
     End Sub
     Private Sub LoadPictureTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ProtectedHandle024.Invoke(BackgroundPicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(RoleCombo()))))
+        BackgroundPicture.Image = Me.GetImageByName(CStr(RoleCombo.SelectedItem))
     End Sub
     Private Sub LoadPictureThree(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ProtectedHandle024.Invoke(PortraitPicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(AccessoryCombo()))))
+        PortraitPicture.Image = Me.GetImageByName(CStr(AccessoryCombo.SelectedItem))
     End Sub
     Private Sub LoadPictureFour(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ProtectedHandle024.Invoke(FramePicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(ArmorCombo()))))
+        FramePicture.Image = Me.GetImageByName(CStr(ArmorCombo.SelectedItem))
     End Sub
     Private Sub LoadPictureFive(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ProtectedHandle024.Invoke(ThumbnailPicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(WeaponCombo()))))
+        ThumbnailPicture.Image = Me.GetImageByName(CStr(WeaponCombo.SelectedItem))
     End Sub
     Private Sub LoadPictureSix(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ProtectedHandle024.Invoke(IconPicture(), Me.GetImageByName(SingletonHolder018.Apply(StaticHolder057.Invoke(CharacterCombo()))))
+        IconPicture.Image = Me.GetImageByName(CStr(CharacterCombo.SelectedItem))
     End Sub
 End Class
