@@ -43,41 +43,6 @@ Partial Public Class ItemCountForm
     Friend WithEvents saszStrInput As NumericUpDown
     Friend WithEvents saszHpInput As NumericUpDown
     Friend WithEvents ItemList As ListView
-    Friend WithEvents SecondarySelector As ComboBox
-    Friend WithEvents PrimaryCounter As NumericUpDown
-    Friend WithEvents PrimarySelector As ComboBox
-    Friend WithEvents TertiaryLabel As Label
-    Friend WithEvents SecondaryLabel As Label
-    Friend WithEvents FilterSelector As ComboBox
-    Friend WithEvents MinimumCounter As NumericUpDown
-    Friend WithEvents PageCounter As NumericUpDown
-    Friend WithEvents StepCounter As NumericUpDown
-    Friend WithEvents MaximumCounter As NumericUpDown
-    Friend WithEvents GetModeComboBox As ComboBox
-    Friend WithEvents GetStartValueBox As NumericUpDown
-    Friend WithEvents GetDelayValueBox As NumericUpDown
-    Friend WithEvents GetStepValueBox As NumericUpDown
-    Friend WithEvents GetEndValueBox As NumericUpDown
-    Friend WithEvents GetFormatComboBox As ComboBox
-    Friend WithEvents GetWidthBox As NumericUpDown
-    Friend WithEvents GetOffsetYBox As NumericUpDown
-    Friend WithEvents GetOffsetXBox As NumericUpDown
-    Friend WithEvents GetHeightBox As NumericUpDown
-    Friend WithEvents GetLanguageComboBox As ComboBox
-    Friend WithEvents GetScaleBox As NumericUpDown
-    Friend WithEvents GetLimitBox As NumericUpDown
-    Friend WithEvents GetThresholdBox As NumericUpDown
-    Friend WithEvents GetQualityBox As NumericUpDown
-    Friend WithEvents Combo1 As ComboBox
-    Friend WithEvents Numeric1 As NumericUpDown
-    Friend WithEvents Numeric2 As NumericUpDown
-    Friend WithEvents Numeric3 As NumericUpDown
-    Friend WithEvents Numeric4 As NumericUpDown
-    Friend WithEvents Combo2 As ComboBox
-    Friend WithEvents Numeric5 As NumericUpDown
-    Friend WithEvents Numeric6 As NumericUpDown
-    Friend WithEvents Numeric7 As NumericUpDown
-    Friend WithEvents Numeric8 As NumericUpDown
 
     Public Sub New()
         InitializeComponent()
@@ -135,7 +100,6 @@ Partial Public Class ItemCountForm
         Me.groupBox1 = New GroupBox() With {.Text = "Gil", .Location = New Point(8, 8), .Size = New Size(280, 56)}
         Me.SettingsGroup = Me.groupBox1
         Me.gilInput = NewInput(999999999D, 10, 22)
-        Me.LevelSelector = Me.gilInput
         Me.button1 = NewButton("Max", 180, 20)
         Me.ApplyButton = Me.button1
         Me.groupBox1.Controls.AddRange(New Control() {Me.gilInput, Me.button1})
@@ -152,18 +116,18 @@ Partial Public Class ItemCountForm
         Me.groupBox2.Controls.Add(Me.button47)
         Me.groupBox4 = New GroupBox() With {.Text = "Party", .Location = New Point(8, 72), .Size = New Size(300, 290)}
         Me.PartyGroup = Me.groupBox4
-        Me.party1Combo = NewPartyCombo() : Me.ModeCombo = Me.party1Combo
-        Me.party2Combo = NewPartyCombo() : Me.RoleCombo = Me.party2Combo
-        Me.party3Combo = NewPartyCombo() : Me.accessoryCombo = Me.party3Combo
-        Me.party4Combo = NewPartyCombo() : Me.ArmorCombo = Me.party4Combo
-        Me.party5Combo = NewPartyCombo() : Me.weaponCombo = Me.party5Combo
-        Me.party6Combo = NewPartyCombo() : Me.CharacterCombo = Me.party6Combo
-        Me.slot1Picture = New PictureBox() : Me.BannerPicture = Me.slot1Picture
-        Me.slot2Picture = New PictureBox() : Me.BackgroundPicture = Me.slot2Picture
-        Me.slot3Picture = New PictureBox() : Me.PortraitPicture = Me.slot3Picture
-        Me.slot4Picture = New PictureBox() : Me.FramePicture = Me.slot4Picture
-        Me.slot5Picture = New PictureBox() : Me.ThumbnailPicture = Me.slot5Picture
-        Me.slot6Picture = New PictureBox() : Me.IconPicture = Me.slot6Picture
+        Me.party1Combo = NewPartyCombo()
+        Me.party2Combo = NewPartyCombo()
+        Me.party3Combo = NewPartyCombo()
+        Me.party4Combo = NewPartyCombo()
+        Me.party5Combo = NewPartyCombo()
+        Me.party6Combo = NewPartyCombo()
+        Me.slot1Picture = New PictureBox()
+        Me.slot2Picture = New PictureBox()
+        Me.slot3Picture = New PictureBox()
+        Me.slot4Picture = New PictureBox()
+        Me.slot5Picture = New PictureBox()
+        Me.slot6Picture = New PictureBox()
         Dim partyCombos As ComboBox() = {Me.party1Combo, Me.party2Combo, Me.party3Combo, Me.party4Combo, Me.party5Combo, Me.party6Combo}
         Dim slotPictures As PictureBox() = {Me.slot1Picture, Me.slot2Picture, Me.slot3Picture, Me.slot4Picture, Me.slot5Picture, Me.slot6Picture}
         For i As Integer = 0 To 5
@@ -176,7 +140,6 @@ Partial Public Class ItemCountForm
         Me.InventoryGroup = Me.groupBox3
         Me.slotCountCombo = New ComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(10, 22), .Width = 120}
         Me.slotCountCombo.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6"})
-        Me.LanguageCombo = Me.slotCountCombo
         Me.groupBox3.Controls.Add(Me.slotCountCombo)
         Me.tabPage11.Controls.AddRange(New Control() {Me.groupBox1, Me.groupBox2, Me.groupBox4, Me.groupBox3})
 
@@ -187,19 +150,12 @@ Partial Public Class ItemCountForm
         Me.label41 = NewCaption("Table", 10, 24)
         Me.textFilesCombo = New ComboBox() With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(60, 20), .Width = 150}
         Me.textFilesCombo.Items.AddRange(New Object() {"pick up", "consumables", "valuables", "weapons"})
-        Me.PrimarySelector = Me.textFilesCombo
         Me.label44 = NewCaption("Item", 222, 24)
         Me.comNameCombo = New ComboBox() With {.Location = New Point(262, 20), .Width = 200}
-        Me.SecondarySelector = Me.comNameCombo
         Me.label46 = NewCaption("Count", 10, 54)
         Me.itemValueInput = NewInput(255D, 60, 50)
-        Me.PrimaryCounter = Me.itemValueInput
         Me.currentLabel = NewCaption("0", 222, 54)
-        Me.TertiaryLabel = Me.currentLabel
         Me.maxItemsLabel = NewCaption("N/A", 262, 54)
-        Me.SecondaryLabel = Me.maxItemsLabel
-        Me.label1 = Me.currentLabel
-        Me.label2 = Me.maxItemsLabel
         Me.groupBox5.Controls.AddRange(New Control() {Me.label41, Me.textFilesCombo, Me.label44, Me.comNameCombo, Me.label46, Me.itemValueInput, Me.currentLabel, Me.maxItemsLabel})
         Me.listView1 = New ListView() With {.View = View.Details, .FullRowSelect = True, .Location = New Point(8, 96), .Size = New Size(456, 300)}
         Me.columnHeader1 = Me.listView1.Columns.Add("Item", 300)
@@ -209,7 +165,7 @@ Partial Public Class ItemCountForm
         Me.button38 = NewButton("Update", 472, 126) : Me.CancelButton = Me.button38
         Me.button39 = NewButton("Add All", 472, 156)
         Me.button46 = NewButton("Set All", 472, 186)
-        Me.button2 = NewButton("Write", 472, 216) : Me.CloseButton = Me.button2
+        Me.button2 = NewButton("Write", 472, 216)
         Me.tabPage2.Controls.AddRange(New Control() {Me.groupBox5, Me.listView1, Me.button37, Me.button38, Me.button39, Me.button46, Me.button2})
 
         'Character pages: Cr, Hp, Str and Magic inputs, the Atb list, four single max buttons and one for all
@@ -217,27 +173,14 @@ Partial Public Class ItemCountForm
         Me.tabControl2 = New TabControl() With {.Dock = DockStyle.Fill}
         Me.tabPage1.Controls.Add(Me.tabControl2)
 
-        'label1 and label2 are the item page's count labels (HandleAddItemClick), so Hope's Magic and Atb captions have no field.
-        Me.tabPage3 = NewCharacterPage("Hope", Me.hopeAtbCombo, Me.hopeCrInput, Me.hopeHpInput, Me.hopeStrInput, Me.hopeMagicInput, Me.button3, Me.button4, Me.button5, Me.button6, Me.button45, Me.label5, Me.label4, Me.label3, Nothing, Nothing, Me.pictureBox1)
-        Me.FilterSelector = Me.hopeAtbCombo : Me.MinimumCounter = Me.hopeCrInput : Me.PageCounter = Me.hopeHpInput : Me.StepCounter = Me.hopeStrInput : Me.MaximumCounter = Me.hopeMagicInput
+        Me.tabPage3 = NewCharacterPage("Hope", Me.hopeAtbCombo, Me.hopeCrInput, Me.hopeHpInput, Me.hopeStrInput, Me.hopeMagicInput, Me.button3, Me.button4, Me.button5, Me.button6, Me.button45, Me.label5, Me.label4, Me.label3, Me.label2, Me.label1, Me.pictureBox1)
         Me.tabPage4 = NewCharacterPage("Light", Me.lightAtbCombo, Me.lightCrInput, Me.lightHpInput, Me.lightStrInput, Me.lightMagicInput, Me.button7, Me.button8, Me.button9, Me.button10, Me.button44, Me.label10, Me.label9, Me.label8, Me.label7, Me.label6, Me.pictureBox3)
-        Me.GetModeComboBox = Me.lightAtbCombo : Me.GetStartValueBox = Me.lightCrInput : Me.GetDelayValueBox = Me.lightHpInput : Me.GetStepValueBox = Me.lightStrInput : Me.GetEndValueBox = Me.lightMagicInput
         Me.tabPage5 = NewCharacterPage("Snow", Me.snowAtbCombo, Me.snowCrInput, Me.snowHpInput, Me.snowStrInput, Me.snowMagicInput, Me.button11, Me.button12, Me.button13, Me.button14, Me.button43, Me.label15, Me.label14, Me.label13, Me.label12, Me.label11, Me.pictureBox4)
-        Me.GetFormatComboBox = Me.snowAtbCombo : Me.GetWidthBox = Me.snowCrInput : Me.GetOffsetYBox = Me.snowHpInput : Me.GetOffsetXBox = Me.snowStrInput : Me.GetHeightBox = Me.snowMagicInput
         Me.tabPage6 = NewCharacterPage("Sasz", Me.saszAtbCombo, Me.saszCrInput, Me.saszHpInput, Me.saszStrInput, Me.saszMagicInput, Me.button15, Me.button16, Me.button17, Me.button18, Me.button42, Me.label20, Me.label19, Me.label18, Me.label17, Me.label16, Me.pictureBox5)
-        Me.GetLanguageComboBox = Me.saszAtbCombo : Me.GetScaleBox = Me.saszCrInput : Me.GetLimitBox = Me.saszHpInput : Me.GetThresholdBox = Me.saszStrInput : Me.GetQualityBox = Me.saszMagicInput
         Me.tabPage7 = NewCharacterPage("Vanille", Me.vanilleAtbCombo, Me.vanilleCrInput, Me.vanilleHpInput, Me.vanilleStrInput, Me.vanilleMagicInput, Me.button19, Me.button20, Me.button21, Me.button22, Me.button41, Me.label25, Me.label24, Me.label23, Me.label22, Me.label21, Me.pictureBox6)
-        Me.Combo1 = Me.vanilleAtbCombo : Me.Numeric1 = Me.vanilleCrInput : Me.Numeric4 = Me.vanilleHpInput : Me.Numeric3 = Me.vanilleStrInput : Me.Numeric2 = Me.vanilleMagicInput
         Me.tabPage8 = NewCharacterPage("Fang", Me.fangAtbCombo, Me.fangCrInput, Me.fangHpInput, Me.fangStrInput, Me.fangMagicInput, Me.button23, Me.button24, Me.button25, Me.button26, Me.button40, Me.label30, Me.label29, Me.label28, Me.label27, Me.label26, Me.pictureBox7)
-        Me.Combo2 = Me.fangAtbCombo : Me.Numeric5 = Me.fangCrInput : Me.Numeric8 = Me.fangHpInput : Me.Numeric7 = Me.fangStrInput : Me.Numeric6 = Me.fangMagicInput
         Me.tabPage9 = NewCharacterPage("Lebreau", Me.lebreauAtbCombo, Me.lebreauCrInput, Me.lebreauHpInput, Me.lebreauStrInput, Me.lebreauMagicInput, Me.button27, Me.button28, Me.button29, Me.button30, Me.button36, Me.label35, Me.label34, Me.label33, Me.label32, Me.label31, Me.pictureBox8)
-        Me.FirstComboBox = Me.lebreauAtbCombo : Me.FirstNumericUpDown = Me.lebreauCrInput : Me.SecondNumericUpDown = Me.lebreauMagicInput : Me.ThirdNumericUpDown = Me.lebreauStrInput : Me.FourthNumericUpDown = Me.lebreauHpInput
-        Me.FirstButton = Me.button36 : Me.SecondButton = Me.button27 : Me.ThirdButton = Me.button28 : Me.FifthLabel = Me.label35 : Me.FirstPictureBox = Me.pictureBox8
         Me.tabPage10 = NewCharacterPage("Gadot", Me.gadotAtbCombo, Me.gadotCrInput, Me.gadotHpInput, Me.gadotStrInput, Me.gadotMagicInput, Me.button31, Me.button32, Me.button33, Me.button34, Me.button35, Me.label40, Me.label39, Me.label38, Me.label37, Me.label36, Me.pictureBox9)
-        Me.SecondComboBox = Me.gadotAtbCombo : Me.FifthNumericUpDown = Me.gadotCrInput : Me.SixthNumericUpDown = Me.gadotMagicInput : Me.SeventhNumericUpDown = Me.gadotStrInput : Me.EighthNumericUpDown = Me.gadotHpInput
-        Me.FirstTabPage = Me.tabPage10
-        Me.SixthButton = Me.button35 : Me.SeventhButton = Me.button31 : Me.EighthButton = Me.button32 : Me.NinthButton = Me.button33 : Me.TenthButton = Me.button34
-        Me.SixthLabel = Me.label36 : Me.SeventhLabel = Me.label37 : Me.EighthLabel = Me.label38 : Me.NinthLabel = Me.label39 : Me.TenthLabel = Me.label40 : Me.SecondPictureBox = Me.pictureBox9
         Me.tabControl2.TabPages.AddRange(New TabPage() {Me.tabPage3, Me.tabPage4, Me.tabPage5, Me.tabPage6, Me.tabPage7, Me.tabPage8, Me.tabPage9, Me.tabPage10})
 
         'Weapons and accessories page
@@ -245,16 +188,16 @@ Partial Public Class ItemCountForm
         Me.SecondTabPage = Me.tabPage12
         Me.groupBox7 = New GroupBox() With {.Text = "Weapons", .Location = New Point(8, 8), .Size = New Size(280, 86)}
         Me.FirstGroupBox = Me.groupBox7
-        Me.ThirdComboBox = New ComboBox() With {.Location = New Point(10, 22), .Width = 260}
+        Me.weaponCombo = New ComboBox() With {.Location = New Point(10, 22), .Width = 260}
         Me.button55 = NewButton("Add", 10, 52) : Me.PrimaryButton = Me.button55
         Me.button49 = NewButton("Replace", 95, 52) : Me.SecondaryButton = Me.button49
         Me.button52 = NewButton("Clear", 180, 52) : Me.FourthButton = Me.button52
-        Me.groupBox7.Controls.AddRange(New Control() {Me.ThirdComboBox, Me.button55, Me.button49, Me.button52})
+        Me.groupBox7.Controls.AddRange(New Control() {Me.weaponCombo, Me.button55, Me.button49, Me.button52})
         Me.groupBox6 = New GroupBox() With {.Text = "Accessories", .Location = New Point(296, 8), .Size = New Size(280, 86)}
         Me.SecondGroupBox = Me.groupBox6
-        Me.FilterComboBox = New ComboBox() With {.Location = New Point(10, 22), .Width = 260}
+        Me.accessoryCombo = New ComboBox() With {.Location = New Point(10, 22), .Width = 260}
         Me.button56 = NewButton("Add", 10, 52) : Me.TertiaryButton = Me.button56
-        Me.groupBox6.Controls.AddRange(New Control() {Me.FilterComboBox, Me.button56})
+        Me.groupBox6.Controls.AddRange(New Control() {Me.accessoryCombo, Me.button56})
         Me.groupBox8 = New GroupBox() With {.Text = "Count", .Location = New Point(8, 100), .Size = New Size(568, 44)}
         Me.ThirdGroupBox = Me.groupBox8
         Me.label45 = NewCaption("Weapons", 10, 18) : Me.EleventhLabel = Me.label45

@@ -11,11 +11,11 @@ Partial Public NotInheritable Class ItemCountForm
         If (StringTable.GetString(7879) & ThirteenthLabel.Text) = TwelfthLabel.Text Then
             MessageBox.Show(StringTable.GetString(8211), StringTable.GetString(8238), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            Dim itm As New ListViewItem(ThirdComboBox.SelectedItem.ToString)
+            Dim itm As New ListViewItem(weaponCombo.SelectedItem.ToString)
             Dim exp As ListViewItem.ListViewSubItem = itm.SubItems(StringTable.GetString(7650))
             Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
             Dim hndl2 = hndl
-            Dim dwnheap = hndl2.GetItem(ThirdComboBox.SelectedItem)
+            Dim dwnheap = hndl2.GetItem(weaponCombo.SelectedItem)
             Dim oldstr = dwnheap.inffile
             ' The lookup text must contain an underscore, or index 1 throws. Nothing catches that
             ' here.
@@ -33,12 +33,12 @@ Partial Public NotInheritable Class ItemCountForm
         If filepath Is Nothing Then Exit Sub
         If ItemListView.Items.Count = 0 Then Exit Sub
         Try
-            ItemListView.SelectedItems.Item(0).Text = ThirdComboBox.SelectedItem.ToString
+            ItemListView.SelectedItems.Item(0).Text = weaponCombo.SelectedItem.ToString
             ItemListView.SelectedItems.Item(0).SubItems(1).Text = StringTable.GetString(7650)
             ItemListView.SelectedItems.Item(0).BackColor = Color.LightGreen
             Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
             Dim hndl2 = hndl
-            Dim dwnheap = hndl2.GetItem(ThirdComboBox.SelectedItem)
+            Dim dwnheap = hndl2.GetItem(weaponCombo.SelectedItem)
             Dim oldstr = dwnheap.inffile
             Dim infstring() = oldstr.Split(CChar("_"))
             ' Any failure is swallowed, and the text, second column and colour set above stay
@@ -53,7 +53,7 @@ Partial Public NotInheritable Class ItemCountForm
     ''' </summary>
     Private Sub ClearEditedValue(ByVal e As Object, ByVal k As EventArgs)
         Try
-            ItemListView.SelectedItems.Item(0).Text = ThirdComboBox.SelectedItem.ToString
+            ItemListView.SelectedItems.Item(0).Text = weaponCombo.SelectedItem.ToString
             ItemListView.SelectedItems.Item(0).SubItems(1).Text = StringTable.GetString(7620)
             ItemListView.SelectedItems.Item(0).SubItems(2).Text = ""
             ItemListView.SelectedItems.Item(0).BackColor = Color.LightGreen

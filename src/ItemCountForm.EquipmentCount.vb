@@ -26,7 +26,7 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub ShowCountOnRequest(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Any exception is caught and discarded, so a failure here shows nothing to the user.
-            ThirdComboBox.Text = ItemListView.SelectedItems(0).Text
+            weaponCombo.Text = ItemListView.SelectedItems(0).Text
         Catch ex As Exception
         End Try
     End Sub

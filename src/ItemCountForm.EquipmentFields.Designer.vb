@@ -5,7 +5,6 @@ Partial Public NotInheritable Class ItemCountForm
     Friend WithEvents FirstColumnHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents SecondColumnHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents ThirdColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents FilterComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents FirstGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents PrimaryButton As System.Windows.Forms.Button
     Friend WithEvents SecondaryButton As System.Windows.Forms.Button

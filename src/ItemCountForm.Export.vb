@@ -23,132 +23,132 @@ Partial Public NotInheritable Class ItemCountForm
 
         ' A lone 32-bit value, separate from the repeated blocks below.
         writerSavegame.Position = 18364
-        writerSavegame.Write(CInt(LevelSelector.Value))
+        writerSavegame.Write(CInt(gilInput.Value))
         ' Each block below has the same 35-byte layout from its start P: Int32 at P, Int32 at
         ' P+12, SByte at P+23, Int16 at P+30, a literal 2 at P+32, Int16 at P+33. Most block
         ' starts are 3456 apart, e.g. 149449, 152905, 156361.
         writerSavegame.Position = 156361
-        writerSavegame.Write(CInt(MinimumCounter.Value))
+        writerSavegame.Write(CInt(hopeCrInput.Value))
 
         Dim saveBytes As Byte()
         Dim saveFolder As Folder
 
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(PageCounter.Value))
+        writerSavegame.Write(CInt(hopeHpInput.Value))
         writerSavegame.Position += 7
         ' CSByte accepts only -128..127, so SelectedIndex 0..12 fits (0..120). Index 13 or
         ' more throws OverflowException. No selection (-1) stores -10.
-        writerSavegame.Write(CSByte(FilterSelector.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(hopeAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(StepCounter.Value))
+        writerSavegame.Write(CShort(hopeStrInput.Value))
         ' The literal 2 sits between the two Int16 fields, so the second Int16 lands at P+33.
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(MaximumCounter.Value))
+        writerSavegame.Write(CShort(hopeMagicInput.Value))
 
         writerSavegame.Position = 163273
-        writerSavegame.Write(CInt(GetStartValueBox.Value))
+        writerSavegame.Write(CInt(lightCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(GetDelayValueBox.Value))
+        writerSavegame.Write(CInt(lightHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(GetModeComboBox.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(lightAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(GetStepValueBox.Value))
+        writerSavegame.Write(CShort(lightStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(GetEndValueBox.Value))
+        writerSavegame.Write(CShort(lightMagicInput.Value))
 
         writerSavegame.Position = 173641
-        writerSavegame.Write(CInt(GetWidthBox.Value))
+        writerSavegame.Write(CInt(snowCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(GetOffsetYBox.Value))
+        writerSavegame.Write(CInt(snowHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(GetFormatComboBox.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(snowAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(GetOffsetXBox.Value))
+        writerSavegame.Write(CShort(snowStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(GetHeightBox.Value))
+        writerSavegame.Write(CShort(snowMagicInput.Value))
 
         writerSavegame.Position = 166729
-        writerSavegame.Write(CInt(GetScaleBox.Value))
+        writerSavegame.Write(CInt(saszCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(GetLimitBox.Value))
+        writerSavegame.Write(CInt(saszHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(GetLanguageComboBox.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(saszAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(GetThresholdBox.Value))
+        writerSavegame.Write(CShort(saszStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(GetQualityBox.Value))
+        writerSavegame.Write(CShort(saszMagicInput.Value))
 
         writerSavegame.Position = 177097
-        writerSavegame.Write(CInt(Numeric1.Value))
+        writerSavegame.Write(CInt(vanilleCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(Numeric4.Value))
+        writerSavegame.Write(CInt(vanilleHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(Combo1.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(vanilleAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(Numeric3.Value))
+        writerSavegame.Write(CShort(vanilleStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(Numeric2.Value))
+        writerSavegame.Write(CShort(vanilleMagicInput.Value))
 
         writerSavegame.Position = 149449
-        writerSavegame.Write(CInt(Numeric5.Value))
+        writerSavegame.Write(CInt(fangCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(Numeric8.Value))
+        writerSavegame.Write(CInt(fangHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(Combo2.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(fangAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(Numeric7.Value))
+        writerSavegame.Write(CShort(fangStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(Numeric6.Value))
+        writerSavegame.Write(CShort(fangMagicInput.Value))
 
         writerSavegame.Position = 159817
-        writerSavegame.Write(CInt(FirstNumericUpDown.Value))
+        writerSavegame.Write(CInt(lebreauCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(FourthNumericUpDown.Value))
+        writerSavegame.Write(CInt(lebreauHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(FirstComboBox.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(lebreauAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(ThirdNumericUpDown.Value))
+        writerSavegame.Write(CShort(lebreauStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(SecondNumericUpDown.Value))
+        writerSavegame.Write(CShort(lebreauMagicInput.Value))
 
         writerSavegame.Position = 152905
-        writerSavegame.Write(CInt(FifthNumericUpDown.Value))
+        writerSavegame.Write(CInt(gadotCrInput.Value))
         writerSavegame.Position += 8
-        writerSavegame.Write(CInt(EighthNumericUpDown.Value))
+        writerSavegame.Write(CInt(gadotHpInput.Value))
         writerSavegame.Position += 7
-        writerSavegame.Write(CSByte(SecondComboBox.SelectedIndex * 10))
+        writerSavegame.Write(CSByte(gadotAtbCombo.SelectedIndex * 10))
         writerSavegame.Position += 6
-        writerSavegame.Write(CShort(SeventhNumericUpDown.Value))
+        writerSavegame.Write(CShort(gadotStrInput.Value))
         writerSavegame.Write(CByte(2))
-        writerSavegame.Write(CShort(SixthNumericUpDown.Value))
+        writerSavegame.Write(CShort(gadotMagicInput.Value))
 
         ' Ten entries from the same combo lookup, each followed by a 3-byte skip. Some combos
         ' are written more than once.
         writerSavegame.Position = 114473
-        writerSavegame.Write(CStr(GetLanguageCode(ModeCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(RoleCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party2Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(AccessoryCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party3Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(ArmorCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party4Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(WeaponCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party5Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(CharacterCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party6Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(ModeCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(RoleCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party2Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(AccessoryCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party3Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(ModeCombo)))
+        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
 
         writerSavegame.Position = 114516
         ' The stored value is one-based, so the first entry is written as 1 and no selection
         ' as 0.
-        writerSavegame.Write(CSByte(LanguageCombo.SelectedIndex + 1))
+        writerSavegame.Write(CSByte(slotCountCombo.SelectedIndex + 1))
 
         writerSavegame.Flush()
         ' Flushed and closed here, before the profile step, WriteSaveFile and the encryptor
@@ -160,7 +160,7 @@ Partial Public NotInheritable Class ItemCountForm
         Application.DoEvents()
 
         ' Only these three selections export profile items. Any other value skips this step.
-        Select Case PrimarySelector.SelectedItem
+        Select Case textFilesCombo.SelectedItem
             Case "0004"
                 ExportItemsToFile("0004", 239420L)
             Case "0007"

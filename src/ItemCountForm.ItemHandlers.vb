@@ -30,7 +30,7 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub HandleLanguageChanged(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
-        Select Case PrimarySelector.SelectedItem
+        Select Case textFilesCombo.SelectedItem
             ' Each category passes the byte offset of its own table in the data file.
             Case "pick up" : LoadItemTable("pick up", 239420)
             Case "consumables" : LoadItemTable("consumables", 244224)
@@ -44,8 +44,8 @@ Partial Public NotInheritable Class ItemCountForm
         ' With no selected row, SelectedItems(0) throws and the click does nothing; a non-numeric
         ' count leaves the counter unchanged after the name is copied.
         Try
-            SecondarySelector.Text = ItemList.SelectedItems(0).Text
-            PrimaryCounter.Value = CDec(ItemList.SelectedItems(0) _
+            comNameCombo.Text = ItemList.SelectedItems(0).Text
+            itemValueInput.Value = CDec(ItemList.SelectedItems(0) _
                       .SubItems(1).Text)
         Catch
         End Try
@@ -53,9 +53,9 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub HandleAddItemClick(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
-        If Label2.Text.StartsWith( _
+        If maxItemsLabel.Text.StartsWith( _
             "N/A") Then : Return : End If
-        If Label1.Text = Label2.Text.Substring(0, 2) Then
+        If currentLabel.Text = maxItemsLabel.Text.Substring(0, 2) Then
             MessageBox.Show("Cannot modify the rank of this equipment due " _
             & "to a prebuilt binary replacement algorithm in place needed " _
             & "for ID Swapping.", "Modification Error", _
@@ -64,27 +64,27 @@ Partial Public NotInheritable Class ItemCountForm
         End If
         ' Names must be unique in the list, so a second copy of an item is refused.
         For Each item As ListViewItem In ItemList.Items
-            If item.Text.Equals(CStr(SecondarySelector.SelectedItem)) Then
+            If item.Text.Equals(CStr(comNameCombo.SelectedItem)) Then
                 MessageBox.Show("You can only add one instance " _
                 & "of this item to your item database.", _
                 "Redundancy Error", MessageBoxButtons.OK, _
                 MessageBoxIcon.Warning)
                 Exit Sub : End If : Next
-        Dim nItem As ListViewItem = New ListViewItem(SecondarySelector. _
+        Dim nItem As ListViewItem = New ListViewItem(comNameCombo. _
                                         SelectedItem.ToString())
         ' A zero counter value is stored as 1.
-        nItem.SubItems.Add(IIf(PrimaryCounter. _
-        Value = 0, 1, PrimaryCounter.Value))
+        nItem.SubItems.Add(IIf(itemValueInput. _
+        Value = 0, 1, itemValueInput.Value))
         ItemList.Items.Add(nItem)
-        Label1.Text = CStr(ItemList.Items.Count)
+        currentLabel.Text = CStr(ItemList.Items.Count)
     End Sub
 
     Private Sub HandleUpdateItemsClick(ByVal sender As System.Object, _
      ByVal e As System.EventArgs)
         Try
-            ItemList.SelectedItems(0).SubItems(0).Text = SecondarySelector.Text
-            ItemList.SelectedItems(0).SubItems(1).Text = CStr(IIf(PrimaryCounter. _
-                Value = 0, 1, PrimaryCounter.Value))
+            ItemList.SelectedItems(0).SubItems(0).Text = comNameCombo.Text
+            ItemList.SelectedItems(0).SubItems(1).Text = CStr(IIf(itemValueInput. _
+                Value = 0, 1, itemValueInput.Value))
         Catch
         End Try
     End Sub
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub UpdateItemStatusText(ByVal sender As System.Object, _
      ByVal e As System.EventArgs)
         For Each item As ListViewItem In ItemList.Items
-            item.SubItems(1).Text = If(PrimarySelector.SelectedItem = _
+            item.SubItems(1).Text = If(textFilesCombo.SelectedItem = _
                 "consumables", "", "N/A")
         Next
     End Sub
@@ -133,7 +133,7 @@ Partial Public NotInheritable Class ItemCountForm
 
             StatusText.Text = _
                 String.Concat(num, "/", _
-                ThirdComboBox.Items.Count, ": ", _
+                weaponCombo.Items.Count, ": ", _
                 xmlfile.Trim("."c), "...")
 
             ' Red rows are removed from the list rather than written with an id and count.

@@ -3,26 +3,26 @@ Partial Public NotInheritable Class ItemCountForm
 
     Private Sub AddFileEntry(ByVal sender As Object, ByVal e As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        ' The limit is the first two characters of SecondaryLabel, compared as text with the
+        ' The limit is the first two characters of maxItemsLabel, compared as text with the
         ' count label, so both must be formatted alike for the cap to apply.
-        If TertiaryLabel.Text = SecondaryLabel.Text.Substring(0, 2) Then
+        If currentLabel.Text = maxItemsLabel.Text.Substring(0, 2) Then
             MessageBox.Show(StringTable.GetString(8211), StringTable.GetString(8238), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         Dim hardwat As ListViewItem
         ' Each item name may appear only once; a repeat is rejected before anything is added.
         For Each wat As ListViewItem In ItemList.Items
-            If wat.Text.Equals(CStr(SecondarySelector.SelectedItem)) Then
+            If wat.Text.Equals(CStr(comNameCombo.SelectedItem)) Then
                 MessageBox.Show(StringTable.GetString(8247), StringTable.GetString(8314), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
         Next
-        hardwat = New ListViewItem(SecondarySelector.SelectedItem.ToString())
+        hardwat = New ListViewItem(comNameCombo.SelectedItem.ToString())
         ' A quantity of zero is stored as 1, so no entry is written with a zero count.
-        hardwat.SubItems.Add(IIf(PrimaryCounter.Value = 0, 1, PrimaryCounter.Value))
+        hardwat.SubItems.Add(IIf(itemValueInput.Value = 0, 1, itemValueInput.Value))
         hardwat.BackColor = Color.LightGreen
         ItemList.Items.Add(hardwat)
-        TertiaryLabel.Text = CStr(ItemList.Items.Count)
+        currentLabel.Text = CStr(ItemList.Items.Count)
     End Sub
 
     Private Sub UpdateSelectedEntry(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -30,8 +30,8 @@ Partial Public NotInheritable Class ItemCountForm
         ' With no selected row, SelectedItems(0) throws and the empty Catch leaves the list
         ' unchanged.
         Try
-            ItemList.SelectedItems(0).SubItems(0).Text = SecondarySelector.Text
-            ItemList.SelectedItems(0).SubItems(1).Text = CStr(IIf(PrimaryCounter.Value = 0, 1, PrimaryCounter.Value))
+            ItemList.SelectedItems(0).SubItems(0).Text = comNameCombo.Text
+            ItemList.SelectedItems(0).SubItems(1).Text = CStr(IIf(itemValueInput.Value = 0, 1, itemValueInput.Value))
             ItemList.SelectedItems(0).BackColor = Color.LightGreen
         Catch ex As Exception
         End Try
@@ -45,19 +45,19 @@ Partial Public NotInheritable Class ItemCountForm
             ItemList.Items.Clear()
         End If
         Dim num As Integer = 0
-        For Each wat As String In SecondarySelector.Items
+        For Each wat As String In comNameCombo.Items
             num = num + 1
-            StatusText.Text = LTrim(RTrim(ProgressText(num, SecondarySelector.Items.Count, 0) & StringTable.GetString(8647)))
+            StatusText.Text = LTrim(RTrim(ProgressText(num, comNameCombo.Items.Count, 0) & StringTable.GetString(8647)))
             Dim hardwat As ListViewItem = New ListViewItem(wat)
             ' The 7419 version always gets a fixed text; otherwise a zero counter becomes a
             ' fixed text instead of the number.
-            hardwat.SubItems.Add(If(PrimarySelector.SelectedItem = StringTable.GetString(7419), StringTable.GetString(2460), If(PrimaryCounter.Value = 0, StringTable.GetString(8678), PrimaryCounter.Value)))
+            hardwat.SubItems.Add(If(textFilesCombo.SelectedItem = StringTable.GetString(7419), StringTable.GetString(2460), If(itemValueInput.Value = 0, StringTable.GetString(8678), itemValueInput.Value)))
             hardwat.BackColor = Color.LightGreen
             ' DoEvents lets the progress text repaint during the loop.
             Application.DoEvents()
             ItemList.Items.Add(hardwat)
             Application.DoEvents()
-            TertiaryLabel.Text = CStr(ItemList.Items.Count)
+            currentLabel.Text = CStr(ItemList.Items.Count)
         Next
         StatusText.Text = StringTable.GetString(876)
     End Sub
@@ -65,14 +65,14 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub RefreshEntryStatus(ByVal sender As Object, ByVal e As System.EventArgs)
         If ItemList.Items.Count = 0 Then Exit Sub
         For Each wat As ListViewItem In ItemList.Items
-            wat.SubItems(1).Text = If(PrimarySelector.SelectedItem = StringTable.GetString(7419), StringTable.GetString(2460), StringTable.GetString(8678))
+            wat.SubItems(1).Text = If(textFilesCombo.SelectedItem = StringTable.GetString(7419), StringTable.GetString(2460), StringTable.GetString(8678))
         Next
     End Sub
 
     Private Sub ShowFileInfo(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim parts As String()
         ' Each version writes the list at its own byte offset in the save file.
-        Select Case PrimarySelector.SelectedItem
+        Select Case textFilesCombo.SelectedItem
             Case StringTable.GetString(7390)
                 ExportItemsToFile(StringTable.GetString(7390), 239420L)
             Case StringTable.GetString(7444)
@@ -82,13 +82,13 @@ Partial Public NotInheritable Class ItemCountForm
         End Select
         StatusText.Text = StringTable.GetString(876)
         ' Only the text before the first period of the version name is shown.
-        parts = PrimarySelector.SelectedItem.ToString().Split("."c)
+        parts = textFilesCombo.SelectedItem.ToString().Split("."c)
         MessageBox.Show(parts(0) & StringTable.GetString(8687), StringTable.GetString(8728), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
     End Sub
 
     Private Sub ExportFile(ByVal sender As Object, ByVal e As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        LevelSelector.Value = LevelSelector.Maximum
+        gilInput.Value = gilInput.Maximum
     End Sub
 
     Private Sub InsertEntry(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -98,7 +98,7 @@ Partial Public NotInheritable Class ItemCountForm
             MessageBox.Show(StringTable.GetString(8211), StringTable.GetString(8238), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        Dim hardwat As ListViewItem = New ListViewItem(FilterComboBox.SelectedItem.ToString())
+        Dim hardwat As ListViewItem = New ListViewItem(accessoryCombo.SelectedItem.ToString())
         hardwat.SubItems.Add(StringTable.GetString(7620))
         hardwat.SubItems.Add(StringTable.GetString(7641))
         hardwat.BackColor = Color.LightGreen

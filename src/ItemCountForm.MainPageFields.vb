@@ -14,7 +14,6 @@ Partial Public NotInheritable Class ItemCountForm
     Friend WithEvents AboutMenuItem As ToolStripMenuItem
     Friend WithEvents SettingsGroup As GroupBox
     Friend WithEvents ApplyButton As Button
-    Friend WithEvents LevelSelector As NumericUpDown
     Friend WithEvents TitleLabel As Label
     Friend WithEvents DescriptionLabel As Label
     Friend WithEvents LogoPicture As PictureBox
@@ -25,20 +24,8 @@ Partial Public NotInheritable Class ItemCountForm
     Friend WithEvents ChapterGroup As GroupBox
     Friend WithEvents ResetButton As Button
     Friend WithEvents PartyGroup As GroupBox
-    Friend WithEvents CharacterCombo As ComboBox
-    Friend WithEvents ArmorCombo As ComboBox
-    Friend WithEvents RoleCombo As ComboBox
-    Friend WithEvents ModeCombo As ComboBox
-    Friend WithEvents PortraitPicture As PictureBox
     Friend WithEvents InventoryGroup As GroupBox
-    Friend WithEvents LanguageCombo As ComboBox
-    Friend WithEvents IconPicture As PictureBox
-    Friend WithEvents BannerPicture As PictureBox
-    Friend WithEvents ThumbnailPicture As PictureBox
-    Friend WithEvents FramePicture As PictureBox
-    Friend WithEvents BackgroundPicture As PictureBox
     Friend WithEvents OptionsTab As TabPage
-    Friend WithEvents CloseButton As Button
     Friend WithEvents ConfirmButton As Button
     ''' <summary>
     ''' Shadows hides the inherited Form.CancelButton property, so Me.CancelButton here means this

@@ -7,13 +7,13 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyAllSettings(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetDelayValueBox.Value = GetDelayValueBox.Maximum
-        GetStepValueBox.Value = GetStepValueBox.Maximum
-        GetEndValueBox.Value = GetEndValueBox.Maximum
+        lightHpInput.Value = lightHpInput.Maximum
+        lightStrInput.Value = lightStrInput.Maximum
+        lightMagicInput.Value = lightMagicInput.Maximum
         ' The mode list gets the fixed value 6 between the third box and the last box. Every group
         ' handler places its list call at this same point in the sequence.
-        GetModeComboBox.SelectedIndex = 6
-        GetStartValueBox.Value = GetStartValueBox.Maximum
+        lightAtbCombo.SelectedIndex = 6
+        lightCrInput.Value = lightCrInput.Maximum
     End Sub
     ''' <summary>
     ''' Each single-box handler sets one box to its maximum, as its group handler does for that
@@ -21,19 +21,19 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplySettingOne(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetOffsetYBox.Value = GetOffsetYBox.Maximum
+        snowHpInput.Value = snowHpInput.Maximum
     End Sub
     Private Sub ApplySettingTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetOffsetXBox.Value = GetOffsetXBox.Maximum
+        snowStrInput.Value = snowStrInput.Maximum
     End Sub
     Private Sub ApplySettingThree(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetHeightBox.Value = GetHeightBox.Maximum
+        snowMagicInput.Value = snowMagicInput.Maximum
     End Sub
     Private Sub ApplySettingFour(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetWidthBox.Value = GetWidthBox.Maximum
+        snowCrInput.Value = snowCrInput.Maximum
     End Sub
     ''' <summary>
     ''' Repeats ApplySettingOne to ApplySettingFour in that order, with the format list set to 6
@@ -41,27 +41,27 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetOffsetYBox.Value = GetOffsetYBox.Maximum
-        GetOffsetXBox.Value = GetOffsetXBox.Maximum
-        GetHeightBox.Value = GetHeightBox.Maximum
-        GetFormatComboBox.SelectedIndex = 6
-        GetWidthBox.Value = GetWidthBox.Maximum
+        snowHpInput.Value = snowHpInput.Maximum
+        snowStrInput.Value = snowStrInput.Maximum
+        snowMagicInput.Value = snowMagicInput.Maximum
+        snowAtbCombo.SelectedIndex = 6
+        snowCrInput.Value = snowCrInput.Maximum
     End Sub
     Private Sub ApplySettingFive(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetLimitBox.Value = GetLimitBox.Maximum
+        saszHpInput.Value = saszHpInput.Maximum
     End Sub
     Private Sub ApplySettingSix(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetThresholdBox.Value = GetThresholdBox.Maximum
+        saszStrInput.Value = saszStrInput.Maximum
     End Sub
     Private Sub ApplySettingSeven(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetQualityBox.Value = GetQualityBox.Maximum
+        saszMagicInput.Value = saszMagicInput.Maximum
     End Sub
     Private Sub ApplySettingEight(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetScaleBox.Value = GetScaleBox.Maximum
+        saszCrInput.Value = saszCrInput.Maximum
     End Sub
     ''' <summary>
     ''' Same layout for the limit, threshold, quality and scale boxes of ApplySettingFive to
@@ -69,83 +69,83 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupThree(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        GetLimitBox.Value = GetLimitBox.Maximum
-        GetThresholdBox.Value = GetThresholdBox.Maximum
-        GetQualityBox.Value = GetQualityBox.Maximum
-        GetLanguageComboBox.SelectedIndex = 6
-        GetScaleBox.Value = GetScaleBox.Maximum
+        saszHpInput.Value = saszHpInput.Maximum
+        saszStrInput.Value = saszStrInput.Maximum
+        saszMagicInput.Value = saszMagicInput.Maximum
+        saszAtbCombo.SelectedIndex = 6
+        saszCrInput.Value = saszCrInput.Maximum
     End Sub
     Private Sub ApplySettingNine(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric4.Value = Numeric4.Maximum
+        vanilleHpInput.Value = vanilleHpInput.Maximum
     End Sub
     Private Sub ApplySettingTen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric3.Value = Numeric3.Maximum
+        vanilleStrInput.Value = vanilleStrInput.Maximum
     End Sub
     Private Sub ApplySettingEleven(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric2.Value = Numeric2.Maximum
+        vanilleMagicInput.Value = vanilleMagicInput.Maximum
     End Sub
     Private Sub ApplySettingTwelve(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric1.Value = Numeric1.Maximum
+        vanilleCrInput.Value = vanilleCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Mirrors ApplySettingNine to ApplySettingTwelve, Numeric4 down to Numeric1, with Combo1 set
-    ''' before Numeric1.
+    ''' Mirrors ApplySettingNine to ApplySettingTwelve, vanilleHpInput down to vanilleCrInput, with vanilleAtbCombo set
+    ''' before vanilleCrInput.
     ''' </summary>
     Private Sub ApplyGroupFour(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric4.Value = Numeric4.Maximum
-        Numeric3.Value = Numeric3.Maximum
-        Numeric2.Value = Numeric2.Maximum
-        Combo1.SelectedIndex = 6
-        Numeric1.Value = Numeric1.Maximum
+        vanilleHpInput.Value = vanilleHpInput.Maximum
+        vanilleStrInput.Value = vanilleStrInput.Maximum
+        vanilleMagicInput.Value = vanilleMagicInput.Maximum
+        vanilleAtbCombo.SelectedIndex = 6
+        vanilleCrInput.Value = vanilleCrInput.Maximum
     End Sub
     Private Sub ApplySettingThirteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric8.Value = Numeric8.Maximum
+        fangHpInput.Value = fangHpInput.Maximum
     End Sub
     Private Sub ApplySettingFourteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric7.Value = Numeric7.Maximum
+        fangStrInput.Value = fangStrInput.Maximum
     End Sub
     Private Sub ApplySettingFifteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric6.Value = Numeric6.Maximum
+        fangMagicInput.Value = fangMagicInput.Maximum
     End Sub
     Private Sub ApplySettingSixteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric5.Value = Numeric5.Maximum
+        fangCrInput.Value = fangCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Mirrors ApplySettingThirteen to ApplySettingSixteen, Numeric8 down to Numeric5, with Combo2
-    ''' set before Numeric5.
+    ''' Mirrors ApplySettingThirteen to ApplySettingSixteen, fangHpInput down to fangCrInput, with fangAtbCombo
+    ''' set before fangCrInput.
     ''' </summary>
     Private Sub ApplyGroupFive(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        Numeric8.Value = Numeric8.Maximum
-        Numeric7.Value = Numeric7.Maximum
-        Numeric6.Value = Numeric6.Maximum
-        Combo2.SelectedIndex = 6
-        Numeric5.Value = Numeric5.Maximum
+        fangHpInput.Value = fangHpInput.Maximum
+        fangStrInput.Value = fangStrInput.Maximum
+        fangMagicInput.Value = fangMagicInput.Maximum
+        fangAtbCombo.SelectedIndex = 6
+        fangCrInput.Value = fangCrInput.Maximum
     End Sub
     Private Sub ApplySettingSeventeen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        FourthNumericUpDown.Value = FourthNumericUpDown.Maximum
+        lebreauHpInput.Value = lebreauHpInput.Maximum
     End Sub
     Private Sub ApplySettingEighteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        ThirdNumericUpDown.Value = ThirdNumericUpDown.Maximum
+        lebreauStrInput.Value = lebreauStrInput.Maximum
     End Sub
     Private Sub ApplySettingNineteen(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        SecondNumericUpDown.Value = SecondNumericUpDown.Maximum
+        lebreauMagicInput.Value = lebreauMagicInput.Maximum
     End Sub
     Private Sub ApplySettingTwenty(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        FirstNumericUpDown.Value = FirstNumericUpDown.Maximum
+        lebreauCrInput.Value = lebreauCrInput.Maximum
     End Sub
     ''' <summary>
     ''' Mirrors ApplySettingSeventeen to ApplySettingTwenty, fourth box down to first, with the
@@ -153,35 +153,35 @@ Partial Public Class ItemCountForm
     ''' </summary>
     Private Sub ApplyGroupSix(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
-        FourthNumericUpDown.Value = FourthNumericUpDown.Maximum
-        ThirdNumericUpDown.Value = ThirdNumericUpDown.Maximum
-        SecondNumericUpDown.Value = SecondNumericUpDown.Maximum
-        FirstComboBox.SelectedIndex = 6
-        FirstNumericUpDown.Value = FirstNumericUpDown.Maximum
+        lebreauHpInput.Value = lebreauHpInput.Maximum
+        lebreauStrInput.Value = lebreauStrInput.Maximum
+        lebreauMagicInput.Value = lebreauMagicInput.Maximum
+        lebreauAtbCombo.SelectedIndex = 6
+        lebreauCrInput.Value = lebreauCrInput.Maximum
     End Sub
     ''' <summary>
     ''' Unlike the Apply handlers, these picture handlers have no filepath check, so they run even
-    ''' before a save file is open. Each pairs one list with one picture box; here ModeCombo feeds
-    ''' BannerPicture.
+    ''' before a save file is open. Each pairs one list with one picture box; here party1Combo feeds
+    ''' slot1Picture.
     ''' </summary>
     Private Sub LoadPictureOne(ByVal e As System.Object, ByVal k As System.EventArgs)
         ' GetImageByName looks up the image by the list's text. The other picture handlers do the
         ' same, each with its own list and picture box.
-        BannerPicture.Image = Me.GetImageByName(CStr(ModeCombo.SelectedItem))
+        slot1Picture.Image = Me.GetImageByName(CStr(party1Combo.SelectedItem))
     End Sub
     Private Sub LoadPictureTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
-        BackgroundPicture.Image = Me.GetImageByName(CStr(RoleCombo.SelectedItem))
+        slot2Picture.Image = Me.GetImageByName(CStr(party2Combo.SelectedItem))
     End Sub
     Private Sub LoadPictureThree(ByVal e As System.Object, ByVal k As System.EventArgs)
-        PortraitPicture.Image = Me.GetImageByName(CStr(AccessoryCombo.SelectedItem))
+        slot3Picture.Image = Me.GetImageByName(CStr(party3Combo.SelectedItem))
     End Sub
     Private Sub LoadPictureFour(ByVal e As System.Object, ByVal k As System.EventArgs)
-        FramePicture.Image = Me.GetImageByName(CStr(ArmorCombo.SelectedItem))
+        slot4Picture.Image = Me.GetImageByName(CStr(party4Combo.SelectedItem))
     End Sub
     Private Sub LoadPictureFive(ByVal e As System.Object, ByVal k As System.EventArgs)
-        ThumbnailPicture.Image = Me.GetImageByName(CStr(WeaponCombo.SelectedItem))
+        slot5Picture.Image = Me.GetImageByName(CStr(party5Combo.SelectedItem))
     End Sub
     Private Sub LoadPictureSix(ByVal e As System.Object, ByVal k As System.EventArgs)
-        IconPicture.Image = Me.GetImageByName(CStr(CharacterCombo.SelectedItem))
+        slot6Picture.Image = Me.GetImageByName(CStr(party6Combo.SelectedItem))
     End Sub
 End Class

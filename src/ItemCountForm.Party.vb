@@ -11,58 +11,58 @@ Partial Public NotInheritable Class ItemCountForm
         ' enables one more combo in the fixed order Role, Accessory, Armor, Weapon, Character, and
         ' clears and disables the rest. With no selection (-1) the value is 0, no case matches,
         ' and nothing changes.
-        Select Case Me.LanguageCombo.SelectedIndex + 1
+        Select Case Me.slotCountCombo.SelectedIndex + 1
             Case 1
-                Me.RoleCombo.Text = ""
-                Me.AccessoryCombo.Text = ""
-                Me.ArmorCombo.Text = ""
-                Me.WeaponCombo.Text = ""
-                Me.CharacterCombo.Text = ""
-                Me.RoleCombo.Enabled = False
-                Me.AccessoryCombo.Enabled = False
-                Me.ArmorCombo.Enabled = False
-                Me.WeaponCombo.Enabled = False
-                Me.CharacterCombo.Enabled = False
+                Me.party2Combo.Text = ""
+                Me.party3Combo.Text = ""
+                Me.party4Combo.Text = ""
+                Me.party5Combo.Text = ""
+                Me.party6Combo.Text = ""
+                Me.party2Combo.Enabled = False
+                Me.party3Combo.Enabled = False
+                Me.party4Combo.Enabled = False
+                Me.party5Combo.Enabled = False
+                Me.party6Combo.Enabled = False
             Case 2
-                Me.RoleCombo.Enabled = True
-                Me.AccessoryCombo.Text = ""
-                Me.ArmorCombo.Text = ""
-                Me.WeaponCombo.Text = ""
-                Me.CharacterCombo.Text = ""
-                Me.AccessoryCombo.Enabled = False
-                Me.ArmorCombo.Enabled = False
-                Me.WeaponCombo.Enabled = False
-                Me.CharacterCombo.Enabled = False
+                Me.party2Combo.Enabled = True
+                Me.party3Combo.Text = ""
+                Me.party4Combo.Text = ""
+                Me.party5Combo.Text = ""
+                Me.party6Combo.Text = ""
+                Me.party3Combo.Enabled = False
+                Me.party4Combo.Enabled = False
+                Me.party5Combo.Enabled = False
+                Me.party6Combo.Enabled = False
             Case 3
-                Me.RoleCombo.Enabled = True
-                Me.AccessoryCombo.Enabled = True
-                Me.ArmorCombo.Text = ""
-                Me.WeaponCombo.Text = ""
-                Me.CharacterCombo.Text = ""
-                Me.ArmorCombo.Enabled = False
-                Me.WeaponCombo.Enabled = False
-                Me.CharacterCombo.Enabled = False
+                Me.party2Combo.Enabled = True
+                Me.party3Combo.Enabled = True
+                Me.party4Combo.Text = ""
+                Me.party5Combo.Text = ""
+                Me.party6Combo.Text = ""
+                Me.party4Combo.Enabled = False
+                Me.party5Combo.Enabled = False
+                Me.party6Combo.Enabled = False
             Case 4
-                Me.RoleCombo.Enabled = True
-                Me.AccessoryCombo.Enabled = True
-                Me.ArmorCombo.Enabled = True
-                Me.WeaponCombo.Text = ""
-                Me.CharacterCombo.Text = ""
-                Me.WeaponCombo.Enabled = False
-                Me.CharacterCombo.Enabled = False
+                Me.party2Combo.Enabled = True
+                Me.party3Combo.Enabled = True
+                Me.party4Combo.Enabled = True
+                Me.party5Combo.Text = ""
+                Me.party6Combo.Text = ""
+                Me.party5Combo.Enabled = False
+                Me.party6Combo.Enabled = False
             Case 5
-                Me.RoleCombo.Enabled = True
-                Me.AccessoryCombo.Enabled = True
-                Me.ArmorCombo.Enabled = True
-                Me.WeaponCombo.Enabled = True
-                Me.CharacterCombo.Text = ""
-                Me.CharacterCombo.Enabled = False
+                Me.party2Combo.Enabled = True
+                Me.party3Combo.Enabled = True
+                Me.party4Combo.Enabled = True
+                Me.party5Combo.Enabled = True
+                Me.party6Combo.Text = ""
+                Me.party6Combo.Enabled = False
             Case 6
-                Me.RoleCombo.Enabled = True
-                Me.AccessoryCombo.Enabled = True
-                Me.ArmorCombo.Enabled = True
-                Me.WeaponCombo.Enabled = True
-                Me.CharacterCombo.Enabled = True
+                Me.party2Combo.Enabled = True
+                Me.party3Combo.Enabled = True
+                Me.party4Combo.Enabled = True
+                Me.party5Combo.Enabled = True
+                Me.party6Combo.Enabled = True
         End Select
     End Sub
 
@@ -81,33 +81,33 @@ Partial Public NotInheritable Class ItemCountForm
 
         ' Each ReadHexString(1) moves the reader forward one byte, so the text read must come
         ' before the picture read. Swapping them would pair each name with the wrong byte.
-        Me.ModeCombo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
-        Me.BannerPicture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party1Combo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
+        Me.slot1Picture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
 
         br.Position += 4
 
-        Me.RoleCombo.Text = CStr(GetIconByName(br.ReadHexString(1), False))
-        Me.BackgroundPicture.Image = CType(GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party2Combo.Text = CStr(GetIconByName(br.ReadHexString(1), False))
+        Me.slot2Picture.Image = CType(GetIconByName(br.ReadHexString(1), True), Image)
 
         br.Position += 4
 
-        Me.AccessoryCombo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
-        Me.PortraitPicture.Image = CType(GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party3Combo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
+        Me.slot3Picture.Image = CType(GetIconByName(br.ReadHexString(1), True), Image)
 
         br.Position += 4 ' Seprator
 
-        Me.ArmorCombo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
-        Me.FramePicture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party4Combo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
+        Me.slot4Picture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
 
         br.Position += 4 ' Seprator
 
-        Me.WeaponCombo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
-        Me.ThumbnailPicture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party5Combo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
+        Me.slot5Picture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
 
         br.Position += 4
 
-        Me.CharacterCombo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
-        Me.IconPicture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
+        Me.party6Combo.Text = CStr(Me.GetIconByName(br.ReadHexString(1), False))
+        Me.slot6Picture.Image = CType(Me.GetIconByName(br.ReadHexString(1), True), Image)
 
         ' This is an absolute jump, so the level byte is read from here whatever the entry reads
         ' above consumed.
@@ -116,7 +116,7 @@ Partial Public NotInheritable Class ItemCountForm
         _previousIndex = br.ReadByte
         ' The byte is one-based. A value of 0 gives -1, which clears the selection. A value above
         ' the item count makes the ComboBox throw.
-        LanguageCombo.SelectedIndex = _previousIndex - 1
+        slotCountCombo.SelectedIndex = _previousIndex - 1
 
         br.Close(True, True)
 
@@ -126,84 +126,84 @@ Partial Public NotInheritable Class ItemCountForm
     Private Sub WriteFieldOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Does nothing until a file has been chosen.
         If filepath Is Nothing = True Then Exit Sub
-        EighthNumericUpDown.Value = EighthNumericUpDown.Maximum
+        gadotHpInput.Value = gadotHpInput.Maximum
     End Sub
 
     Private Sub WriteFieldTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        SeventhNumericUpDown.Value = SeventhNumericUpDown.Maximum
+        gadotStrInput.Value = gadotStrInput.Maximum
     End Sub
 
     Private Sub WriteFieldThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        SixthNumericUpDown.Value = SixthNumericUpDown.Maximum
+        gadotMagicInput.Value = gadotMagicInput.Maximum
     End Sub
 
     Private Sub WriteFieldFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        FifthNumericUpDown.Value = FifthNumericUpDown.Maximum
+        gadotCrInput.Value = gadotCrInput.Maximum
     End Sub
 
     Private Sub WriteFirstFieldSet(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        EighthNumericUpDown.Value = EighthNumericUpDown.Maximum
-        SeventhNumericUpDown.Value = SeventhNumericUpDown.Maximum
-        SixthNumericUpDown.Value = SixthNumericUpDown.Maximum
+        gadotHpInput.Value = gadotHpInput.Maximum
+        gadotStrInput.Value = gadotStrInput.Maximum
+        gadotMagicInput.Value = gadotMagicInput.Maximum
         ' Index 6 is the seventh item, so the list must hold at least seven entries or the
         ' ComboBox throws.
-        SecondComboBox.SelectedIndex = 6
-        FifthNumericUpDown.Value = FifthNumericUpDown.Maximum
+        gadotAtbCombo.SelectedIndex = 6
+        gadotCrInput.Value = gadotCrInput.Maximum
     End Sub
 
     Private Sub WriteFieldFive(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        PageCounter.Value = PageCounter.Maximum
+        hopeHpInput.Value = hopeHpInput.Maximum
     End Sub
 
     Private Sub WriteFieldSix(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        StepCounter.Value = StepCounter.Maximum
+        hopeStrInput.Value = hopeStrInput.Maximum
     End Sub
 
     Private Sub WriteFieldSeven(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        MaximumCounter.Value = MaximumCounter.Maximum
+        hopeMagicInput.Value = hopeMagicInput.Maximum
     End Sub
 
     Private Sub WriteFieldEight(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        MinimumCounter.Value = MinimumCounter.Maximum
+        hopeCrInput.Value = hopeCrInput.Maximum
     End Sub
 
     Private Sub WriteSecondFieldSet(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        PageCounter.Value = PageCounter.Maximum
-        PageCounter.Value = PageCounter.Maximum
-        StepCounter.Value = StepCounter.Maximum
-        MaximumCounter.Value = MaximumCounter.Maximum
-        ' Needs at least seven items in FilterSelector, for the same reason.
-        FilterSelector.SelectedIndex = 6
-        MinimumCounter.Value = MinimumCounter.Maximum
+        hopeHpInput.Value = hopeHpInput.Maximum
+        hopeHpInput.Value = hopeHpInput.Maximum
+        hopeStrInput.Value = hopeStrInput.Maximum
+        hopeMagicInput.Value = hopeMagicInput.Maximum
+        ' Needs at least seven items in hopeAtbCombo, for the same reason.
+        hopeAtbCombo.SelectedIndex = 6
+        hopeCrInput.Value = hopeCrInput.Maximum
     End Sub
 
     Private Sub WriteFieldNine(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        GetDelayValueBox.Value = GetDelayValueBox.Maximum
+        lightHpInput.Value = lightHpInput.Maximum
     End Sub
 
     Private Sub WriteFieldTen(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        GetStepValueBox.Value = GetStepValueBox.Maximum
+        lightStrInput.Value = lightStrInput.Maximum
     End Sub
 
     Private Sub WriteFieldEleven(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        GetEndValueBox.Value = GetEndValueBox.Maximum
+        lightMagicInput.Value = lightMagicInput.Maximum
     End Sub
 
     Private Sub WriteFieldTwelve(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
-        GetStartValueBox.Value = GetStartValueBox.Maximum
+        lightCrInput.Value = lightCrInput.Maximum
     End Sub
 
 End Class

@@ -38,14 +38,14 @@ Partial Public NotInheritable Class ItemCountForm
             ' nonzero entries.
             If id Then ItemList.Items.Add(tropLItem)
         Loop Until id = Nothing
-        TertiaryLabel.Text = CStr(ItemList.Items.Count)
+        currentLabel.Text = CStr(ItemList.Items.Count)
         ' The byte just before the record table is read as a Boolean flag.
         dataReader.Position = trpOffset - 1
-        SecondaryLabel.Text = StringTable.GetString(7544) & dataReader.ReadBoolean
+        maxItemsLabel.Text = StringTable.GetString(7544) & dataReader.ReadBoolean
         dataReader.Close(True, True)
-        SecondarySelector.Items.Clear()
+        comNameCombo.Items.Clear()
         reader2 = New StreamReader(New FileStream(dbFile, FileMode.Open, FileAccess.Read, FileShare.None))
-        SecondarySelector.BeginUpdate()
+        comNameCombo.BeginUpdate()
         Do While reader2.Peek() <> -1
             Dim strLine As String = reader2.ReadLine()
             ' Lines that become empty once StringTable 7320 text is removed are skipped.
@@ -54,18 +54,18 @@ Partial Public NotInheritable Class ItemCountForm
                     ' Takes the text between the first and second colon, so a matching line must
                     ' contain a colon.
                     Dim strSplit As String() = strLine.Split(":")
-                    CloseButton.Text = StringTable.GetString(2644) & PrimarySelector.SelectedItem
-                    SecondarySelector.Items.Add(strSplit(1))
+                    button2.Text = StringTable.GetString(2644) & textFilesCombo.SelectedItem
+                    comNameCombo.Items.Add(strSplit(1))
                 End If
             End If
         Loop
         reader2.Close()
         reader2.Dispose()
         reader2 = Nothing
-        SecondarySelector.EndUpdate()
+        comNameCombo.EndUpdate()
         ' Selecting index 0 needs at least one matching line; an empty list throws
         ' ArgumentOutOfRangeException.
-        SecondarySelector.SelectedIndex = 0
+        comNameCombo.SelectedIndex = 0
     End Sub
 
     ''' <summary>
@@ -84,9 +84,9 @@ Partial Public NotInheritable Class ItemCountForm
             Throw New FileNotFoundException(StringTable.GetString(7552))
         End If
         reader2 = New StreamReader(New FileStream(dbFile, FileMode.Open, FileAccess.Read, FileShare.None))
-        ThirdComboBox.BeginUpdate()
-        ThirdComboBox.Items.Clear()
-        FilterComboBox.Items.Clear()
+        weaponCombo.BeginUpdate()
+        weaponCombo.Items.Clear()
+        accessoryCombo.Items.Clear()
         Dim strLine As String
         Dim strSplit As String()
         Dim tName As String
@@ -98,9 +98,9 @@ Partial Public NotInheritable Class ItemCountForm
                 If strLine.Contains(StringTable.GetString(7549)) Then
                     strSplit = strLine.Split(":")
                     If strSplit(0).Contains(StringTable.GetString(7583)) Then
-                        ThirdComboBox.Items.Add(strSplit(1))
+                        weaponCombo.Items.Add(strSplit(1))
                     Else
-                        FilterComboBox.Items.Add(strSplit(1))
+                        accessoryCombo.Items.Add(strSplit(1))
                     End If
                 End If
             End If
@@ -108,9 +108,9 @@ Partial Public NotInheritable Class ItemCountForm
         reader2.Close()
         reader2.Dispose()
         reader2 = Nothing
-        ThirdComboBox.EndUpdate()
-        ThirdComboBox.SelectedIndex = 0
-        FilterComboBox.SelectedIndex = 0
+        weaponCombo.EndUpdate()
+        weaponCombo.SelectedIndex = 0
+        accessoryCombo.SelectedIndex = 0
         iHandle = New ItemHandler(dbFile)
         TwelfthLabel.Text = StringTable.GetString(7590)
         SecondLabel.Text = StringTable.GetString(7599)

@@ -124,12 +124,12 @@ Public Class ItemCountFormTests
         editor.textFilesCombo.SelectedItem = "weapons"
         editor.tabControl1.SelectedTab = editor.tabPage12
         Assert.Equal({"Weapon 2|7650|", "Accessory 1|7620|7641"}, Rows(editor.listView2))
-        editor.FilterComboBox.SelectedIndex = 1
+        editor.accessoryCombo.SelectedIndex = 1
         editor.button56.PerformClick()
         Assert.Equal({"1", "2"}, {editor.label48.Text, editor.label49.Text})
         editor.listView2.Items(0).Selected = True
-        Assert.Equal("Weapon 2", editor.ThirdComboBox.Text)
-        editor.ThirdComboBox.SelectedIndex = 0
+        Assert.Equal("Weapon 2", editor.weaponCombo.Text)
+        editor.weaponCombo.SelectedIndex = 0
         editor.button49.PerformClick()
         Assert.Equal("Weapon 1|7650|", Rows(editor.listView2)(0))
         editor.button52.PerformClick()
