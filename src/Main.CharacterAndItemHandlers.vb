@@ -13,19 +13,19 @@ Partial Public NotInheritable Class Main
             Return
         End If
 
-        CountInput.Value = 255
-        LevelInput.Value = 255
-        NumericUpDownOne.Value = 999999999
-        SpeedInput.Value = 999999
-        HeightInput.Value = 999999
-        WidthInput.Value = 999999999
-        ScaleInput.Value = 999999999
-        QualityInput.Value = 9999
-        DelayInput.Value = 9999
-        OffsetInput.Value = 9999
-        IndexInput.Value = 9999
-        RegionSelector.SelectedIndex = 5
-        ModeSelector.SelectedIndex = 5
+        cap.Value = 255
+        cap2.Value = 255
+        Gil.Value = 999999999
+        HP.Value = 999999
+        HP2.Value = 999999
+        CP.Value = 999999999
+        CP2.Value = 999999999
+        Strengt.Value = 9999
+        Magic.Value = 9999
+        Strengt2.Value = 9999
+        Magic2.Value = 9999
+        ATB.SelectedIndex = 5
+        ATB2.SelectedIndex = 5
 
     End Sub
     Private Sub ApplyMaxCurrency(sender As Object, e As EventArgs)
@@ -34,7 +34,7 @@ Partial Public NotInheritable Class Main
             Return
         End If
 
-        NumericUpDownOne.Value = 999999999
+        Gil.Value = 999999999
 
     End Sub
     Private Sub OnUnusedEvent(sender As Object, e As EventArgs)
@@ -187,7 +187,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        Dim CountryString As Object = ComboBox01.SelectedItem
+        Dim CountryString As Object = textfiles.SelectedItem
 
         If CountryString = "SM36" Then
 
@@ -222,27 +222,27 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
         End If
 
-        Dim CountryString As Object = ComboBox01.SelectedItem
+        Dim CountryString As Object = textfiles.SelectedItem
 
         If CountryString = "SM36" Then
 
             LoadEntries("SM36", 303960L)
-            CloseButton.Text = ""
+            Button16.Text = ""
 
         ElseIf CountryString = "SM37" Then
 
             LoadEntries("SM37", 337108L)
-            CloseButton.Text = ""
+            Button16.Text = ""
 
         ElseIf CountryString = "SM71" Then
 
             LoadEntries("SM71", 337880L)
-            CloseButton.Text = ""
+            Button16.Text = ""
 
         ElseIf CountryString = "SM72" Then
 
             LoadEntries("SM72", 314772L)
-            CloseButton.Text = ""
+            Button16.Text = ""
 
         End If
 
@@ -269,7 +269,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        CountInput.Value = 255
+        cap.Value = 255
 
     End Sub
     Private Sub ApplyMaxPoints(sender As Object, e As EventArgs)
@@ -278,7 +278,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        SpeedInput.Value = 999999
+        HP.Value = 999999
 
     End Sub
     Private Sub ApplyMaxMoney(sender As Object, e As EventArgs)
@@ -287,7 +287,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        WidthInput.Value = 999999999
+        CP.Value = 999999999
 
     End Sub
     Private Sub ApplyMaxLevel(sender As Object, e As EventArgs)
@@ -296,7 +296,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        QualityInput.Value = 9999
+        Strengt.Value = 9999
 
     End Sub
     Private Sub ApplyMaxRank(sender As Object, e As EventArgs)
@@ -305,7 +305,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        DelayInput.Value = 9999
+        Magic.Value = 9999
 
     End Sub
     Private Sub ApplyMaxSlotTwoValue(sender As Object, e As EventArgs)
@@ -314,7 +314,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
             Return
         End If
 
-        LevelInput.Value = 255
+        cap2.Value = 255
 
     End Sub
 

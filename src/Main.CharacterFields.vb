@@ -20,38 +20,25 @@ Partial Public NotInheritable Class Main
     ''' MyBase.CancelButton.
     ''' </summary>
     Friend Shadows WithEvents CancelButton As Button
-    Friend WithEvents LevelInput As NumericUpDown
-    Friend WithEvents ModeSelector As ComboBox
     Friend WithEvents ValueLabel As Label
     Friend WithEvents SaveButton As Button
-    Friend WithEvents CountInput As NumericUpDown
     Friend WithEvents LoadButton As Button
-    Friend WithEvents IndexInput As NumericUpDown
-    Friend WithEvents RegionSelector As ComboBox
-    Friend WithEvents OffsetInput As NumericUpDown
     Friend WithEvents HintLabel As Label
     Friend WithEvents DeleteButton As Button
     Friend WithEvents DetailLabel As Label
-    Friend WithEvents WidthInput As NumericUpDown
     Friend WithEvents PathLabel As Label
     Friend WithEvents BrowseButton As Button
-    Friend WithEvents HeightInput As NumericUpDown
     Friend WithEvents SizeLabel As Label
     Friend WithEvents NameLabel As Label
     Friend WithEvents ErrorLabel As Label
-    Friend WithEvents ScaleInput As NumericUpDown
-    Friend WithEvents SpeedInput As NumericUpDown
     Friend WithEvents FooterLabel As Label
-    Friend WithEvents DelayInput As NumericUpDown
     Friend WithEvents ExportButton As Button
     Friend WithEvents ImportButton As Button
-    Friend WithEvents QualityInput As NumericUpDown
     Friend WithEvents OpenButton As Button
     Friend WithEvents VersionLabel As Label
     Friend WithEvents BuildLabel As Label
     Friend WithEvents PreviewImage As PictureBox
     Friend WithEvents IconImage As PictureBox
     Friend WithEvents SecondaryTab As TabPage
-    Friend WithEvents CloseButton As Button
 
 End Class

@@ -3,16 +3,11 @@ Partial Public Class Main
 
     Friend WithEvents PrimaryButton As System.Windows.Forms.Button
     Friend WithEvents SecondaryButton As System.Windows.Forms.Button
-    Friend WithEvents PrimaryComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents OptionsGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents ApplyButton As System.Windows.Forms.Button
-    Friend WithEvents SecondaryComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents ResetButton As System.Windows.Forms.Button
     Friend WithEvents StatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents TitleLabel As System.Windows.Forms.Label
-    Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
     Friend WithEvents RefreshButton As System.Windows.Forms.Button
-    Friend WithEvents PageList As System.Windows.Forms.ListView
     Friend WithEvents NameColumnHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents ValueColumnHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents DescriptionColumnHeader As System.Windows.Forms.ColumnHeader

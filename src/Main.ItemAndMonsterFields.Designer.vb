@@ -1,11 +1,9 @@
 Partial Public NotInheritable Class Main
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Button01 As System.Windows.Forms.Button
     Friend WithEvents Button02 As System.Windows.Forms.Button
     Friend WithEvents Button03 As System.Windows.Forms.Button
     Friend WithEvents GroupBox01 As System.Windows.Forms.GroupBox
-    Friend WithEvents ComboBox01 As System.Windows.Forms.ComboBox
     Friend WithEvents Label01 As System.Windows.Forms.Label
     Friend WithEvents Label02 As System.Windows.Forms.Label
     Friend WithEvents Label03 As System.Windows.Forms.Label
@@ -31,8 +29,6 @@ Partial Public NotInheritable Class Main
     Friend WithEvents Button07 As System.Windows.Forms.Button
     Friend WithEvents Button08 As System.Windows.Forms.Button
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Button09 As System.Windows.Forms.Button
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents ComboBox04 As System.Windows.Forms.ComboBox

@@ -82,7 +82,7 @@ Partial Public NotInheritable Class Main
     End Sub
 
     Private Sub LoadTextTable(ByVal e As String)
-        If GetPageList().Items.Count > 0 Then GetPageList().Items.Clear()
+        If ListView3.Items.Count > 0 Then ListView3.Items.Clear()
 
         Dim Bin As Reader, ListItem As ListViewItem, _
             StringInfo As String, Splitting As String()
@@ -92,10 +92,10 @@ Partial Public NotInheritable Class Main
 
         Dim ItemTxt As StreamReader = New StreamReader(New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.None))
 
-        GetPrimaryComboBox().Items.Clear()
-        GetSecondaryComboBox().Items.Clear()
+        COM_WEAP.Items.Clear()
+        COM_ACC.Items.Clear()
 
-        GetPrimaryComboBox().BeginUpdate()
+        COM_WEAP.BeginUpdate()
 
         Do While ItemTxt.Peek() <> -1
             StringInfo = ItemTxt.ReadLine()
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class Main
                 If StringInfo.Contains(StringTable.GetString(7549)) Then
                     Splitting = StringInfo.Split(":"c)
                     ' The key decides which pick list receives the label.
-                    If Splitting(0).Contains(StringTable.GetString(7583)) Then GetPrimaryComboBox().Items.Add(Splitting(1)) Else GetSecondaryComboBox().Items.Add(Splitting(1))
+                    If Splitting(0).Contains(StringTable.GetString(7583)) Then COM_WEAP.Items.Add(Splitting(1)) Else COM_ACC.Items.Add(Splitting(1))
                 End If
             End If
         Loop
@@ -112,17 +112,17 @@ Partial Public NotInheritable Class Main
         ItemTxt.Dispose()
         ItemTxt = Nothing
 
-        GetPrimaryComboBox().EndUpdate()
+        COM_WEAP.EndUpdate()
 
-        GetPrimaryComboBox().SelectedIndex = 0
-        GetSecondaryComboBox().SelectedIndex = 0
+        COM_WEAP.SelectedIndex = 0
+        COM_ACC.SelectedIndex = 0
 
         Dim FullItemList As ItemHandler, ItemCount As UInteger
 
         FullItemList = New ItemHandler(filePath)
 
-        GetTitleLabel().Text = StringTable.GetString(13299)
-        LabelFour.Text = StringTable.GetString(7599)
+        Label47.Text = StringTable.GetString(13299)
+        Label43.Text = StringTable.GetString(7599)
 
         Dim CLO1Count As Integer = 0, CLO2Count As Integer = 0
 
@@ -162,12 +162,12 @@ Partial Public NotInheritable Class Main
                         CLO1Count += 1
                     End If
                 End If
-                GetPageList().Items.Add(ListItem)
+                ListView3.Items.Add(ListItem)
 
                 Application.DoEvents()
 
-                LabelFive.Text = CStr(CLO2Count)
-                GetDescriptionLabel().Text = CStr(CLO1Count)
+                Label49.Text = CStr(CLO2Count)
+                Label48.Text = CStr(CLO1Count)
             End If
         Next
 

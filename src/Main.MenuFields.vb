@@ -14,7 +14,6 @@ Partial Public NotInheritable Class Main
     Friend WithEvents ColumnHeaderFour As System.Windows.Forms.ColumnHeader
     Friend WithEvents GroupBoxOne As System.Windows.Forms.GroupBox
     Friend WithEvents ButtonOne As System.Windows.Forms.Button
-    Friend WithEvents NumericUpDownOne As System.Windows.Forms.NumericUpDown
     Friend WithEvents MenuStripMain As System.Windows.Forms.MenuStrip
     Friend WithEvents MenuItemOne As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItemTwo As System.Windows.Forms.ToolStripMenuItem
@@ -23,7 +22,6 @@ Partial Public NotInheritable Class Main
     Friend WithEvents SeparatorOne As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuItemFive As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItemSix As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuItemSeven As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItemEight As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SeparatorTwo As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuItemNine As System.Windows.Forms.ToolStripMenuItem
@@ -36,12 +34,8 @@ Partial Public NotInheritable Class Main
     Friend WithEvents MenuItemSixteen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusStripMain As System.Windows.Forms.StatusStrip
     Friend WithEvents PictureBoxMain As System.Windows.Forms.PictureBox
-    Friend WithEvents LabelOne As System.Windows.Forms.Label
-    Friend WithEvents LabelTwo As System.Windows.Forms.Label
     Friend WithEvents TabPageMain As System.Windows.Forms.TabPage
     Friend WithEvents LabelThree As System.Windows.Forms.Label
-    Friend WithEvents LabelFour As System.Windows.Forms.Label
-    Friend WithEvents LabelFive As System.Windows.Forms.Label
     Friend WithEvents GroupBoxTwo As System.Windows.Forms.GroupBox
     Friend WithEvents ButtonTwo As System.Windows.Forms.Button
     Friend WithEvents ButtonThree As System.Windows.Forms.Button

@@ -27,8 +27,8 @@ Partial Public Class Main
                 StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(i.Index, ListView02.Items.Count, 0) & ""))
                 If i.BackColor = Color.Red Then
                     i.Remove()
-                    ' Label12 must hold numeric text here, or CDbl throws.
-                    Label12.Text = CStr(CDbl(Label12.Text) - 1)
+                    ' M_CurrentCount must hold numeric text here, or CDbl throws.
+                    M_CurrentCount.Text = CStr(CDbl(M_CurrentCount.Text) - 1)
                 Else
                     value1 = Mons.FindEnemyBasedOnId(i.SubItems(0).Text).EntryCode
                     value2 = Mons.FindEnemyBasedOnId(i.SubItems(0).Text).InternalName
@@ -98,7 +98,7 @@ Partial Public Class Main
 #Region "Enable"
     Public WriteOnly Property enable() As Boolean
         Set(ByVal value As Boolean)
-            MenuItemSeven.Enabled = value
+            SaveToolStripMenuItem.Enabled = value
         End Set
     End Property
 #End Region
@@ -160,24 +160,24 @@ Partial Public Class Main
         End If
         saveinfo = Nothing
 
-        QualityInput.Value = 0
-        DelayInput.Value = 0
-        OffsetInput.Value = 0
-        IndexInput.Value = 0
-        RegionSelector.SelectedIndex = -1
-        ModeSelector.SelectedIndex = -1
-        CountInput.Value = 0
-        LevelInput.Value = 0
-        SpeedInput.Value = 0
-        WidthInput.Value = 0
-        HeightInput.Value = 0
-        ScaleInput.Value = 0
-        NumericUpDownOne.Value = 0
-        LabelTwo.Text = ""
-        LabelOne.Text = ""
-        SecondaryComboBox.Items.Clear()
+        Strengt.Value = 0
+        Magic.Value = 0
+        Strengt2.Value = 0
+        Magic2.Value = 0
+        ATB.SelectedIndex = -1
+        ATB2.SelectedIndex = -1
+        cap.Value = 0
+        cap2.Value = 0
+        HP.Value = 0
+        CP.Value = 0
+        HP2.Value = 0
+        CP2.Value = 0
+        Gil.Value = 0
+        Timeplayed.Text = ""
+        Scene.Text = ""
+        COM_ACC.Items.Clear()
         ComboBox02.Items.Clear()
-        PrimaryComboBox.Items.Clear()
+        COM_WEAP.Items.Clear()
         ComboBox04.Items.Clear()
         NumericUpDown04.Value = 0
         NumericUpDown03.Value = 0
@@ -191,12 +191,12 @@ Partial Public Class Main
         End If
         If ListView02.Items.Count > 0 Then
             ListView02.Items.Clear()
-            DescriptionLabel.Text = ""
-            LabelFive.Text = ""
+            Label48.Text = ""
+            Label49.Text = ""
         End If
-        If PageList.Items.Count > 0 Then
-            PageList.Items.Clear()
-            Label12.Text = ""
+        If ListView3.Items.Count > 0 Then
+            ListView3.Items.Clear()
+            M_CurrentCount.Text = ""
         End If
 
     End Sub

@@ -8,28 +8,28 @@ Partial Public Class Main
         If FilePath Is Nothing Then
             Return
         End If
-        HeightInput.Value = 999999
+        HP2.Value = 999999
     End Sub
 
     Private Sub SetHugeAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
-        ScaleInput.Value = 999999999
+        CP2.Value = 999999999
     End Sub
 
     Private Sub SetSmallAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
-        OffsetInput.Value = 9999
+        Strengt2.Value = 9999
     End Sub
 
     Private Sub SetMediumAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
-        IndexInput.Value = 9999
+        Magic2.Value = 9999
     End Sub
 
     Private Sub SaveCurrentItem(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -47,8 +47,8 @@ Partial Public Class Main
         If FilePath Is Nothing OrElse ComboBox04.SelectedItem Is Nothing Then
             Return
         End If
-        Dim countText As String = Label12.Text
-        Dim maxText As String = Label11.Text
+        Dim countText As String = M_CurrentCount.Text
+        Dim maxText As String = M_Totalcount.Text
         Dim newItem, item As ListViewItem
         If countText = maxText.Trim("/"c) Then
             MsgBox("")
@@ -69,7 +69,7 @@ Partial Public Class Main
         newItem.SubItems.Add(CStr(If(NumericUpDown02.Value = 0, 999, NumericUpDown02.Value)))
         newItem.SubItems.Add(If(ComboBox03.SelectedItem = "", "", ComboBox03.SelectedItem))
         ListView02.Items.Add(newItem)
-        Label12.Text = CStr(ListView02.Items.Count)
+        M_CurrentCount.Text = CStr(ListView02.Items.Count)
     End Sub
 
     Private Sub RefreshItemSubItems(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -110,7 +110,7 @@ Partial Public Class Main
             newItem.SubItems.Add(CStr(If(NumericUpDown02.Value = 0, 999, NumericUpDown02.Value)))
             newItem.SubItems.Add(If(ComboBox03.SelectedItem = "", "", ComboBox03.SelectedItem))
             ListView02.Items.Add(newItem)
-            Label12.Text = CStr(ListView02.Items.Count)
+            M_CurrentCount.Text = CStr(ListView02.Items.Count)
         Next
     End Sub
 #End Region

@@ -27,7 +27,7 @@ Partial Public NotInheritable Class Main
             ListView02.Items.Clear()
         End If
         itemCount = datLoc.ReadInt32()
-        Label11.Text = StringTable.GetString(7879) & CStr(itemCount)
+        M_Totalcount.Text = StringTable.GetString(7879) & CStr(itemCount)
         Dim monsDatHandler As MonsterHandler = MonsterHandler.ReadMonsters(monsterlist)
         ListView02.BeginUpdate()
         For i As Integer = 0 To itemCount - 1
@@ -42,7 +42,7 @@ Partial Public NotInheritable Class Main
                 Continue For
             End If
             Dim theMonster As MonsterHandler.Monster = monsDatHandler.GetRawMonster(monsterHex)
-            ' Skipped slots add no row, so Label12 can end below itemCount.
+            ' Skipped slots add no row, so M_CurrentCount can end below itemCount.
             If theMonster Is Nothing Then Continue For
             monster.Name = theMonster.Name
             monster.Hex = theMonster.Hex
@@ -73,7 +73,7 @@ Partial Public NotInheritable Class Main
             Dim mdl As ListViewItem = ListView02.Items.Add(X)
             theMonster.Dispose()
             Application.DoEvents()
-            Label12.Text = CStr(ListView02.Items.Count)
+            M_CurrentCount.Text = CStr(ListView02.Items.Count)
         Next
         ListView02.EndUpdate()
         StatusLabel.Text = StringTable.GetString(876)

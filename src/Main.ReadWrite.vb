@@ -9,28 +9,6 @@ Partial Public NotInheritable Class Main
     Public saveinfo As ISOLib.CONPackage.Initialize
     Public CleanOUT As Boolean
 
-#Region "Controls under other names"
-    Friend Function GetPageList() As ListView
-        Return PageList
-    End Function
-
-    Friend Function GetPrimaryComboBox() As ComboBox
-        Return PrimaryComboBox
-    End Function
-
-    Friend Function GetSecondaryComboBox() As ComboBox
-        Return SecondaryComboBox
-    End Function
-
-    Friend Function GetTitleLabel() As Label
-        Return TitleLabel
-    End Function
-
-    Friend Function GetDescriptionLabel() As Label
-        Return DescriptionLabel
-    End Function
-#End Region
-
 #Region "Files"
     Public Sub Work()
         ValidateSTFS()
@@ -91,17 +69,17 @@ Partial Public NotInheritable Class Main
 
             Me.Invoke(New MethodInvoker(
                 Sub()
-                    SetClampedValue(WidthInput, values(0, 0))
-                    SetClampedValue(CountInput, values(0, 1))
-                    SetClampedValue(SpeedInput, values(0, 2))
-                    SetClampedValue(QualityInput, values(0, 3))
-                    SetClampedValue(DelayInput, values(0, 4))
-                    SetClampedValue(ScaleInput, values(1, 0))
-                    SetClampedValue(LevelInput, values(1, 1))
-                    SetClampedValue(HeightInput, values(1, 2))
-                    SetClampedValue(OffsetInput, values(1, 3))
-                    SetClampedValue(IndexInput, values(1, 4))
-                    If ComboBox01.SelectedIndex < 0 Then ComboBox01.SelectedIndex = 0 Else ApplyChapterSelectionAndClear(ComboBox01, EventArgs.Empty)
+                    SetClampedValue(CP, values(0, 0))
+                    SetClampedValue(cap, values(0, 1))
+                    SetClampedValue(HP, values(0, 2))
+                    SetClampedValue(Strengt, values(0, 3))
+                    SetClampedValue(Magic, values(0, 4))
+                    SetClampedValue(CP2, values(1, 0))
+                    SetClampedValue(cap2, values(1, 1))
+                    SetClampedValue(HP2, values(1, 2))
+                    SetClampedValue(Strengt2, values(1, 3))
+                    SetClampedValue(Magic2, values(1, 4))
+                    If textfiles.SelectedIndex < 0 Then textfiles.SelectedIndex = 0 Else ApplyChapterSelectionAndClear(textfiles, EventArgs.Empty)
                     LoadTextTable(StringTable.GetString(14097))
                     extrMonsterlist()
                     LoadMonsters()
@@ -124,7 +102,7 @@ Partial Public NotInheritable Class Main
             Me.Invoke(New MethodInvoker(
                 Sub()
                     Dim stats As New Writer(save, Endian.Big, 0L, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
-                    Dim boxes As NumericUpDown(,) = {{WidthInput, CountInput, SpeedInput, QualityInput, DelayInput}, {ScaleInput, LevelInput, HeightInput, OffsetInput, IndexInput}}
+                    Dim boxes As NumericUpDown(,) = {{CP, cap, HP, Strengt, Magic}, {CP2, cap2, HP2, Strengt2, Magic2}}
                     For c As Integer = 0 To 1
                         stats.Position = 224401 - c * 10656
                         stats.Write(CInt(boxes(c, 0).Value))
@@ -138,7 +116,7 @@ Partial Public NotInheritable Class Main
                         stats.Write(CShort(boxes(c, 4).Value))
                     Next
                     stats.Close(True, True)
-                    ApplyChapterSelection(Button01, EventArgs.Empty)
+                    ApplyChapterSelection(Button16, EventArgs.Empty)
                     WriteSaveFile()
                     extrMonsterlist()
                     WriteMonsterDataToSave()

@@ -7,7 +7,7 @@ Partial Public NotInheritable Class Main
         ' FileMode.Open requires the save file to exist already. All numbers are written
         ' little-endian.
         Dim ITEM2 As Integer, Alltimes As List(Of String), writer As New Writer(save, Endian.Little, 0L, FileMode.Open, FileAccess.Write, FileShare.ReadWrite), type As ItemHandler, ITEM As Integer
-        If GetPageList.Items.Count = 0 Then
+        If ListView3.Items.Count = 0 Then
             writer.Position = &H5AAE8
             writer.Write(CShort(&H6E4))
             writer.Position = &H59540
@@ -52,16 +52,16 @@ Partial Public NotInheritable Class Main
             writer.Write(CShort(&H1518))
             type = New ItemHandler(Application.StartupPath & StringTable.GetString(14097))
             ITEM = 0
-            For Each lvi As ListViewItem In GetPageList.Items
-                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM, GetPageList.Items.Count, 0) & StringTable.GetString(14156)))
+            For Each lvi As ListViewItem In ListView3.Items
+                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM, ListView3.Items.Count, 0) & StringTable.GetString(14156)))
                 Dim id As String = type.GetItem(lvi.Text).ID
                 ' Red items are not written. Before removal, the count label that matches their
                 ' prefix is reduced by one.
                 If lvi.ForeColor = Color.Red Then
                     If id.ToLower.StartsWith(StringTable.GetString(7613)) Then
-                        LabelFive.Text = CStr(CDbl(LabelFive.Text) - 1)
+                        Label49.Text = CStr(CDbl(Label49.Text) - 1)
                     Else
-                        GetDescriptionLabel.Text = CStr(CDbl(GetDescriptionLabel.Text) - 1)
+                        Label48.Text = CStr(CDbl(Label48.Text) - 1)
                     End If
                     lvi.Remove()
                 ElseIf id.ToLower.StartsWith(StringTable.GetString(7613)) Then
@@ -82,9 +82,9 @@ Partial Public NotInheritable Class Main
             ' The second table has its own counter starting at zero, because its records go to
             ' separate offsets.
             ITEM2 = 0
-            For Each lvi As ListViewItem In GetPageList.Items
+            For Each lvi As ListViewItem In ListView3.Items
                 Dim code As String = type.GetItem(lvi.Text).ID
-                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM2, GetPageList.Items.Count, 0) & StringTable.GetString(14218)))
+                StatusLabel.Text = FormatStatusText(FormatStatusText(ProgressText(ITEM2, ListView3.Items.Count, 0) & StringTable.GetString(14218)))
                 If lvi.ForeColor = Color.Red Then
                     lvi.Remove()
                 ElseIf code.ToLower.StartsWith(StringTable.GetString(7583)) Then
