@@ -2,15 +2,15 @@ Partial Public Class ItemCountForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Covers the delay, step, end and start boxes and the mode list. No single-box handler in this
-    ''' file touches these boxes.
+    ''' Covers Light's Hp, Str, Magic and Cr boxes and Atb list. Light's single-box handlers are in
+    ''' ItemCountForm.Party.vb.
     ''' </summary>
-    Private Sub ApplyAllSettings(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllLight(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lightHpInput.Value = lightHpInput.Maximum
         lightStrInput.Value = lightStrInput.Maximum
         lightMagicInput.Value = lightMagicInput.Maximum
-        ' The mode list gets the fixed value 6 between the third box and the last box. Every group
+        ' The Atb list gets the fixed value 6 between the third box and the last box. Every group
         ' handler places its list call at this same point in the sequence.
         lightAtbCombo.SelectedIndex = 6
         lightCrInput.Value = lightCrInput.Maximum
@@ -19,27 +19,27 @@ Partial Public Class ItemCountForm
     ''' Each single-box handler sets one box to its maximum, as its group handler does for that
     ''' box.
     ''' </summary>
-    Private Sub ApplySettingOne(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSnowHp(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         snowHpInput.Value = snowHpInput.Maximum
     End Sub
-    Private Sub ApplySettingTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSnowStr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         snowStrInput.Value = snowStrInput.Maximum
     End Sub
-    Private Sub ApplySettingThree(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSnowMagic(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         snowMagicInput.Value = snowMagicInput.Maximum
     End Sub
-    Private Sub ApplySettingFour(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSnowCr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         snowCrInput.Value = snowCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Repeats ApplySettingOne to ApplySettingFour in that order, with the format list set to 6
-    ''' before the width box. A change to any of those single handlers has to be copied here too.
+    ''' Repeats MaxSnowHp to MaxSnowCr in that order, with the Atb list set to 6
+    ''' before the Cr box. A change to any of those single handlers has to be copied here too.
     ''' </summary>
-    Private Sub ApplyGroupTwo(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllSnow(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         snowHpInput.Value = snowHpInput.Maximum
         snowStrInput.Value = snowStrInput.Maximum
@@ -47,27 +47,27 @@ Partial Public Class ItemCountForm
         snowAtbCombo.SelectedIndex = 6
         snowCrInput.Value = snowCrInput.Maximum
     End Sub
-    Private Sub ApplySettingFive(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSaszHp(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         saszHpInput.Value = saszHpInput.Maximum
     End Sub
-    Private Sub ApplySettingSix(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSaszStr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         saszStrInput.Value = saszStrInput.Maximum
     End Sub
-    Private Sub ApplySettingSeven(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSaszMagic(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         saszMagicInput.Value = saszMagicInput.Maximum
     End Sub
-    Private Sub ApplySettingEight(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxSaszCr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         saszCrInput.Value = saszCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Same layout for the limit, threshold, quality and scale boxes of ApplySettingFive to
-    ''' ApplySettingEight, with the language list set before the scale box.
+    ''' Same layout for the Hp, Str, Magic and Cr boxes of MaxSaszHp to
+    ''' MaxSaszCr, with the Atb list set before the Cr box.
     ''' </summary>
-    Private Sub ApplyGroupThree(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllSasz(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         saszHpInput.Value = saszHpInput.Maximum
         saszStrInput.Value = saszStrInput.Maximum
@@ -75,27 +75,27 @@ Partial Public Class ItemCountForm
         saszAtbCombo.SelectedIndex = 6
         saszCrInput.Value = saszCrInput.Maximum
     End Sub
-    Private Sub ApplySettingNine(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxVanilleHp(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         vanilleHpInput.Value = vanilleHpInput.Maximum
     End Sub
-    Private Sub ApplySettingTen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxVanilleStr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         vanilleStrInput.Value = vanilleStrInput.Maximum
     End Sub
-    Private Sub ApplySettingEleven(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxVanilleMagic(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         vanilleMagicInput.Value = vanilleMagicInput.Maximum
     End Sub
-    Private Sub ApplySettingTwelve(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxVanilleCr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         vanilleCrInput.Value = vanilleCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Mirrors ApplySettingNine to ApplySettingTwelve, vanilleHpInput down to vanilleCrInput, with vanilleAtbCombo set
+    ''' Mirrors MaxVanilleHp to MaxVanilleCr, with vanilleAtbCombo set
     ''' before vanilleCrInput.
     ''' </summary>
-    Private Sub ApplyGroupFour(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllVanille(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         vanilleHpInput.Value = vanilleHpInput.Maximum
         vanilleStrInput.Value = vanilleStrInput.Maximum
@@ -103,27 +103,27 @@ Partial Public Class ItemCountForm
         vanilleAtbCombo.SelectedIndex = 6
         vanilleCrInput.Value = vanilleCrInput.Maximum
     End Sub
-    Private Sub ApplySettingThirteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxFangHp(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         fangHpInput.Value = fangHpInput.Maximum
     End Sub
-    Private Sub ApplySettingFourteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxFangStr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         fangStrInput.Value = fangStrInput.Maximum
     End Sub
-    Private Sub ApplySettingFifteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxFangMagic(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         fangMagicInput.Value = fangMagicInput.Maximum
     End Sub
-    Private Sub ApplySettingSixteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxFangCr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         fangCrInput.Value = fangCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Mirrors ApplySettingThirteen to ApplySettingSixteen, fangHpInput down to fangCrInput, with fangAtbCombo
+    ''' Mirrors MaxFangHp to MaxFangCr, with fangAtbCombo
     ''' set before fangCrInput.
     ''' </summary>
-    Private Sub ApplyGroupFive(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllFang(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         fangHpInput.Value = fangHpInput.Maximum
         fangStrInput.Value = fangStrInput.Maximum
@@ -131,27 +131,27 @@ Partial Public Class ItemCountForm
         fangAtbCombo.SelectedIndex = 6
         fangCrInput.Value = fangCrInput.Maximum
     End Sub
-    Private Sub ApplySettingSeventeen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxLebreauHp(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lebreauHpInput.Value = lebreauHpInput.Maximum
     End Sub
-    Private Sub ApplySettingEighteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxLebreauStr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lebreauStrInput.Value = lebreauStrInput.Maximum
     End Sub
-    Private Sub ApplySettingNineteen(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxLebreauMagic(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lebreauMagicInput.Value = lebreauMagicInput.Maximum
     End Sub
-    Private Sub ApplySettingTwenty(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxLebreauCr(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lebreauCrInput.Value = lebreauCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Mirrors ApplySettingSeventeen to ApplySettingTwenty, fourth box down to first, with the
-    ''' first combo box set before the first box.
+    ''' Mirrors MaxLebreauHp to MaxLebreauCr, with lebreauAtbCombo
+    ''' set before lebreauCrInput.
     ''' </summary>
-    Private Sub ApplyGroupSix(ByVal e As System.Object, ByVal k As System.EventArgs)
+    Private Sub MaxAllLebreau(ByVal e As System.Object, ByVal k As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         lebreauHpInput.Value = lebreauHpInput.Maximum
         lebreauStrInput.Value = lebreauStrInput.Maximum
@@ -160,7 +160,7 @@ Partial Public Class ItemCountForm
         lebreauCrInput.Value = lebreauCrInput.Maximum
     End Sub
     ''' <summary>
-    ''' Unlike the Apply handlers, these picture handlers have no filepath check, so they run even
+    ''' Unlike the Max handlers, these picture handlers have no filepath check, so they run even
     ''' before a save file is open. Each pairs one list with one picture box; here party1Combo feeds
     ''' slot1Picture.
     ''' </summary>

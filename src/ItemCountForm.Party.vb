@@ -123,28 +123,28 @@ Partial Public NotInheritable Class ItemCountForm
     End Sub
 
 
-    Private Sub WriteFieldOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxGadotHp(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Does nothing until a file has been chosen.
         If filepath Is Nothing = True Then Exit Sub
         gadotHpInput.Value = gadotHpInput.Maximum
     End Sub
 
-    Private Sub WriteFieldTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxGadotStr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         gadotStrInput.Value = gadotStrInput.Maximum
     End Sub
 
-    Private Sub WriteFieldThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxGadotMagic(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         gadotMagicInput.Value = gadotMagicInput.Maximum
     End Sub
 
-    Private Sub WriteFieldFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxGadotCr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         gadotCrInput.Value = gadotCrInput.Maximum
     End Sub
 
-    Private Sub WriteFirstFieldSet(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxAllGadot(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         gadotHpInput.Value = gadotHpInput.Maximum
         gadotStrInput.Value = gadotStrInput.Maximum
@@ -155,27 +155,27 @@ Partial Public NotInheritable Class ItemCountForm
         gadotCrInput.Value = gadotCrInput.Maximum
     End Sub
 
-    Private Sub WriteFieldFive(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxHopeHp(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         hopeHpInput.Value = hopeHpInput.Maximum
     End Sub
 
-    Private Sub WriteFieldSix(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxHopeStr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         hopeStrInput.Value = hopeStrInput.Maximum
     End Sub
 
-    Private Sub WriteFieldSeven(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxHopeMagic(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         hopeMagicInput.Value = hopeMagicInput.Maximum
     End Sub
 
-    Private Sub WriteFieldEight(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxHopeCr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         hopeCrInput.Value = hopeCrInput.Maximum
     End Sub
 
-    Private Sub WriteSecondFieldSet(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxAllHope(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         hopeHpInput.Value = hopeHpInput.Maximum
         hopeHpInput.Value = hopeHpInput.Maximum
@@ -186,22 +186,22 @@ Partial Public NotInheritable Class ItemCountForm
         hopeCrInput.Value = hopeCrInput.Maximum
     End Sub
 
-    Private Sub WriteFieldNine(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxLightHp(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         lightHpInput.Value = lightHpInput.Maximum
     End Sub
 
-    Private Sub WriteFieldTen(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxLightStr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         lightStrInput.Value = lightStrInput.Maximum
     End Sub
 
-    Private Sub WriteFieldEleven(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxLightMagic(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         lightMagicInput.Value = lightMagicInput.Maximum
     End Sub
 
-    Private Sub WriteFieldTwelve(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MaxLightCr(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If filepath Is Nothing = True Then Exit Sub
         lightCrInput.Value = lightCrInput.Maximum
     End Sub
