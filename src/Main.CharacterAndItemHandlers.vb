@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class Main
     Inherits System.Windows.Forms.Form
 
-#Region "CLK / Items"
+#Region "Characters"
 
     ''' <summary>
     ''' Nothing happens until a save is loaded. Index 5 requires both selectors to hold at least six
@@ -50,7 +50,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
 #End Region
 
-#Region "Monsters"
+#Region "Items"
 
     ''' <summary>
     ''' Clicking the sorted column flips its order; a new column, or an order of None, starts
@@ -110,7 +110,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
     End Sub
 
-    Private Sub ValidateSelectedEntries(sender As Object, e As EventArgs)
+    Private Sub EditSelectedItem(sender As Object, e As EventArgs)
 
         If ListView01.Items.Count = 0 Then
             Return
@@ -178,10 +178,10 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
     End Sub
     ''' <summary>
     ''' Each region name maps to a save offset. These pairs must stay identical to those in
-    ''' ApplyChapterSelectionAndClear, or entries are written somewhere other than where they were
+    ''' LoadItemTable, or entries are written somewhere other than where they were
     ''' read. The confirmation shows even when no name matches.
     ''' </summary>
-    Private Sub ApplyChapterSelection(sender As Object, e As EventArgs)
+    Private Sub WriteItemTable(sender As Object, e As EventArgs)
 
         If ListView01.Items.Count = 0 Then
             Return
@@ -214,7 +214,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
     ''' The list is cleared before loading, so switching regions never mixes entries from two
     ''' regions.
     ''' </summary>
-    Private Sub ApplyChapterSelectionAndClear(sender As Object, e As EventArgs)
+    Private Sub LoadItemTable(sender As Object, e As EventArgs)
 
         If ListView01.Items.Count > 0 Then
 
@@ -263,7 +263,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
 
 #End Region
 
-    Private Sub ApplyMaxSlotOneValue(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxCap(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return
@@ -272,7 +272,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         cap.Value = 255
 
     End Sub
-    Private Sub ApplyMaxPoints(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxHP(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return
@@ -281,7 +281,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         HP.Value = 999999
 
     End Sub
-    Private Sub ApplyMaxMoney(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxCP(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return
@@ -290,7 +290,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         CP.Value = 999999999
 
     End Sub
-    Private Sub ApplyMaxLevel(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxStrength(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return
@@ -299,7 +299,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         Strengt.Value = 9999
 
     End Sub
-    Private Sub ApplyMaxRank(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxMagic(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return
@@ -308,7 +308,7 @@ ATTENTION you do legendary items the player must be isn't in 120+ level limit, o
         Magic.Value = 9999
 
     End Sub
-    Private Sub ApplyMaxSlotTwoValue(sender As Object, e As EventArgs)
+    Private Sub ApplyMaxCap2(sender As Object, e As EventArgs)
 
         If FilePath Is Nothing Then
             Return

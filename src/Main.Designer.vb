@@ -453,38 +453,38 @@ Partial NotInheritable Class Main
         '
         AddHandler Me.FormClosed, AddressOf OnFormClosedCleanup
         AddHandler Me.LocalToolStripMenuItem.Click, AddressOf OnOpenSaveClick
-        AddHandler Me.LocalPs3ToolStripMenuItem.Click, AddressOf OnBrowseFileClick
-        AddHandler Me.UsbToolStripMenuItem.Click, AddressOf OnDownloadLocalClick
-        AddHandler Me.FTPToolStripMenuItem.Click, AddressOf OnUploadFtpClick
-        AddHandler Me.SaveToolStripMenuItem.Click, AddressOf OnStartClick
-        AddHandler Me.CloseToolStripMenuItem.Click, AddressOf OnRefreshClick2
-        AddHandler Me.ExitToolStripMenuItem.Click, AddressOf OnCloseClick
-        AddHandler Me.EncryptAPPDATToolStripMenuItem.Click, AddressOf OnDecryptFileAltClick
+        AddHandler Me.LocalPs3ToolStripMenuItem.Click, AddressOf OnOpenPs3Click
+        AddHandler Me.UsbToolStripMenuItem.Click, AddressOf OnOpenUsbClick
+        AddHandler Me.FTPToolStripMenuItem.Click, AddressOf OnOpenFtpClick
+        AddHandler Me.SaveToolStripMenuItem.Click, AddressOf OnSaveClick
+        AddHandler Me.CloseToolStripMenuItem.Click, AddressOf OnCloseFileClick
+        AddHandler Me.ExitToolStripMenuItem.Click, AddressOf OnExitClick
+        AddHandler Me.EncryptAPPDATToolStripMenuItem.Click, AddressOf OnEncryptFileClick
         AddHandler Me.DecryptAPPDATToolStripMenuItem.Click, AddressOf OnDecryptFileClick
-        AddHandler Me.ChangeSaveIDsToolStripMenuItem.Click, AddressOf OnShowFileInfoClick
+        AddHandler Me.ChangeSaveIDsToolStripMenuItem.Click, AddressOf OnChangeSaveIdsClick
         AddHandler Me.AboutToolStripMenuItem.Click, AddressOf ShowAboutMessage
         AddHandler Me.Mxx_all.Click, AddressOf ApplyAllMaxValues
         AddHandler Me.Button1.Click, AddressOf ApplyMaxCurrency
-        AddHandler Me.Button4.Click, AddressOf ApplyMaxPoints
-        AddHandler Me.Button5.Click, AddressOf SetLargeAmountClick
-        AddHandler Me.Button6.Click, AddressOf ApplyMaxMoney
-        AddHandler Me.Button3.Click, AddressOf SetHugeAmountClick
-        AddHandler Me.Button2.Click, AddressOf ApplyMaxLevel
-        AddHandler Me.Button7.Click, AddressOf SetSmallAmountClick
-        AddHandler Me.Button57.Click, AddressOf ApplyMaxRank
-        AddHandler Me.Button8.Click, AddressOf SetMediumAmountClick
-        AddHandler Me.Button9.Click, AddressOf ApplyMaxSlotOneValue
-        AddHandler Me.Button11.Click, AddressOf ApplyMaxSlotTwoValue
-        AddHandler Me.textfiles.SelectedIndexChanged, AddressOf ApplyChapterSelectionAndClear
+        AddHandler Me.Button4.Click, AddressOf ApplyMaxHP
+        AddHandler Me.Button5.Click, AddressOf ApplyMaxHP2
+        AddHandler Me.Button6.Click, AddressOf ApplyMaxCP
+        AddHandler Me.Button3.Click, AddressOf ApplyMaxCP2
+        AddHandler Me.Button2.Click, AddressOf ApplyMaxStrength
+        AddHandler Me.Button7.Click, AddressOf ApplyMaxStrength2
+        AddHandler Me.Button57.Click, AddressOf ApplyMaxMagic
+        AddHandler Me.Button8.Click, AddressOf ApplyMaxMagic2
+        AddHandler Me.Button9.Click, AddressOf ApplyMaxCap
+        AddHandler Me.Button11.Click, AddressOf ApplyMaxCap2
+        AddHandler Me.textfiles.SelectedIndexChanged, AddressOf LoadItemTable
         AddHandler Me.ListView1.SelectedIndexChanged, AddressOf LoadSelectedItemValue
         AddHandler Me.ListView1.ColumnClick, AddressOf OnColumnClickSort
         AddHandler Me.Button12.Click, AddressOf AddNewListItem
-        AddHandler Me.Button13.Click, AddressOf ValidateSelectedEntries
+        AddHandler Me.Button13.Click, AddressOf EditSelectedItem
         AddHandler Me.Button14.Click, AddressOf ResetSelectedItemValues
-        AddHandler Me.Button16.Click, AddressOf ApplyChapterSelection
-        AddHandler Me.ListView2.SelectedIndexChanged, AddressOf SaveCurrentItem
-        AddHandler Me.Button17.Click, AddressOf AddItemFromPath
-        AddHandler Me.Button18.Click, AddressOf RefreshItemSubItems
-        AddHandler Me.Button19.Click, AddressOf RebuildAllItems
+        AddHandler Me.Button16.Click, AddressOf WriteItemTable
+        AddHandler Me.ListView2.SelectedIndexChanged, AddressOf LoadSelectedMonster
+        AddHandler Me.Button17.Click, AddressOf AddMonster
+        AddHandler Me.Button18.Click, AddressOf EditSelectedMonster
+        AddHandler Me.Button19.Click, AddressOf AddAllMonsters
     End Sub
 End Class

@@ -104,7 +104,7 @@ Partial Public NotInheritable Class Main
         End If
     End Sub
 
-    Private Sub OnStartClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnSaveClick(sender As System.Object, e As System.EventArgs)
         If FilePath Is Nothing Then
             Exit Sub
         End If
@@ -118,16 +118,16 @@ Partial Public NotInheritable Class Main
 
     End Sub
 
-    Private Sub OnRefreshClick2(sender As System.Object, e As System.EventArgs)
+    Private Sub OnCloseFileClick(sender As System.Object, e As System.EventArgs)
         Me.CleanTMP()
         ResetFileData()
     End Sub
 
-    Private Sub OnCloseClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnExitClick(sender As System.Object, e As System.EventArgs)
         Me.Close()
     End Sub
 
-    Private Sub OnDownloadLocalClick(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenUsbClick(sender As Object, e As System.EventArgs)
 
         ' DoEvents lets the status label repaint before the blocking dialog and drive calls run on
         ' the UI thread.
@@ -152,8 +152,8 @@ Partial Public NotInheritable Class Main
     End Sub
 
 
-#Region "New FTP Upload"
-    Private Sub OnUploadFtpClick(sender As Object, e As System.EventArgs)
+#Region "Open from FTP"
+    Private Sub OnOpenFtpClick(sender As Object, e As System.EventArgs)
 
         Application.DoEvents()
         StatusLabel.Text = New String("<status busy>")
@@ -222,10 +222,7 @@ Partial Public NotInheritable Class Main
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Despite the handler's name, this path encrypts the file.
-    ''' </summary>
-    Private Sub OnDecryptFileAltClick(sender As Object, e As System.EventArgs)
+    Private Sub OnEncryptFileClick(sender As Object, e As System.EventArgs)
         Dim savefile As String = Dialogs.OpenDialog("<save dialog title>", "SaveData File (*.bin*)|*.bin*", "")
         If savefile Is Nothing Then
             Exit Sub
@@ -269,14 +266,14 @@ Partial Public NotInheritable Class Main
         End Try
     End Sub
 
-    Private Sub OnShowFileInfoClick(sender As Object, e As System.EventArgs)
+    Private Sub OnChangeSaveIdsClick(sender As Object, e As System.EventArgs)
         If FilePath = Nothing Then
             Exit Sub
         End If
         My.Forms.STFS.ShowDialog()
     End Sub
 
-    Private Sub OnBrowseFileClick(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenPs3Click(sender As Object, e As System.EventArgs)
         If FilePath IsNot Nothing Then
             Me.CleanTMP()
         End If

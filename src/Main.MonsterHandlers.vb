@@ -4,35 +4,35 @@ Partial Public Class Main
 #End Region
 
 #Region "Events"
-    Private Sub SetLargeAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyMaxHP2(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
         HP2.Value = 999999
     End Sub
 
-    Private Sub SetHugeAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyMaxCP2(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
         CP2.Value = 999999999
     End Sub
 
-    Private Sub SetSmallAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyMaxStrength2(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
         Strengt2.Value = 9999
     End Sub
 
-    Private Sub SetMediumAmountClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyMaxMagic2(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If
         Magic2.Value = 9999
     End Sub
 
-    Private Sub SaveCurrentItem(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadSelectedMonster(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             ComboBox04.Text = ListView02.SelectedItems(0).SubItems(0).Text
             NumericUpDown04.Value = CDec(ListView02.SelectedItems(0).SubItems(1).Text)
@@ -43,7 +43,7 @@ Partial Public Class Main
         End Try
     End Sub
 
-    Private Sub AddItemFromPath(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddMonster(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing OrElse ComboBox04.SelectedItem Is Nothing Then
             Return
         End If
@@ -72,7 +72,7 @@ Partial Public Class Main
         M_CurrentCount.Text = CStr(ListView02.Items.Count)
     End Sub
 
-    Private Sub RefreshItemSubItems(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EditSelectedMonster(ByVal sender As Object, ByVal e As System.EventArgs)
         If ListView02.Items.Count = 0 Then
             Return
         End If
@@ -94,7 +94,7 @@ Partial Public Class Main
         ListView02.SelectedItems(0).SubItems(4).Text = CStr(If(ComboBox03.SelectedIndex = -1, "", ComboBox03.SelectedItem))
     End Sub
 
-    Private Sub RebuildAllItems(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddAllMonsters(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
             Return
         End If

@@ -79,7 +79,7 @@ Partial Public NotInheritable Class Main
                     SetClampedValue(HP2, values(1, 2))
                     SetClampedValue(Strengt2, values(1, 3))
                     SetClampedValue(Magic2, values(1, 4))
-                    If textfiles.SelectedIndex < 0 Then textfiles.SelectedIndex = 0 Else ApplyChapterSelectionAndClear(textfiles, EventArgs.Empty)
+                    If textfiles.SelectedIndex < 0 Then textfiles.SelectedIndex = 0 Else LoadItemTable(textfiles, EventArgs.Empty)
                     LoadTextTable(StringTable.GetString(14097))
                     extrMonsterlist()
                     LoadMonsters()
@@ -116,7 +116,7 @@ Partial Public NotInheritable Class Main
                         stats.Write(CShort(boxes(c, 4).Value))
                     Next
                     stats.Close(True, True)
-                    ApplyChapterSelection(Button16, EventArgs.Empty)
+                    WriteItemTable(Button16, EventArgs.Empty)
                     WriteSaveFile()
                     extrMonsterlist()
                     WriteMonsterDataToSave()
