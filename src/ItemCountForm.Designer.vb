@@ -261,10 +261,10 @@ Partial Public Class ItemCountForm
         AddHandler Me.Load, AddressOf HandleLoad
         AddHandler Me.FormClosing, AddressOf HandleFormClosing
         AddHandler Me.saveToolStripMenuItem.Click, AddressOf HandleSaveRequest
-        AddHandler Me.exitToolStripMenuItem.Click, AddressOf HandleShowRequest
-        AddHandler Me.exitToolStripMenuItem.Click, AddressOf ShowAboutBox
+        AddHandler Me.exitToolStripMenuItem.Click, AddressOf HandleExitClick
+        AddHandler Me.exitToolStripMenuItem.Click, AddressOf CloseEditor
         AddHandler Me.aboutToolStripMenuItem.Click, AddressOf HandleAboutClick
-        AddHandler Me.button1.Click, AddressOf ExportFile
+        AddHandler Me.button1.Click, AddressOf MaxGil
         AddHandler Me.button47.Click, AddressOf HandleRefresh
         AddHandler Me.party1Combo.SelectedIndexChanged, AddressOf LoadPictureOne
         AddHandler Me.party2Combo.SelectedIndexChanged, AddressOf LoadPictureTwo
@@ -273,14 +273,14 @@ Partial Public Class ItemCountForm
         AddHandler Me.party5Combo.SelectedIndexChanged, AddressOf LoadPictureFive
         AddHandler Me.party6Combo.SelectedIndexChanged, AddressOf LoadPictureSix
         AddHandler Me.slotCountCombo.SelectedIndexChanged, AddressOf UpdateControlStates
-        AddHandler Me.textFilesCombo.SelectedIndexChanged, AddressOf HandleLanguageChanged
-        AddHandler Me.listView1.SelectedIndexChanged, AddressOf HandleApplyClick
+        AddHandler Me.textFilesCombo.SelectedIndexChanged, AddressOf HandleTableChanged
+        AddHandler Me.listView1.SelectedIndexChanged, AddressOf HandleItemSelected
         AddHandler Me.listView1.ColumnClick, AddressOf SortByColumnCycle
         AddHandler Me.button37.Click, AddressOf AddFileEntry
         AddHandler Me.button38.Click, AddressOf UpdateSelectedEntry
         AddHandler Me.button39.Click, AddressOf PopulateEntries
         AddHandler Me.button46.Click, AddressOf RefreshEntryStatus
-        AddHandler Me.button2.Click, AddressOf ShowFileInfo
+        AddHandler Me.button2.Click, AddressOf WriteItemTable
         AddHandler Me.button3.Click, AddressOf MaxHopeCr
         AddHandler Me.button4.Click, AddressOf MaxHopeHp
         AddHandler Me.button5.Click, AddressOf MaxHopeStr
@@ -326,7 +326,7 @@ Partial Public Class ItemCountForm
         AddHandler Me.button49.Click, AddressOf ApplyEditedValue
         AddHandler Me.button52.Click, AddressOf ClearEditedValue
         AddHandler Me.listView2.ColumnClick, AddressOf SortByColumn
-        AddHandler Me.listView2.SelectedIndexChanged, AddressOf ShowCountOnRequest
+        AddHandler Me.listView2.SelectedIndexChanged, AddressOf ShowSelectedEquipment
     End Sub
 
     Private Shared Function NewInput(ByVal maximum As Decimal, ByVal x As Integer, ByVal y As Integer) As NumericUpDown

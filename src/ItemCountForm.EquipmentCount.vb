@@ -23,7 +23,7 @@ Partial Public NotInheritable Class ItemCountForm
         Return If(Not e, firstCount, secondCount)
     End Function
 
-    Private Sub ShowCountOnRequest(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowSelectedEquipment(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' Any exception is caught and discarded, so a failure here shows nothing to the user.
             weaponCombo.Text = ItemListView.SelectedItems(0).Text

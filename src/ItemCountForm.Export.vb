@@ -125,25 +125,25 @@ Partial Public NotInheritable Class ItemCountForm
         ' Ten entries from the same combo lookup, each followed by a 3-byte skip. Some combos
         ' are written more than once.
         writerSavegame.Position = 114473
-        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party1Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party2Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party2Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party3Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party3Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party4Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party4Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party5Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party5Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party6Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party6Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party1Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party2Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party2Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party3Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party3Combo)))
         writerSavegame.Position += 3
-        writerSavegame.Write(CStr(GetLanguageCode(party1Combo)))
+        writerSavegame.Write(CStr(GetPartyCode(party1Combo)))
 
         writerSavegame.Position = 114516
         ' The stored value is one-based, so the first entry is written as 1 and no selection

@@ -28,7 +28,7 @@ Partial Public NotInheritable Class ItemCountForm
         ImportSaveFile()
     End Sub
 
-    Private Sub HandleLanguageChanged(ByVal sender As System.Object, _
+    Private Sub HandleTableChanged(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
         Select Case textFilesCombo.SelectedItem
             ' Each category passes the byte offset of its own table in the data file.
@@ -39,7 +39,7 @@ Partial Public NotInheritable Class ItemCountForm
         End Select
     End Sub
 
-    Private Sub HandleApplyClick(ByVal sender As System.Object, _
+    Private Sub HandleItemSelected(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
         ' With no selected row, SelectedItems(0) throws and the click does nothing; a non-numeric
         ' count leaves the counter unchanged after the name is copied.
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class ItemCountForm
 
     End Sub
 
-    Private Sub HandleShowRequest(ByVal sender As System.Object, _
+    Private Sub HandleExitClick(ByVal sender As System.Object, _
     ByVal e As System.EventArgs)
         Me.Close()
     End Sub

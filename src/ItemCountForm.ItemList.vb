@@ -69,7 +69,7 @@ Partial Public NotInheritable Class ItemCountForm
         Next
     End Sub
 
-    Private Sub ShowFileInfo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub WriteItemTable(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim parts As String()
         ' Each version writes the list at its own byte offset in the save file.
         Select Case textFilesCombo.SelectedItem
@@ -86,7 +86,7 @@ Partial Public NotInheritable Class ItemCountForm
         MessageBox.Show(parts(0) & StringTable.GetString(8687), StringTable.GetString(8728), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
     End Sub
 
-    Private Sub ExportFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MaxGil(ByVal sender As Object, ByVal e As System.EventArgs)
         If filepath Is Nothing Then Exit Sub
         gilInput.Value = gilInput.Maximum
     End Sub

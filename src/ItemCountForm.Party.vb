@@ -66,7 +66,7 @@ Partial Public NotInheritable Class ItemCountForm
         End Select
     End Sub
 
-    Private Sub ShowAboutBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseEditor(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class ItemCountForm
     ''' Any unlisted item, including no selection, falls to Case Else and gets the same code as
     ''' "Hide Effects".
     ''' </summary>
-    Private Function GetLanguageCode(ByVal e As ComboBox)
+    Private Function GetPartyCode(ByVal e As ComboBox)
         Select Case e.SelectedItem
             Case "Combat Action Mode (Switch)"
                 Return "COMBAT_MODE"
