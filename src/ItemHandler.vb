@@ -60,7 +60,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
     Public Function GetByHex(ByRef Acsii As String) As ItemHandler.Items
         ' Unlike GetByName, this throws rather than returning Nothing when the list is empty or
         ' the argument is rejected.
-        If Class_C_NewList Is Nothing OrElse Class_C_NewList.Count = 0 OrElse Not ASSPDASDAD(Acsii) Then Throw New ArgumentNullException()
+        If Class_C_NewList Is Nothing OrElse Class_C_NewList.Count = 0 OrElse Not FString(Acsii) Then Throw New ArgumentNullException()
         For i As Integer = 0 To Class_C_NewList.Count - 1
             If Class_C_NewList.Item(i).Hex Is Nothing Then Continue For
             ' The first match wins. Both sides have the same two strings removed and are
@@ -71,7 +71,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
     End Function
 
     Public Function GetByName(ByRef Name As String) As ItemHandler.Items
-        If Class_C_NewList Is Nothing OrElse Class_C_NewList.Count = 0 OrElse Not ASSPDASDAD(Name) Then Return Nothing
+        If Class_C_NewList Is Nothing OrElse Class_C_NewList.Count = 0 OrElse Not FString(Name) Then Return Nothing
         For Each Monsterz As Items In Class_C_NewList
             If String.Compare(Monsterz.Name.Replace(StringTable.GetString(7320), "").Replace(StringTable.GetString(9511), "").ToLower(), Name.Replace(StringTable.GetString(7320), "").Replace(StringTable.GetString(9511), "").ToLower(), False) = 0 Then Return Monsterz
         Next
@@ -143,7 +143,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
 
         Public Sub New(ByVal Name As String, ByVal Acsii As String)
             ' Name must also be non-empty, while an empty Hex is allowed here.
-            If Not ASSPDASDAD(Name) OrElse String.IsNullOrEmpty(Name) OrElse Not ASSPDASDAD(Acsii) Then Throw New Exception(StringTable.GetString(10262))
+            If Not FString(Name) OrElse String.IsNullOrEmpty(Name) OrElse Not FString(Acsii) Then Throw New Exception(StringTable.GetString(10262))
             Class_P_Name = Name
             Class_P_Acsii = Acsii
         End Sub
@@ -155,7 +155,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
             Set(ByVal value As String)
                 ' Empty or rejected values are ignored silently, and the previous value stays.
                 If String.IsNullOrEmpty(value) Then Exit Property
-                If Not ASSPDASDAD(value) Then Exit Property
+                If Not FString(value) Then Exit Property
                 Class_P_Name = value
             End Set
         End Property
@@ -166,7 +166,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
             End Get
             Set(ByVal value As String)
                 If String.IsNullOrEmpty(value) Then Exit Property
-                If Not ASSPDASDAD(value) Then Exit Property
+                If Not FString(value) Then Exit Property
                 Class_P_Acsii = value
             End Set
         End Property

@@ -37,10 +37,6 @@ Public Module Utils
         Return text IsNot Nothing AndAlso Not text.Any(AddressOf Char.IsControl)
     End Function
 
-    Public Function ASSPDASDAD(ByVal text As String) As Boolean
-        Return FString(text)
-    End Function
-
     Public Function DirExist(ByVal path As String) As Boolean
         Return Directory.Exists(path)
     End Function
