@@ -14,8 +14,7 @@ Partial Public NotInheritable Class ItemCountForm
             Dim itm As New ListViewItem(weaponCombo.SelectedItem.ToString)
             Dim exp As ListViewItem.ListViewSubItem = itm.SubItems(StringTable.GetString(7650))
             Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
-            Dim hndl2 = hndl
-            Dim dwnheap = hndl2.GetItem(weaponCombo.SelectedItem)
+            Dim dwnheap = hndl.GetItem(weaponCombo.SelectedItem)
             Dim oldstr = dwnheap.inffile
             ' The lookup text must contain an underscore, or index 1 throws. Nothing catches that
             ' here.
@@ -37,8 +36,7 @@ Partial Public NotInheritable Class ItemCountForm
             ItemListView.SelectedItems.Item(0).SubItems(1).Text = StringTable.GetString(7650)
             ItemListView.SelectedItems.Item(0).BackColor = Color.LightGreen
             Dim hndl As New ItemHandler(Application.StartupPath & StringTable.GetString(8739))
-            Dim hndl2 = hndl
-            Dim dwnheap = hndl2.GetItem(weaponCombo.SelectedItem)
+            Dim dwnheap = hndl.GetItem(weaponCombo.SelectedItem)
             Dim oldstr = dwnheap.inffile
             Dim infstring() = oldstr.Split(CChar("_"))
             ' Any failure is swallowed, and the text, second column and colour set above stay
@@ -130,8 +128,7 @@ Partial Public NotInheritable Class ItemCountForm
 
         For Each itm As ListViewItem In ItemListView.Items
 
-            Dim hndl2 = hndl
-            Dim dwnheap = hndl2.GetItem(itm.Text)
+            Dim dwnheap = hndl.GetItem(itm.Text)
             Dim oldstr = dwnheap.inffile
 
             ' Progress is shown before the red check, so removed rows still count toward it.
@@ -165,8 +162,7 @@ Partial Public NotInheritable Class ItemCountForm
         keycount = 0
         For Each itm As ListViewItem In ItemListView.Items
 
-            Dim hndl3 = hndl
-            Dim dwnheap = hndl3.GetItem(itm.Text)
+            Dim dwnheap = hndl.GetItem(itm.Text)
             Dim oldstr = dwnheap.inffile
             If itm.BackColor = Color.Red Then
                 itm.Remove()

@@ -8,7 +8,6 @@ Partial Public NotInheritable Class ItemCountForm
         For Each lvi As ListViewItem In ItemListView.Items
             Dim itemText As String = lvi.Text
             Dim item As ItemHandler.Items = handler.GetItem(itemText)
-            lvi.Text = itemText
             Dim itemName As String = item.inffile
             ' The second test sits in ElseIf, so an item that matches both categories counts only
             ' toward the first.

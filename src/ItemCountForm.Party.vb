@@ -4,8 +4,6 @@ Imports CLKsFATXLib.Streams
 Partial Public NotInheritable Class ItemCountForm
     Inherits Form
 
-    'Storage
-
     Private Sub UpdateControlStates(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The stored level is one-based, so the zero-based index is shifted up one. Each level
         ' enables one more combo in the fixed order Role, Accessory, Armor, Weapon, Character, and

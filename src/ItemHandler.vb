@@ -200,7 +200,7 @@ Public NotInheritable Class ItemHandler : Implements IDisposable
             Get
                 ' No bytes are produced for an empty Hex.
                 If String.IsNullOrEmpty(CStr(Class_P_Acsii)) Then Return Nothing
-                Return Utils.AQFromAQList(CStr(Class_P_Acsii))
+                Return Utils.HexToBytes(CStr(Class_P_Acsii))
             End Get
         End Property
 

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class Main
     Inherits System.Windows.Forms.Form
 
-#Region "Form Methods"
+#Region "Fields"
     ''' <summary>
     ''' Every field here is declared WithEvents so that handlers can bind through Handles clauses.
     ''' Assigning a different control to one of these fields detaches those handlers from the old

@@ -8,7 +8,6 @@ Imports System.Threading
 
 Partial Public NotInheritable Class Main
     Inherits System.Windows.Forms.Form
-    ' Methods
 
     Public Function Upload(ByVal strServer As String, ByVal strFileLocation As String, ByVal strFilename As String, ByVal strUsername As String, ByVal strPassword As String) As MemoryStream
         Try
@@ -65,7 +64,6 @@ Partial Public NotInheritable Class Main
         ' worked.
         Return Nothing
     End Function
-    ' Fields
 
 
     Private Sub OnFormClosedCleanup(sender As Object, e As System.EventArgs)

@@ -1,8 +1,5 @@
 Partial Public Class Main
     Inherits Form
-#Region "Functions"
-#End Region
-
 #Region "Events"
     Private Sub ApplyMaxHP2(ByVal sender As Object, ByVal e As System.EventArgs)
         If FilePath Is Nothing Then
@@ -62,7 +59,6 @@ Partial Public Class Main
             End If
         Next
 
-        newItem = New ListViewItem
         newItem = New ListViewItem(ComboBox04.SelectedItem.ToString)
         newItem.SubItems.Add(CStr(If(NumericUpDown04.Value = 0, 9999, NumericUpDown04.Value)))
         newItem.SubItems.Add(CStr(If(NumericUpDown03.Value = 0, 999, NumericUpDown03.Value)))
@@ -103,7 +99,6 @@ Partial Public Class Main
         End If
         Dim newItem As ListViewItem
         For Each itemName As String In ComboBox04.Items
-            newItem = New ListViewItem
             newItem = New ListViewItem(itemName)
             newItem.SubItems.Add(CStr(If(NumericUpDown04.Value = 0, 9999, NumericUpDown04.Value)))
             newItem.SubItems.Add(CStr(If(NumericUpDown03.Value = 0, 999, NumericUpDown03.Value)))

@@ -238,13 +238,13 @@ Public NotInheritable Class MonsterHandler ' Handles monsters
         Public ReadOnly Property Hex1Bytes() As Byte()
             Get
                 If String.IsNullOrEmpty(_hex1) Then Return Nothing
-                Return Utils.AQFromAQList(_hex1)
+                Return Utils.HexToBytes(_hex1)
             End Get
         End Property
         Public ReadOnly Property HexBytes() As Byte()
             Get
                 If String.IsNullOrEmpty(_Hex) Then Return Nothing
-                Return Utils.AQFromAQList(_Hex)
+                Return Utils.HexToBytes(_Hex)
             End Get
         End Property
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -8,7 +8,7 @@ Imports System.Text
 Public Module Utils
 
     ''' <summary>Hex text (either case) as bytes; an odd-length text is read with a leading 0.</summary>
-    Public Function AQFromAQList(ByVal hex As String) As Byte()
+    Public Function HexToBytes(ByVal hex As String) As Byte()
         If hex.Length Mod 2 = 1 Then hex = "0" & hex
         Dim bytes(hex.Length \ 2 - 1) As Byte
         For i As Integer = 0 To bytes.Length - 1
