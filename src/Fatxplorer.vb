@@ -39,6 +39,8 @@ Partial Public NotInheritable Class Fatxplorer
 
         If Me.listView1.Items.Count > 0 Then
 
+            ' Mono's hot tracking keeps the row under the pointer after Clear and reads it on the next move.
+            Me.listView1.HotTracking = False
             Me.listView1.Items.Clear()
 
         End If

@@ -130,6 +130,8 @@ Partial Public Class Main
             StatusLabel.Text = ""
 
         Else
+            ' Mono's hot tracking keeps the row under the pointer after Clear and reads it on the next move.
+            My.Forms.Fatxplorer.listView1.HotTracking = False
             My.Forms.Fatxplorer.listView1.Items.Clear()
             My.Forms.Fatxplorer.ProfileID.Items.Clear()
             My.Forms.Fatxplorer.ProfileID.Text = ""
